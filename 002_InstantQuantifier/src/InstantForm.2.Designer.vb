@@ -1,0 +1,56 @@
+Partial Class InstantForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolSetDefaultListTypeAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListTypeChange As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListTypeSeparator As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolSetDefaultListTypeDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListTypeClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ListSetDefaultType As System.Windows.Forms.ListView
+    Friend WithEvents ColumnTypeValue As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TabPageSettingCustomer As System.Windows.Forms.TabPage
+    Friend WithEvents ToolSetDefaultListCustomer As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolSetDefaultListCustomerLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolSetDefaultListCustomerAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListCustomerChange As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListCustomerSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolSetDefaultListCustomerDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListCustomerClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ListSetDefaultCustomer As System.Windows.Forms.ListView
+    Friend WithEvents ColumnCustomerName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TabPageSettingPartner As System.Windows.Forms.TabPage
+    Friend WithEvents ToolSetDefaultListPartner As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolSetDefaultListPartnerLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolSetDefaultListPartnerAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListPartnerChange As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListPartnerSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolSetDefaultListPartnerDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListPartnerClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ListSetDefaultPartner As System.Windows.Forms.ListView
+    Friend WithEvents ColumnPartnerName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents TabPageSettingProject As System.Windows.Forms.TabPage
+    Friend WithEvents ToolSetDefaultListProject As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolSetDefaultListProjectLabel As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolSetDefaultListProjectAdd As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListProjectChange As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListProjectSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolSetDefaultListProjectDelete As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSetDefaultListProjectClear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ListSetDefaultProject As System.Windows.Forms.ListView
+    Friend WithEvents ColumnProjectName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents SplitTreeData As System.Windows.Forms.SplitContainer
+    Friend WithEvents PanelActivityCommand As System.Windows.Forms.Panel
+    Friend WithEvents TreeViewActivity As System.Windows.Forms.TreeView
+    Friend WithEvents TabPageProfile As System.Windows.Forms.TabPage
+    Friend WithEvents ToolProfileNote As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolProfileLabelNote As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolNoteProfileFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolNoteProfileDate As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolNoteProfileHour As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PanelProfileInformation As System.Windows.Forms.Panel
+    Friend WithEvents PicturePasswordStrengthProfile As System.Windows.Forms.PictureBox
+    Friend WithEvents PicturePasswordConfirmProfile As System.Windows.Forms.PictureBox
+    Friend WithEvents LabelProfileConfirm As System.Windows.Forms.Label
+    Friend WithEvents TextProfilePassword As System.Windows.Forms.TextBox
+    Friend WithEvents LabelProfilePassword As System.Windows.Forms.Label
+End Class

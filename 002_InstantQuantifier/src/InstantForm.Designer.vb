@@ -1,0 +1,64 @@
+Partial Class InstantForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolTipLanguage As System.Windows.Forms.ToolTip
+    Friend WithEvents StatusMain As System.Windows.Forms.StatusStrip
+    Friend WithEvents ButtonStatusAlert As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ButtonStatusError As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents ButtonStatusTrace As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents ButtonStatusTraceActivate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonStatusTraceDisplay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonStatusOptionSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonStatusBrowser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonStatusCheckRelease As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LabelStatusDir As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents MenuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuItemNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuItemOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuItemClose As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuItemSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FileMenuRecentFile1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuRecentFile5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FileMenuSepRecentFile As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents FileMenuItemExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItemMainIcon As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItemSep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents DisplayMenuItemLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DisplayMenuItemListLanguage As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents HelpMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemInternet As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemInternetVersion As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemInternetWeb As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpMenuItemSystem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents HelpMenuItemHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpMenuItemAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolMainExit As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolMainSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolMainNew As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolMainOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolMainClose As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolMain As System.Windows.Forms.ToolStrip
+    Friend WithEvents SplitMain As System.Windows.Forms.SplitContainer
+    Friend WithEvents TreeViewDatabase As System.Windows.Forms.TreeView
+    Friend WithEvents TabControlMain As ControlTabLess.TabLessControl
+    Friend WithEvents TabPageAbout As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageInfo As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageDatabaseOption As System.Windows.Forms.TabPage
+    Friend WithEvents TabPageProperty As System.Windows.Forms.TabPage
+    Friend WithEvents ToolPropertyNote As System.Windows.Forms.ToolStrip
+    Friend WithEvents ToolPropertyLabelNote As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolNotePropertyFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolNotePropertyDate As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolNotePropertyHour As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PanelPropertyInformation As System.Windows.Forms.Panel
+    Friend WithEvents PicturePasswordConfirm As System.Windows.Forms.PictureBox
+    Friend WithEvents LabelPropertyConfirm As System.Windows.Forms.Label
+
+End Class

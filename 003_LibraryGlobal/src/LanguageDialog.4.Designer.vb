@@ -1,0 +1,55 @@
+Partial Class LanguageDialog
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ButtonChangeWindow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ButtonAddWindow As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ButtonChangeClass As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ButtonAddClass As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ButtonExportControlXSLT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonRenameCountry As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSeparatorLanguage1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonSearchApplication As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonSearchReplaceApplication As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchClass As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonSearchReplaceClass As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchMessage As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonSearchReplaceMessage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchControl As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonSearchReplaceControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchAdvanceApplication As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchAdvanceMessage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchAdvanceControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchAdvanceClass As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportApplicationRC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportMessageRC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportClassRC As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportControlINI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportMessageINI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportApplicationINI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonExportClassINI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonSearchReplaceControlID As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonImportControlSep As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonImportControlOtherLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonImportMessage As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonImportMessageOtherLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonImportClass As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonImportClassOtherLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonImportApplication As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonImportApplicationOtherLanguage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolMessageLabelSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonImportWindowLanguage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolClassSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonImportClassLanguage As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolSeparatorMesssage3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolSeparatorControl3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonBingTranslateControl As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonBingTranslateAllControl As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonBingTranslateMessage As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonBingTranslateAllMessage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolSeparatorApplication4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolSeparatorClass3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ButtonBingTranslateClass As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonBingTranslateAllClass As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonBingTranslateApplication As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents ButtonBingTranslateAllApplication As System.Windows.Forms.ToolStripMenuItem
+End Class
