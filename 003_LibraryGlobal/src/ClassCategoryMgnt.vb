@@ -528,10 +528,10 @@ Public Module ClassCategoryMgnt
                     End If
                     ' Failures here are only logged. True is still returned once the Categories
                     ' node exists.
-                    If Not theXml.XmlSetList(theSubNode, CategorySelected, Selected) Then
+                    If Not theXml.XmlSetList(theSubNode, CategorySelected, XmlSelected) Then
                         logIt("Unable to get selected category list.")
                     End If
-                    If Not theXml.XmlSetList(theSubNode, CategoryUnSelected, UnSelected) Then
+                    If Not theXml.XmlSetList(theSubNode, CategoryUnSelected, XmlUnSelected) Then
                         logIt("Unable to get unselected category list.")
                     End If
 
@@ -639,15 +639,15 @@ Public Module ClassCategoryMgnt
                 ' An empty main category writes no Category element, so SetFromXmlNode reads
                 ' Category back as Nothing.
                 If Len(Category) > 0 Then
-                    theXml.addElement(theSubNode, XmlCategory, Category, Nothing, "id")
+                    theXml.addElement(theSubNode, XmlCategory, Category, CStr(Nothing), "id")
                 End If
                 ' Failures in pushing either list are only logged. The node is still added and the
                 ' method can still return True.
-                If Not theXml.XmlPushList(theSubNode, rootPath, CategorySelected, Selected) Then
-                    logIt("Unable to add selected category list: " + Selected)
+                If Not theXml.XmlPushList(theSubNode, rootPath, CategorySelected, XmlSelected) Then
+                    logIt("Unable to add selected category list: " + XmlSelected)
                 End If
-                If Not theXml.XmlPushList(theSubNode, rootPath, CategoryUnSelected, UnSelected) Then
-                    logIt("Unable to add unselected category list: " + UnSelected)
+                If Not theXml.XmlPushList(theSubNode, rootPath, CategoryUnSelected, XmlUnSelected) Then
+                    logIt("Unable to add unselected category list: " + XmlUnSelected)
                 End If
 
                 If mainNode Is Nothing Then

@@ -608,19 +608,19 @@ Public Module ExternalLinkMgnt
                                         ' Empty fields are omitted, so on reload they stay Nothing
                                         ' instead of becoming empty strings.
                                         If Len(aLink.Category) > 0 Then
-                                            theXml.addElement(linkNode, XmlLinkCategory, aLink.Category, Nothing, "id")
+                                            theXml.addElement(linkNode, XmlLinkCategory, aLink.Category, CStr(Nothing), "id")
                                         End If
                                         If Len(aLink.Data) > 0 Then
-                                            theXml.addElement(linkNode, "Data", aLink.Data, Nothing, "id")
+                                            theXml.addElement(linkNode, "Data", aLink.Data, CStr(Nothing), "id")
                                         End If
                                         If Len(aLink.Parameters) > 0 Then
-                                            theXml.addElement(linkNode, XmlLinkParameters, aLink.Parameters, Nothing, "id")
+                                            theXml.addElement(linkNode, XmlLinkParameters, aLink.Parameters, CStr(Nothing), "id")
                                         End If
                                         If Len(aLink.Notes) > 0 Then
-                                            theXml.addElement(linkNode, XmlLinkNotes, aLink.Notes, Nothing, "id")
+                                            theXml.addElement(linkNode, XmlLinkNotes, aLink.Notes, CStr(Nothing), "id")
                                         End If
                                         If Len(aLink.Label) > 0 Then
-                                            theXml.addElement(linkNode, XmlLinkLabel, aLink.Label, Nothing, "id")
+                                            theXml.addElement(linkNode, XmlLinkLabel, aLink.Label, CStr(Nothing), "id")
                                         End If
 
                                         logAct &= ": 5"

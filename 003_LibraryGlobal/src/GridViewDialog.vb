@@ -154,7 +154,7 @@ Public Class GridViewDialog
 
          With DialogSearchGrid
             If Not DialogSearchGrid Is Nothing Then
-               .DataGVtarget = DataGVlist
+               .theGrid = DataGVlist
                .theIdCol = "id"
 
                If .ShowDialog() = DialogResult.OK Then

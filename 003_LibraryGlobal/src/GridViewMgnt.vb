@@ -93,7 +93,7 @@ Public Module GridViewMgnt
             End If
 
         Catch e As Exception
-            ErrorListMgnt.addError(InfoLabel & "- force loading Labels & Tips operation failed." & ControlChars.Pipe & e.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- force loading Labels & Tips operation failed." & errSeparator & e.Message, True)
         End Try
         Return theResult
     End Function
@@ -175,7 +175,7 @@ Public Module GridViewMgnt
 
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- replacing Grid label operation failed: " & searchCol & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- replacing Grid label operation failed: " & searchCol & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -198,7 +198,7 @@ Public Module GridViewMgnt
                 With theSearch
                     If includeIdCol Then .theIdCol = ""
                     .ReadOnlyStrict = False
-                    .DataGview = theGrid
+                    .theGrid = theGrid
 
                     '> Window Title
                     If Len(Trim(addTitleInfo)) > 0 Then
@@ -260,7 +260,7 @@ Public Module GridViewMgnt
             End Using
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- searching in table operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- searching in table operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -316,7 +316,7 @@ Public Module GridViewMgnt
             End Using
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- editing list from table operation failed: " & ex.Message & ControlChars.Pipe & theTitle, False)
+            ErrorListMgnt.addError(InfoLabel & "- editing list from table operation failed: " & ex.Message & errSeparator & theTitle, False)
 
         End Try
         Return theResult
@@ -392,7 +392,7 @@ Public Module GridViewMgnt
 
             End Using
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- selecting item from table operation failed: " & ex.Message & ControlChars.Pipe & theTitle, False)
+            ErrorListMgnt.addError(InfoLabel & "- selecting item from table operation failed: " & ex.Message & errSeparator & theTitle, False)
         End Try
         Return theResult
     End Function
@@ -449,7 +449,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- dialog grid import operation failed: " & ex.Message & ControlChars.Pipe & theTitle, False)
+            ErrorListMgnt.addError(InfoLabel & "- dialog grid import operation failed: " & ex.Message & errSeparator & theTitle, False)
 
         Finally
             ' After a failed import or an exception either dialog may still be held here. Both
@@ -492,7 +492,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- print operation failed: " & ex.Message & ControlChars.Pipe & theTitle, False)
+            ErrorListMgnt.addError(InfoLabel & "- print operation failed: " & ex.Message & errSeparator & theTitle, False)
 
         Finally
             MyDataGridViewPrinter = Nothing
@@ -511,7 +511,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- preview print operation failed: " & ex.Message & ControlChars.Pipe & theTitle, False)
+            ErrorListMgnt.addError(InfoLabel & "- preview print operation failed: " & ex.Message & errSeparator & theTitle, False)
 
         Finally
             MyDataGridViewPrinter = Nothing
@@ -540,7 +540,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting Cell Backcolor operation failed." & ControlChars.Pipe & ex.Message)
+            ErrorListMgnt.addError(InfoLabel & "- setting Cell Backcolor operation failed." & errSeparator & ex.Message)
         End Try
         Return theResult
     End Function
@@ -573,7 +573,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting Grid display: " & theGrid.Parent.Name & ControlChars.Pipe & ex.Message)
+            ErrorListMgnt.addError(InfoLabel & "- setting Grid display: " & theGrid.Parent.Name & errSeparator & ex.Message)
         End Try
         Return theResult
     End Function
@@ -651,7 +651,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- importing PHP file operation failed: " & ex.Message & ControlChars.Pipe & theFilename, False)
+            ErrorListMgnt.addError(InfoLabel & "- importing PHP file operation failed: " & ex.Message & errSeparator & theFilename, False)
 
         Finally
             theList = Nothing
@@ -704,7 +704,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- importing HTML file operation failed: " & ex.Message & ControlChars.Pipe & theFilename, False)
+            ErrorListMgnt.addError(InfoLabel & "- importing HTML file operation failed: " & ex.Message & errSeparator & theFilename, False)
 
         Finally
             myXML = Nothing
@@ -753,7 +753,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- importing XSLT file operation failed: " & ex.Message & ControlChars.Pipe & theFilename, False)
+            ErrorListMgnt.addError(InfoLabel & "- importing XSLT file operation failed: " & ex.Message & errSeparator & theFilename, False)
 
         Finally
             myXML = Nothing
@@ -817,7 +817,7 @@ Public Module GridViewMgnt
             If Len(theFilename) > 0 Then theResult = DGVimport(theGrid, theFilename, separatorValue, existHeader, multiLine)
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- opening to import CSV file operation failed: " & theFileLabel & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- opening to import CSV file operation failed: " & theFileLabel & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -863,7 +863,7 @@ Public Module GridViewMgnt
             If Len(theFilename) > 0 Then theResult = DGVimport(theGrid, theFilename, ControlChars.Tab, existHeader, multiLine)
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- open and import TSV file operation failed: " & theFileLabel & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- open and import TSV file operation failed: " & theFileLabel & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -892,7 +892,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- open and import CSV/TSV file operation failed: " & theFileLabel & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- open and import CSV/TSV file operation failed: " & theFileLabel & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1010,7 +1010,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- import file operation failed: " & ex.Message & ControlChars.Pipe & theFile, False)
+            ErrorListMgnt.addError(InfoLabel & "- import file operation failed: " & ex.Message & errSeparator & theFile, False)
         Finally
             If theFileStream IsNot Nothing Then
                 theFileStream.Close()
@@ -1076,7 +1076,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- processing double quote record operation failed." & ControlChars.Pipe & ex.Message)
+            ErrorListMgnt.addError(InfoLabel & "- processing double quote record operation failed." & errSeparator & ex.Message)
         End Try
         Return theResult
     End Function
@@ -1212,7 +1212,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to file operation failed: " & ex.Message & ControlChars.Pipe & theFile, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to file operation failed: " & ex.Message & errSeparator & theFile, False)
         End Try
         Return theResult
     End Function
@@ -1277,7 +1277,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to table operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to table operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1376,7 +1376,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to HTML operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to HTML operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1435,7 +1435,7 @@ Public Module GridViewMgnt
 
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to XSLT operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to XSLT operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1488,7 +1488,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to RC operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to RC operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1526,7 +1526,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to INI file operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to INI file operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1601,7 +1601,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to Excel operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to Excel operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1646,7 +1646,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting grid view from Xml Nodes operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- setting grid view from Xml Nodes operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1677,7 +1677,7 @@ Public Module GridViewMgnt
                 End If
             Next
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- getting DGV Combo index operation failed: " & theValue & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- getting DGV Combo index operation failed: " & theValue & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1711,7 +1711,7 @@ Public Module GridViewMgnt
                 End If
             Next
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- checking DGV Combo value operation failed: " & theValue & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- checking DGV Combo value operation failed: " & theValue & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1753,7 +1753,7 @@ Public Module GridViewMgnt
             theResult = SearchInColumns(theValue, theGrid, theColumns, theResults, searchStrict, searchUcase, searchUnvisible)
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- content search operation failed: " & theValue & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- content search operation failed: " & theValue & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1834,7 +1834,7 @@ Public Module GridViewMgnt
             If theResult.Count > 0 Then bResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- content search operation failed: " & theValue & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- content search operation failed: " & theValue & errSeparator & ex.Message, False)
         End Try
         Return bResult
     End Function
@@ -1895,7 +1895,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- simple searching label operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- simple searching label operation failed." & errSeparator & ex.Message, False)
         End Try
 
         SearchInTable = theResult
@@ -1920,7 +1920,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting to table from first row operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- setting to table from first row operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -1957,7 +1957,7 @@ Public Module GridViewMgnt
                 result = theString
             End If
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- collecting selected rows operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- collecting selected rows operation failed." & errSeparator & ex.Message, False)
         End Try
         Return result
     End Function
@@ -1974,7 +1974,7 @@ Public Module GridViewMgnt
             Next
             Exit Sub
         Catch e As Exception
-            ErrorListMgnt.addError(InfoLabel & "- unselecting selected rows operation failed." & ControlChars.Pipe & e.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- unselecting selected rows operation failed." & errSeparator & e.Message, False)
         End Try
     End Sub
 
@@ -2005,11 +2005,11 @@ Public Module GridViewMgnt
             theResult = theGrid.Rows.Add(theRow.ItemArray)
 
         Catch ex As ArgumentNullException
-            ErrorListMgnt.addError(InfoLabel & "- grid is nothing." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- grid is nothing." & errSeparator & ex.Message, False)
         Catch ex As ArgumentException
-            ErrorListMgnt.addError(InfoLabel & "- there is more cells in added data row than grid's columns." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- there is more cells in added data row than grid's columns." & errSeparator & ex.Message, False)
         Catch ex As InvalidOperationException
-            ErrorListMgnt.addError(InfoLabel & "- adding data row to grid operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- adding data row to grid operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2040,11 +2040,11 @@ Public Module GridViewMgnt
             theResult = theGrid.Rows.Add(theCols)
 
         Catch ex As ArgumentNullException
-            ErrorListMgnt.addError(InfoLabel & "- grid is nothing." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- grid is nothing." & errSeparator & ex.Message, False)
         Catch ex As ArgumentException
-            ErrorListMgnt.addError(InfoLabel & "- there is more cells in added row than grid's columns." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- there is more cells in added row than grid's columns." & errSeparator & ex.Message, False)
         Catch ex As InvalidOperationException
-            ErrorListMgnt.addError(InfoLabel & "- adding row to grid operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- adding row to grid operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2080,7 +2080,7 @@ Public Module GridViewMgnt
 
             ' check is the Grid and the table structures are the same
             If theRowSource.Cells.Count <> theTable.Columns.Count Then
-                ErrorListMgnt.addError(InfoLabel & "- testing original grid and destination columns count: " & theTable.Columns.Count & ControlChars.Pipe & theRowSource.Cells.Count, False)
+                ErrorListMgnt.addError(InfoLabel & "- testing original grid and destination columns count: " & theTable.Columns.Count & errSeparator & theRowSource.Cells.Count, False)
                 Exit Try
             End If
 
@@ -2094,7 +2094,7 @@ Public Module GridViewMgnt
             theResult = theTable.Rows.Add(dtItem)
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- adding grid row to data table operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- adding grid row to data table operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2129,7 +2129,7 @@ Public Module GridViewMgnt
 
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- adding sorted columns to table operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- adding sorted columns to table operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2164,7 +2164,7 @@ Public Module GridViewMgnt
 
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- adding columns to table operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- adding columns to table operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2207,7 +2207,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- adding view column operation failed: " & theHeader & ControlChars.Pipe & theGrid.Name & "- " & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- adding view column operation failed: " & theHeader & errSeparator & theGrid.Name & "- " & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2264,7 +2264,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- unable to add message: " & id & " (" & parentForm & ")" & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- unable to add message: " & id & " (" & parentForm & ")" & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2353,7 +2353,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting Grid from Node operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- setting Grid from Node operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2418,7 +2418,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- pushing Grid to Node operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- pushing Grid to Node operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2458,7 +2458,7 @@ Public Module GridViewMgnt
             Next
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- counting DGV characters operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- counting DGV characters operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2502,7 +2502,7 @@ Public Module GridViewMgnt
                 theResult = True
             End If
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting selected cell to Collection operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting selected cell to Collection operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2551,7 +2551,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- exporting to Collection operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- exporting to Collection operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2581,7 +2581,7 @@ Public Module GridViewMgnt
                 If AddRow(theGrid, row) >= 0 Then theResult = True
             Next
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting grid from table operation failed." & ControlChars.Pipe & ex.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- setting grid from table operation failed." & errSeparator & ex.Message, True)
         End Try
         Return theResult
     End Function
@@ -2613,7 +2613,7 @@ Public Module GridViewMgnt
             theResult = True
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting table from grid operation failed." & ControlChars.Pipe & ex.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- setting table from grid operation failed." & errSeparator & ex.Message, True)
         End Try
         Return theResult
     End Function
@@ -2648,7 +2648,7 @@ Public Module GridViewMgnt
                 toolB.Enabled = theResult
             Next
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- enable Buttons list operation failed: " & theResult & ControlChars.Pipe & ex.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- enable Buttons list operation failed: " & theResult & errSeparator & ex.Message, True)
         End Try
         Return theResult
     End Function
@@ -2668,7 +2668,7 @@ Public Module GridViewMgnt
                 toolB.Enabled = theResult
             Next
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- enabling Buttons list operation failed: " & theResult & ControlChars.Pipe & ex.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- enabling Buttons list operation failed: " & theResult & errSeparator & ex.Message, True)
         End Try
         Return theResult
     End Function
@@ -2704,7 +2704,7 @@ Public Module GridViewMgnt
 
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting grid from list operation failed." & ControlChars.Pipe & ex.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- setting grid from list operation failed." & errSeparator & ex.Message, True)
         End Try
         Return theResult
     End Function
@@ -2741,7 +2741,7 @@ Public Module GridViewMgnt
             End If
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting list from grid2cols operation failed." & ControlChars.Pipe & ex.Message, True)
+            ErrorListMgnt.addError(InfoLabel & "- setting list from grid2cols operation failed." & errSeparator & ex.Message, True)
         End Try
         Return theResult
     End Function
@@ -2778,7 +2778,7 @@ Public Module GridViewMgnt
             End If
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- setting to table from row operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- setting to table from row operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2815,7 +2815,7 @@ Public Module GridViewMgnt
             Next
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- getting id cell by Name-Header ooperation failed: " & theNameOrHeader & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- getting id cell by Name-Header ooperation failed: " & theNameOrHeader & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2844,7 +2844,7 @@ Public Module GridViewMgnt
             Next
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- cloning rows and content operation failed." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- cloning rows and content operation failed." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2895,7 +2895,7 @@ Public Module GridViewMgnt
 
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- copying rows to new grid operation failed: " & theGrid.Name & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- copying rows to new grid operation failed: " & theGrid.Name & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2923,7 +2923,7 @@ Public Module GridViewMgnt
             Next
             theResult = True
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- copying headers to new grid operation failed: " & gridSrc.Name & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- copying headers to new grid operation failed: " & gridSrc.Name & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2951,7 +2951,7 @@ Public Module GridViewMgnt
             Next
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- unable to get collection content from DGVcombo." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- unable to get collection content from DGVcombo." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function
@@ -2982,7 +2982,7 @@ Public Module GridViewMgnt
             Next
 
         Catch ex As Exception
-            ErrorListMgnt.addError(InfoLabel & "- unable to get row content." & ControlChars.Pipe & ex.Message, False)
+            ErrorListMgnt.addError(InfoLabel & "- unable to get row content." & errSeparator & ex.Message, False)
         End Try
         Return theResult
     End Function

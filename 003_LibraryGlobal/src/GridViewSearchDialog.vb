@@ -57,6 +57,17 @@ Public Class GridViewSearchDialog
     ''' Selected form trace activity
     ''' </summary>
     Public Property logActivity() As Boolean = False
+    ''' <summary>
+    ''' Lock the strict search option
+    ''' </summary>
+    Public Property ReadOnlyStrict() As Boolean
+        Get
+            Return Not CheckStrict.Enabled
+        End Get
+        Set(value As Boolean)
+            CheckStrict.Enabled = Not value
+        End Set
+    End Property
 
     ''' <summary>
     ''' Write trace of activity

@@ -455,10 +455,10 @@ Public Module HistoryView
                                         ' No Data element is written for empty information, so
                                         ' after reloading Information stays Nothing.
                                         If Len(aHistory.Information) > 0 Then
-                                            theXml.addElement(aSubNode, "Data", aHistory.Information, Nothing, "id")
+                                            theXml.addElement(aSubNode, "Data", aHistory.Information, CStr(Nothing), "id")
                                         End If
                                         If Len(aHistory.Status) > 0 Then
-                                            theXml.addElement(aSubNode, XmlStatus, aHistory.Status.ToString, Nothing, "id")
+                                            theXml.addElement(aSubNode, XmlStatus, aHistory.Status.ToString, CStr(Nothing), "id")
                                         End If
                                         theInfo &= ": 5"
                                         If ptrNode.AppendChild(aSubNode) Is Nothing Then

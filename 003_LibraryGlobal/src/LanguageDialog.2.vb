@@ -7,14 +7,14 @@ Partial Public Class LanguageDialog
     Private logActivity As Boolean = False
 
     ' In the Control Grid Member, check if the selected data is read-only to remove
-    Private CheckReadOnlyRow As Boolean = True
-    Private removeEmptyRow As Boolean = False
+    Friend CheckReadOnlyRow As Boolean = True
+    Friend removeEmptyRow As Boolean = False
 
     ' Change data flag
     Private dataLanguageChanged As Boolean = False
-    Private dataGridApplicationChanged As Boolean = False
-    Private dataGridWindowChanged As Boolean = False
-    Private dataGridClassChanged As Boolean = False
+    Friend dataGridApplicationChanged As Boolean = False
+    Friend dataGridWindowChanged As Boolean = False
+    Friend dataGridClassChanged As Boolean = False
 
     ' Main Language Dialog
     Public Sub New(ByVal officialDB As LanguageMgnt.Language, Optional traceActivity As Boolean = False, Optional forceLabels As Boolean = False)

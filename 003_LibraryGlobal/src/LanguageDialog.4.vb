@@ -66,7 +66,7 @@ Partial Public Class LanguageDialog
                     End If
                     Call DisableMainButton(ButtonRecord.Enabled)
                 End If
-                theCountry = DialogMgnt.DialogList(GetFormMessage(Me.Name, 2), theLanguageDB.GetCountries, Nothing, CountryList.Text)
+                theCountry = DialogMgnt.DialogList(GetFormMessage(Me.Name, 2), theLanguageDB.GetCountries, CStr(Nothing), CountryList.Text)
                 If Len(theCountry) > 0 Then
                     ' The action choice is offered only for a name not yet in the database. A
                     ' known name is just selected.

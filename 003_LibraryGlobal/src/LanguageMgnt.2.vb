@@ -349,12 +349,12 @@ Partial Public Module LanguageMgnt
     Inherits LogEventManagement.ClassLogIt
 
     ''' <summary>
-    ''' Writing this property directly skips the Changed update done by classTitle.
+    ''' Writing this property directly skips the Changed update done by Title.
     ''' </summary>
     Public Property _classTitle() As String = Nothing
 
 #Region "Class label list suite"
-    Public Property classTitle(Optional ByVal updateDate As Boolean = True) As String
+    Public Property Title(Optional ByVal updateDate As Boolean = True) As String
       Get
         Return _classTitle
       End Get
@@ -366,6 +366,23 @@ Partial Public Module LanguageMgnt
           _classTitle = value
         End If
       End Set
+    End Property
+
+    Default Public Property Label(ByVal updateDate As Boolean) As String
+        Get
+            Return Title(updateDate)
+        End Get
+        Set(ByVal value As String)
+            Title(updateDate) = value
+        End Set
+    End Property
+    Public Property labelTitle() As String
+        Get
+            Return Title
+        End Get
+        Set(ByVal value As String)
+            Title = value
+        End Set
     End Property
 
     Public Property theMessageList() As SortedDictionary(Of Int32, String) = Nothing
@@ -530,6 +547,15 @@ Partial Public Module LanguageMgnt
           _Title = value
         End If
       End Set
+    End Property
+
+    Default Public Property Label(ByVal updateDate As Boolean) As String
+        Get
+            Return Title(updateDate)
+        End Get
+        Set(ByVal value As String)
+            Title(updateDate) = value
+        End Set
     End Property
 
     Private Property _Information() As String = Nothing

@@ -126,9 +126,12 @@ Partial Public Module LanguageMgnt
                 ' each text. Translations are expected to keep it as written rather than replace
                 ' it with a real line break.
                 SetMessage(77, "Confirmez-vous l'initialisation de la base des Labels et Messages ?[BR]Cela signifie un remplacement complet des Labels actuels par ceux de base.", sCountry, updateMsg)
+                SetMessage(78, "Non disponible", sCountry, updateMsg)
                 ' Id 100 has identical text in both language blocks, so a change must be made in
                 ' both.
                 SetMessage(100, "www.vendor.example", sCountry, updateMsg)
+                SetMessage(122, "Souhaitez-vous ajouter les entêtes du tableau ? (colonnes séparées par des points-virgules)", sCountry, updateMsg)
+                SetMessage(123, "Souhaitez-vous vider le tableau avant l'importation ?", sCountry, updateMsg)
 
                 '-By String-
                 'Class management
@@ -453,7 +456,10 @@ Partial Public Module LanguageMgnt
                 SetMessage(75, "Administrator", sCountry, updateMsg)
                 SetMessage(76, "User", sCountry, updateMsg)
                 SetMessage(77, "Do you confirm to intilialize current Labels and Messages database?[BR]That means to replace all current Labels with default labels.", sCountry, updateMsg)
+                SetMessage(78, "Not available", sCountry, updateMsg)
                 SetMessage(100, "www.vendor.example", sCountry, updateMsg)
+                SetMessage(122, "Do you want to add the grid's headers? (columns separated by semicolons)", sCountry, updateMsg)
+                SetMessage(123, "Do you want to clear the grid before the import?", sCountry, updateMsg)
 
                 '-By String-
                 'Class management

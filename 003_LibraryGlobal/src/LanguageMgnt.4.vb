@@ -420,7 +420,7 @@ Partial Public Module LanguageMgnt
         ''' Default property. For an unknown country, Get returns Nothing and Set only logs. Neither
         ''' creates the country.
         ''' </summary>
-        Default Public Property CountryTitle(ByVal theCountry As String) As String
+        Default Public Property Item(ByVal theCountry As String) As String
             Get
                 If (Not CheckCountry(theCountry)) Then
                     Call logIt("Unable to get title, country is unknow: " & theCountry, False, False)

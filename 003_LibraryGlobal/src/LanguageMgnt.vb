@@ -34,6 +34,28 @@ Partial Public Module LanguageMgnt
     Public Const msgEXPORT As Integer = 38              ' "Exporter"
     Public Const msgSEARCH As Integer = 39              ' "Rechercher"
     Public Const msgREPLACE As Integer = 59
+    ''' <summary>
+    ''' Message ids read by name: the language editor's own messages (GetFormMessage) and shared ones.
+    ''' </summary>
+    Public Enum msgForm
+        COUNTRY_SELECT = 2
+        SAVE_CLASS = 7
+        SAVE_DATABASE = 9
+        DELETE_CLASS = 13
+        ENTER_NAME_CLASS = 14
+        COUNT_ALL = 15
+        READ_ONLY_GRID = 22
+    End Enum
+    Public Enum msgLangage
+        MSG122_CSV_SEMICOLON_COMMA = 122
+        MSG123_IMPORT_XSLT_CONTROL = 123
+    End Enum
+    Public Enum EN_Messages
+        m_AdminLogin = 75
+    End Enum
+    Public Enum MessageID
+        msgNotAvailable = 78
+    End Enum
 
     Private Const XmlGUI As String = "/GUI/"
     Private Const XmlCLASS As String = "/CLASS/"
@@ -810,7 +832,7 @@ Partial Public Module LanguageMgnt
         Inherits ClassLogIt
 
         Private _formTitle As String
-        Public Property formTitle(Optional ByVal updateDate As Boolean = True) As String
+        Public Property Title(Optional ByVal updateDate As Boolean = True) As String
             Get
                 Return _formTitle
             End Get
@@ -823,6 +845,23 @@ Partial Public Module LanguageMgnt
                     If updateDate Then Me.Changed = Now()
                     _formTitle = value
                 End If
+            End Set
+        End Property
+
+        Default Public Property Label(ByVal updateDate As Boolean) As String
+            Get
+                Return Title(updateDate)
+            End Get
+            Set(ByVal value As String)
+                Title(updateDate) = value
+            End Set
+        End Property
+        Public Property labelTitle() As String
+            Get
+                Return Title
+            End Get
+            Set(ByVal value As String)
+                Title = value
             End Set
         End Property
 

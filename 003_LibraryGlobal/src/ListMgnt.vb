@@ -774,6 +774,20 @@ Public Module ListMgnt
         Partial Public Structure DataList
             Public Elements() As ListElement
 
+            '   build the list elements from the dictionary object
+            Public Sub New(ByVal theList As Dictionary(Of String, Object))
+                Try
+                    ReDim Elements(theList.Count - 1)
+                    Dim intLoop As Integer = 0
+                    For Each theEntry As KeyValuePair(Of String, Object) In theList
+                        Elements(intLoop) = New ListElement(theEntry.Key, theEntry.Value)
+                        intLoop += 1
+                    Next
+                Catch ex As Exception
+                    ErrorListMgnt.addError("XmlList- unable to build Data|" & ex.Message, False, False)
+                End Try
+            End Sub
+
             '   populate the list, from the list elements into dictionary object (add if not null)
             Public Sub PopulateList(ByVal theList As Dictionary(Of String, Object))
                 Try

@@ -911,7 +911,7 @@ passo:
 
                     Case SubItemTypeFile
                         ' launch the file dialog
-                        Dim otherFile As String = DialogFileOpen(, , defValue)
+                        Dim otherFile As String = DialogFileOpen(LanguageMgnt.GetMessage(22), "", defValue)
 
                         ' An empty result leaves the cell unchanged.
                         If Len(otherFile) > 0 Then theItem.SubItems(mainNumber).Text = otherFile

@@ -236,7 +236,7 @@ Public Module PreferencesMgnt
                 Dim castLength As Integer = theAppPrefs.GetAttributeInt(theCollec, "value")
                 Dim SelectedText As String
                 While castLength <> 0
-                    SelectedText = theAppPrefs.GetOption("Item" & castLength, Nothing, theCollec)
+                    SelectedText = theAppPrefs.GetOption("Item" & castLength, CStr(Nothing), theCollec)
                     If Len(SelectedText) > 0 Then
                         Dim aLvwItem As ListViewItem = GetExistItemString(theCheckBoxesList, SelectedText)
                         If aLvwItem IsNot Nothing Then aLvwItem.Checked = True

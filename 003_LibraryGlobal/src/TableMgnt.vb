@@ -174,7 +174,7 @@ Public Module TableMgnt
                                         Else
                                             theXml.SetAttribute(gridColumnsNode, theXml.CreateAttribute("Count", theDataTable.Columns.Count.ToString))
                                             For Each curCol As DataColumn In theDataTable.Columns
-                                                theXml.addElement(gridColumnsNode, "GridCol", curCol.ColumnName.ToString, Nothing, "id")
+                                                theXml.addElement(gridColumnsNode, "GridCol", curCol.ColumnName.ToString, CStr(Nothing), "id")
                                             Next
                                         End If
                                     End If

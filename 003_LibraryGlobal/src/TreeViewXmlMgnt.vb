@@ -408,6 +408,17 @@ Public Module TreeViewXmlMgnt
 		Public Structure DataTree
 			Public theNodes() As DataNode
 
+			Public Sub New(ByVal theTreev As TreeView)
+				Try
+					ReDim theNodes(theTreev.Nodes.Count - 1)
+					For x As Integer = 0 To theTreev.Nodes.Count - 1
+						theNodes(x) = New DataNode(theTreev.Nodes(x))
+					Next
+				Catch ex As Exception
+					addError($"TreeSerial- unable to read Tree|{ex.Message}", False, False)
+				End Try
+			End Sub
+
 			Public Function PopulateTree(ByRef theTreev As TreeView) As Boolean
 				Dim returnValue As Boolean = False
 				Try
@@ -439,6 +450,21 @@ Public Module TreeViewXmlMgnt
 			Public Text As String
 			Public Tag As Object
 			Public theNodes() As DataNode
+
+			Public Sub New(ByVal theNode As TreeNode)
+				Try
+					Name = theNode.Name
+					Text = theNode.Text
+					Tag = theNode.Tag
+					If theNode.Nodes.Count = 0 Then Exit Try
+					ReDim theNodes(theNode.Nodes.Count - 1)
+					For x As Integer = 0 To theNode.Nodes.Count - 1
+						theNodes(x) = New DataNode(theNode.Nodes(x))
+					Next
+				Catch ex As Exception
+					addError($"NodeSerial- unable to read NodeData|{ex.Message}", False, False)
+				End Try
+			End Sub
 
 			Public Function ToTreeNode() As TreeNode
 				Dim returnValue As TreeNode = Nothing

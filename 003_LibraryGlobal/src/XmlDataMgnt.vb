@@ -406,7 +406,7 @@ Public Module XmlDataMgnt
                                 ' in auto-loading mode and later CreateNode calls need it.
                                 _category = CreateNode(thePath & "/" & subPath, "Category")
                                 If _category IsNot Nothing Then
-                                    addElement(_category, _DataItem, CategoryList(_cpt - 1).ToString, Nothing, XMLid)
+                                    addElement(_category, _DataItem, CategoryList(_cpt - 1).ToString, CStr(Nothing), XMLid)
                                 Else
                                     logIt("Unable to add node: " & thePath & "/" & subPath & "/Category")
                                 End If
@@ -491,8 +491,8 @@ Public Module XmlDataMgnt
                                             ' The key goes into Label. An empty value writes no
                                             ' Data element, and XmlSetDictionaryList reads that
                                             ' back as an empty string.
-                                            addElement(_custom, _LabelItem, _key, Nothing, XMLid)
-                                            If Len(customDetail.Item(_key)) > 0 Then addElement(_custom, _DataItem, customDetail.Item(_key).ToString, Nothing, XMLid)
+                                            addElement(_custom, _LabelItem, _key, CStr(Nothing), XMLid)
+                                            If Len(customDetail.Item(_key)) > 0 Then addElement(_custom, _DataItem, customDetail.Item(_key).ToString, CStr(Nothing), XMLid)
                                         End If
                                     Else
                                         logIt("Unable to add node: " & thePath & "/" & theSubPath & "/Custom")
@@ -568,7 +568,7 @@ Public Module XmlDataMgnt
                                 addError(InfoLabel & "- unable to add child node: " & _subVal & "|" & thePath & "/" & theSubPath)
                             Else
                                 SetAttribute(_custom, CreateAttribute(XMLid, _subVal.ToString))
-                                addElement(_custom, _DataItem, customDetail(_subVal).ToString, Nothing, XMLid)
+                                addElement(_custom, _DataItem, customDetail(_subVal).ToString, CStr(Nothing), XMLid)
                             End If
                         Else
                             logIt("Unable to add node: " & thePath & "/" & theSubPath)
@@ -645,7 +645,7 @@ Public Module XmlDataMgnt
                                 SetAttribute(_custom, CreateAttribute(XMLid, _subVal.ToString))
                                 ' The array is stored as one string, so {"a", "b"} is written as
                                 ' "a]|[b".
-                                addElement(_custom, _DataItem, Join(customDetail(_subVal), "]|["), Nothing, XMLid)
+                                addElement(_custom, _DataItem, Join(customDetail(_subVal), "]|["), CStr(Nothing), XMLid)
                             End If
                         Else
                             logIt("Unable to add node: " & thePath & "/" & theSubPath)
