@@ -295,7 +295,7 @@ Partial Public Class InstantForm
                 Exit Try
             End If
 
-            If TreeMgnt.SearchNodeChild(TextActivityTitle.Text, theNode.Parent, theNode, True, False, TreeMgnt.CompareType.Equal) Then
+            If TreeMgnt.SearchNodeChild(TextActivityTitle.Text, theNode.Parent, theNode, True, False, TreeMgnt.CompareType.StringCompare) Then
                 DialogMgnt.DialogMessage(LanguageMgnt.GetFormMessage(theFormName, 22, Nothing), Nothing)
                 TextActivityTitle.Focus()
                 Exit Try

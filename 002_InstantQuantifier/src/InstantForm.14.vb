@@ -20,7 +20,7 @@ Partial Public Class InstantForm
 
     ''' <summary>
     ''' Refreshes the strength icon, the confirm box and the OK button for the property tab. Images
-    ''' 2 to 8 follow the scores Blank to Excellent in order. Image 0 marks a mismatch and image 1 a
+    ''' 2 to 8 follow the scores Blank to VeryVeryStrong in order. Image 0 marks a mismatch and image 1 a
     ''' match.
     ''' </summary>
     Private Sub TextPropertyPasswordChanged()
@@ -38,7 +38,7 @@ Partial Public Class InstantForm
                     PicturePasswordStrength.Image = ImageListIcon.Images(6)
                 Case CryptMgt.PasswordAdvisor.PasswordScore.VeryStrong
                     PicturePasswordStrength.Image = ImageListIcon.Images(7)
-                Case CryptMgt.PasswordAdvisor.PasswordScore.Excellent
+                Case CryptMgt.PasswordAdvisor.PasswordScore.VeryVeryStrong
                     PicturePasswordStrength.Image = ImageListIcon.Images(8)
             End Select
             ' The confirmation box can be typed in only while a password is present.
@@ -192,7 +192,7 @@ Partial Public Class InstantForm
                     PicturePasswordStrengthProfile.Image = ImageListIcon.Images(6)
                 Case CryptMgt.PasswordAdvisor.PasswordScore.VeryStrong
                     PicturePasswordStrengthProfile.Image = ImageListIcon.Images(7)
-                Case CryptMgt.PasswordAdvisor.PasswordScore.Excellent
+                Case CryptMgt.PasswordAdvisor.PasswordScore.VeryVeryStrong
                     PicturePasswordStrengthProfile.Image = ImageListIcon.Images(8)
             End Select
             TextProfileConfirm.Enabled = False

@@ -106,7 +106,7 @@ Partial Public Class InstantForm
     Private Function NewDataBase() As Boolean
         NewDataBase = False
         Try
-            Dim selectedDir As String = DialogFolderSelect(GetFormMessage(theFormName, 12), Environment.SpecialFolder.Desktop, defaultMainDir, logActivity:=logActivity)
+            Dim selectedDir As String = DialogFolderSelect(GetFormMessage(theFormName, 12), Environment.SpecialFolder.Desktop, defaultMainDir, traceActivity:=logActivity)
 
             Dim theNewFile As String
             If Len(selectedDir) > 0 Then
@@ -383,7 +383,7 @@ Partial Public Class InstantForm
     Private Function OpenDataBase() As Boolean
         OpenDataBase = False
         Try
-            Dim selectedDir As String = DialogFolderSelect(GetFormMessage(theFormName, 12), Environment.SpecialFolder.Desktop, defaultMainDir, logActivity:=logActivity)
+            Dim selectedDir As String = DialogFolderSelect(GetFormMessage(theFormName, 12), Environment.SpecialFolder.Desktop, defaultMainDir, traceActivity:=logActivity)
             OpenDataBase = OpenDataBase(selectedDir)
         Catch ex As Exception
             addError("Instant- opening selected database operation failed." & "|" & ex.Message)

@@ -475,7 +475,7 @@ Partial Public Class InstantForm
                     ' matches it exactly. Len of Nothing is 0, so a Nothing result counts as
                     ' empty. The new list is not saved here.
                     If Len(newActivityName) > 0 And
-                    TreeMgnt.SearchNodeChild(newActivityName, currentActivityNode, False, True, TreeMgnt.CompareType.Exact) Is Nothing Then
+                    TreeMgnt.SearchNodeChild(newActivityName, currentActivityNode, False, True, TreeMgnt.CompareType.StringCompare) Is Nothing Then
                         TreeViewActivity.SelectedNode = TreeMgnt.AddTreeNode(newActivityName, currentActivityNode, cIcoOwn, Nothing, Nothing)
                     Else
                         logIt("Activity title already exists or is empty. Unable to add new list", False)

@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports System.Drawing
 Imports System.IO
 
-Module TreeMgnt
+Public Module TreeMgnt
 
     Private InfoLabel As String = "TreeMgnt"
 
