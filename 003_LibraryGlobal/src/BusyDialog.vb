@@ -42,7 +42,6 @@ Public Class BusyDialog
 
             logActivity = traceActivity
             myDelegate = New InfoMsgDelegate(AddressOf SetInfoMsg)
-            PictureBusy.Image = My.Resources.Resources.Busy
 
             ' force la lecture des Labels de la fenetre
             If (forceLabels) Then
@@ -60,6 +59,9 @@ Public Class BusyDialog
             ' The worker usually starts before ShowDialog and invokes myDelegate at once: the
             ' window handle is made here, on the caller's thread, so that Invoke has a target.
             If Not forceLabels Then CreateHandle()
+
+            ' picture of the dialog
+            PictureBusy.Image = My.Resources.Resources.Busy
 
         Catch ex As Exception
             ErrorListMgnt.addError("BusyDlg- unable to build new dialog.|" + ex.Message, False, False)

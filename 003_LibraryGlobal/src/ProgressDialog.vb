@@ -51,7 +51,6 @@ Public Class ProgressDialog
             theCount = count
             theWorker = worker
             myDelegate = New SentenceDelegate(AddressOf SetSentence)
-            PictureBusy.Image = My.Resources.Resources.Busy
             theProgressBar.Minimum = 0
             theProgressBar.Maximum = 100
 
@@ -71,6 +70,9 @@ Public Class ProgressDialog
             ' The worker starts before ShowDialog and invokes myDelegate: the window handle is
             ' made here, on the caller's thread, so that Invoke has a target.
             If worker IsNot Nothing Then CreateHandle()
+
+            ' picture of the dialog
+            PictureBusy.Image = My.Resources.Resources.Busy
 
         Catch ex As Exception
             ErrorListMgnt.addError("ProgressDlg- unable to build new dialog.|" + ex.Message, False, False)
