@@ -403,6 +403,10 @@ Bye:
         Public Status As Integer
         Public TaskActivity As Boolean
 
+        Public Sub New(ByVal isTask As Boolean)
+            TaskActivity = isTask
+        End Sub
+
     End Class
 
     ''' <summary>
