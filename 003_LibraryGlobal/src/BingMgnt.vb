@@ -105,7 +105,7 @@ Module BingMgnt
                     Dim theNewSrc As String = GetLanguageCode(DialogList(theMsg, theListLanguage, Nothing, GetLanguageLabel(BingDefaultSource, Nothing), ComboBoxStyle.DropDownList, Nothing), Nothing)
 
                     If Len(theNewSrc) > 0 Then
-                        Call SetBingPreferencesLanguage(theNewSrc, "en")
+                        Call SetBingPreferencesLanguage(theNewSrc, Nothing)
                     End If
 
                     SelectSourceLanguage = BingDefaultSource
@@ -130,7 +130,7 @@ Module BingMgnt
                 Dim theNewDst As String = GetLanguageCode(DialogList(theMsg, theListLanguage, Nothing, BingDefaultDestination, ComboBoxStyle.DropDownList, Nothing), Nothing)
 
                 If Len(theNewDst) > 0 Then
-                    Call SetBingPreferencesLanguage("fr", theNewDst)
+                    Call SetBingPreferencesLanguage(Nothing, theNewDst)
                 End If
             End If
 
@@ -245,6 +245,8 @@ Module BingMgnt
             Catch ex As WebException
                 Dim detail As String = Nothing
 
+                ' No response when the service can't be reached at all.
+                If ex.Response IsNot Nothing Then
                 Using reponseStream As HttpWebResponse = DirectCast(ex.Response, HttpWebResponse)
                     Using responseData As Stream = reponseStream.GetResponseStream()
                         Using reader As StreamReader = New StreamReader(responseData, Encoding.ASCII)
@@ -255,6 +257,7 @@ Module BingMgnt
                     End Using
                     If reponseStream IsNot Nothing Then reponseStream.Close()
                 End Using
+                End If
 
                 Call addError(InfoLabel + "- preparing MS Bing Post operation failed: " + detail + "|" & ex.Message, False, False)
             Catch ex As Exception

@@ -812,13 +812,13 @@ Public Module CryptMgt
 
                 Dim CrypteStr As New System.Security.Cryptography.CryptoStream(MemoryStr, AesDec, System.Security.Cryptography.CryptoStreamMode.Read)
 
-                CrypteStr.Read(Buffer2, 0, Buffer2.Length)
+                Dim readLen As Integer = CrypteStr.Read(Buffer2, 0, Buffer2.Length)
 
                 MemoryStr.Close()
 
                 CrypteStr.Close()
 
-                outputString = System.Text.ASCIIEncoding.ASCII.GetString(Buffer2)
+                outputString = System.Text.ASCIIEncoding.ASCII.GetString(Buffer2, 0, readLen)
             Catch ex As Exception
                 Call ErrorListMgnt.addError(InfoLabel & "- uncrypting file operation failed." & "|" & ex.Message, False, False)
                 'do nothing

@@ -135,10 +135,8 @@ Public Module EmailMgnt
                 currentSMTP.Port = thePort
                 currentSMTP.UseDefaultCredentials = False
                 currentSMTP.EnableSsl = useSSL
-                ' SmtpClient.Timeout is in milliseconds, so the default of 20 gives 20 * 100000 =
-                ' 2,000,000 ms. Values above 21474 exceed the Integer range and raise an
-                ' exception, which the outer Catch turns into a False result.
-                currentSMTP.Timeout = (theTimeOut * 100000)
+                ' SmtpClient.Timeout is in milliseconds, so the default of 20 seconds gives 20,000 ms.
+                currentSMTP.Timeout = (theTimeOut * 1000)
 
                 currentSMTP.Credentials = New System.Net.NetworkCredential ( theLogin, thePassword )
                 currentSMTP.DeliveryMethod = SmtpDeliveryMethod.Network

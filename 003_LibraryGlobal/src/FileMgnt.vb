@@ -212,7 +212,7 @@ Public Module FileMgnt
 
             If File.Exists(theFile) Then
                 Dim f As FileStream = New FileStream(theFile, FileMode.Open)
-                Dim b(f.Length()) As Byte
+                Dim b(f.Length() - 1) As Byte
                 f.Read(b, 0, CType(f.Length(), Integer))
                 f.Close()
                 res = b
@@ -265,7 +265,7 @@ Public Module FileMgnt
         Try
             ' The whole source file is read into memory before it is compressed.
             Dim F As FileStream = New FileStream(sourceFile, FileMode.Open)
-            Dim b1(F.Length()) As Byte
+            Dim b1(F.Length() - 1) As Byte
 
             F.Read(b1, 0, CType(F.Length(), Integer))
             F.Close()
@@ -320,7 +320,7 @@ Public Module FileMgnt
             ' F now refers to the output file. The source stream stays open until D.Close
             ' below.
             F = New FileStream(uncompressedFile, FileMode.Create)
-            F.Write(aData, 0, l - 1)
+            F.Write(aData, 0, l)
             F.Flush()
             F.Close()
 

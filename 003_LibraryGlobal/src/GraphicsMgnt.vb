@@ -167,7 +167,11 @@ Public Module GraphicsMgnt
 #Region "Imlage list to icon"
 
 	Public Sub ImageListDraw(imageList As ImageList, imageIndex As Integer, graphics As Graphics, location As Point)
-		ImageListDraw(imageList, imageIndex, graphics, location, True, Color.Empty)
+		Try
+			ImageListDraw(imageList, imageIndex, graphics, location, True, Color.Empty)
+		Catch ex As Exception
+			addError(InfoLabel & "- drawing image list icon operation failed: " & imageIndex & "|" & ex.Message, False, False)
+		End Try
 	End Sub
 
 

@@ -325,7 +325,7 @@ Partial Public Class LanguageDialog
         Try
             Dim theSelectedLanguage As String                ' Local language selected
 
-            theSelectedLanguage = BingMgnt.SelectSourceLanguage(GetFormMessage(Me.Name, 2))
+            theSelectedLanguage = BingMgnt.SelectDestinationLanguage(GetFormMessage(Me.Name, 2))
             If Len(theSelectedLanguage) > 0 Then
                 ButtonBingConfigurationCountryDestination.Text = StringMgnt.StrBefore(ButtonBingConfigurationCountryDestination.Text, ":") & ": " & theSelectedLanguage.ToUpper & "..."
             End If

@@ -502,7 +502,7 @@ exitProc:
                 If Not recursiveSearch And bSearchNodeChild Then GoTo exitProc
 
                 If recursiveSearch And nodChild.Nodes.Count > 0 Then
-                    bSearchNodeChild = SearchNodeChild(theLabel, nodChild, theList, recursiveSearch, upperCompare, onlyThisIcon, comparisonType)
+                    If SearchNodeChild(theLabel, nodChild, theList, recursiveSearch, upperCompare, onlyThisIcon, comparisonType) Then bSearchNodeChild = True
                 End If
 
             Next
@@ -1382,12 +1382,12 @@ exitProc:
                 GoTo exitProc
             End If
 
-            myFiles = FileSystem.GetDirectoryFiles(theDirName, Nothing)
+            myFiles = FileSystem.GetDirectoryFiles(theDirName, "*")
             For Each theFile In myFiles
 
                 Call BusyMgnt.Busy(theFile & "...", True, False)
 
-                strName = Replace(Mid(theFile, Len(theDirName) + 1), "\", "")
+                strName = Replace(Mid(theFile, Len(theDirName) + 1), Path.DirectorySeparatorChar, "")
 
                 If File.Exists(theFile) Then
 

@@ -31,11 +31,12 @@ Partial Public Class CalendarDialog
             rowIndex = CInt(panel.Tag) - firstHourView
             If rowIndex < 0 OrElse rowIndex >= GridCalendarPoint.GetUpperBound(0) Then Exit Try
             columnWidths = panel.GetColumnWidths()
-            xValue = panel.Left
+            ' Each cell starts after its one-pixel border line.
+            xValue = panel.Left + 1
             For J = 0 To GridCalendarPoint.GetUpperBound(1)
                 GridCalendarPoint(rowIndex, J) = New Point(xValue, panel.Top)
                 GridCalendarPoint(rowIndex + 1, J) = New Point(xValue, panel.Bottom)
-                If J < columnWidths.Length Then xValue += columnWidths(J)
+                If J < columnWidths.Length Then xValue += columnWidths(J) + 1
             Next
         Catch ex As Exception
             Call addError("WeekDlg- building Layout grid location operation failed.|" & ex.Message, False, False)
@@ -98,7 +99,6 @@ Partial Public Class CalendarDialog
                 Next
                 hourRow.SetBounds(width, topHour, TableWeekDay.Width, height)
                 PanelCalendarWeek.Controls.Add(hourRow)
-                hourRow.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right
                 AddHandler hourRow.SizeChanged, AddressOf HourContent_SizeChanged
             Next
 
@@ -110,6 +110,20 @@ Partial Public Class CalendarDialog
             Call SetGridLocation()
         Catch ex As Exception
             Call addError("WeekDlg- building hour view operation failed: " & firstHour & "-" & lastHour & "|" & ex.Message, False, False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the hour rows as wide as the day buttons above them. The rows are not anchored: the
+    ''' week panel's scroll bar would shift their right edge.
+    ''' </summary>
+    Private Sub TableWeekDay_SizeChanged(sender As Object, e As EventArgs) Handles TableWeekDay.SizeChanged
+        Try
+            For Each hourRow In PanelCalendarWeek.Controls.OfType(Of TableLayoutPanel)()
+                hourRow.Width = TableWeekDay.Width
+            Next
+        Catch ex As Exception
+            Call addError("WeekDlg- resizing hour view operation failed.|" & ex.Message, False, False)
         End Try
     End Sub
 

@@ -1,0 +1,293 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Windows.Forms
+Imports LibraryGlobal
+Imports Xunit
+
+' LibraryGlobal's calls for other programs: mail, upload, encryption and hashes, against local servers.
+Partial Public Class LibraryCallsTests
+    Implements IDisposable
+
+    Private ReadOnly tmp As String = Path.Combine(Path.GetTempPath(), "libcalls-" & Guid.NewGuid().ToString("N"))
+
+    Public Sub New()
+        Directory.CreateDirectory(tmp)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        PreferencesMgnt.StopPreferences()
+        Directory.Delete(tmp, True)
+    End Sub
+
+    Private Function TempFile(name As String, Optional content As String = Nothing) As String
+        Dim f As String = Path.Combine(tmp, name)
+        If content IsNot Nothing Then File.WriteAllText(f, content)
+        Return f
+    End Function
+
+    Private Shared Function FreePort() As Integer
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim port As Integer = CType(l.LocalEndpoint, IPEndPoint).Port
+        l.Stop()
+        Return port
+    End Function
+
+    ' Captions of the message boxes closed while a call ran.
+    Private ReadOnly messages As New List(Of String)
+
+    ' Runs the call; when the modal form T shows, acts on it as the user would. Message boxes are closed.
+    Private Function WithDialog(Of T As Form, R)(act As Action(Of T), theCall As Func(Of R)) As R
+        Dim acted As Boolean = False
+        Using tick As New Timer With {.Interval = 100}
+            AddHandler tick.Tick, Sub()
+                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                          If Not f.Visible Then Continue For
+                                          If f.GetType().Name = "MessageBoxForm" Then
+                                              messages.Add(f.Text) : f.Close()
+                                          ElseIf act IsNot Nothing AndAlso Not acted AndAlso TypeOf f Is T Then
+                                              acted = True : act(CType(f, T))
+                                          End If
+                                      Next
+                                  End Sub
+            tick.Start()
+            Return theCall()
+        End Using
+    End Function
+
+    Private Shared Function Find(Of C As Control)(f As Form, name As String) As C
+        Return CType(f.Controls.Find(name, True)(0), C)
+    End Function
+
+    ' ToolStrip items are not in the Controls tree.
+    Private Shared Function FindItem(f As Form, name As String) As ToolStripItem
+        For Each strip As ToolStrip In f.Controls.Find("ToolStrip1", True).OfType(Of ToolStrip)()
+            Return strip.Items(name)
+        Next
+        Return Nothing
+    End Function
+
+    ' Debian's aiosmtpd on 127.0.0.1, with a handler printing each message's subject and text body.
+    Private NotInheritable Class LocalSmtp
+        Implements IDisposable
+        Public ReadOnly Port As Integer = FreePort()
+        Private ReadOnly server As Process
+        Private ReadOnly lines As New Concurrent.BlockingCollection(Of String)
+
+        Private Const Script As String =
+"import sys, email, email.policy
+from aiosmtpd.controller import Controller
+class H:
+    async def handle_DATA(self, server, session, envelope):
+        m = email.message_from_bytes(envelope.content, policy=email.policy.default)
+        b = m.get_body(preferencelist=('plain',))
+        print('SUBJECT:' + str(m['subject']))
+        print('BODY:' + (b.get_content() if b else '').strip().replace('\r', '').replace('\n', '|'), flush=True)
+        return '250 OK'
+c = Controller(H(), hostname='127.0.0.1', port=int(sys.argv[1]))
+c.start()
+print('READY', flush=True)
+sys.stdin.read()
+c.stop()
+"
+
+        Public Sub New(dir As String)
+            Dim py As String = Path.Combine(dir, "smtp.py")
+            File.WriteAllText(py, Script)
+            Dim info As New ProcessStartInfo(If(File.Exists("/usr/bin/python3"), "/usr/bin/python3", "python3"), $"""{py}"" {Port}") With {
+                .UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardInput = True}
+            server = Process.Start(info)
+            AddHandler server.OutputDataReceived, Sub(s, e) If e.Data IsNot Nothing Then lines.Add(e.Data)
+            server.BeginOutputReadLine()
+            Assert.Equal("READY", NextLine())
+        End Sub
+
+        Public Function NextLine() As String
+            Dim line As String = Nothing
+            Assert.True(lines.TryTake(line, 15000), "no answer from the local SMTP server")
+            Return line
+        End Function
+
+        ' Subject and body of the next message received.
+        Public Function Received() As Tuple(Of String, String)
+            Return Tuple.Create(NextLine(), NextLine())
+        End Function
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            server.StandardInput.Close()
+            If Not server.WaitForExit(5000) Then server.Kill()
+            server.Dispose()
+        End Sub
+    End Class
+
+#Region "Mail"
+
+    ' The send dialog: the user gives port, SSL and timeout; the mail reaches the server.
+    Private Shared Sub SendFromDialog(d As EmailDialog, port As Integer)
+        FindItem(d, "TextPort").Text = port.ToString()
+        FindItem(d, "TextTimeOut").Text = "10"
+        Find(Of CheckBox)(d, "CheckSSL").Checked = False
+        Find(Of Button)(d, "OK_Button").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub MailDialogSendsToLocalServer()
+        PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
+        Using smtp As New LocalSmtp(tmp)
+            Dim sent As Boolean = WithDialog(Of EmailDialog, Boolean)(
+                Sub(d) SendFromDialog(d, smtp.Port),
+                Function() EmailMgnt.DisplaySendMail("127.0.0.1", "user", "secret", "from@example.com", "to@example.com", "Weekly report", "Hours: 37"))
+            Assert.True(sent)
+            Assert.Equal(Tuple.Create("SUBJECT:Weekly report", "BODY:Hours: 37"), smtp.Received())
+        End Using
+    End Sub
+
+    ' The settings come back from the preferences at the next call, the password kept encrypted.
+    <Fact>
+    Public Sub MailSettingsAreKeptWithThePasswordEncrypted()
+        PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
+        Using smtp As New LocalSmtp(tmp)
+            Assert.True(WithDialog(Of EmailDialog, Boolean)(Sub(d) SendFromDialog(d, smtp.Port),
+                Function() EmailMgnt.DisplaySendMail("127.0.0.1", "user", "s3cret!", "from@example.com", "to@example.com", "First", "One")))
+            smtp.Received()
+
+            Dim stored As String = PreferencesMgnt.GetPreferences("TextPassword", "", EmailMgnt.XmlEmail)
+            Assert.NotEqual("s3cret!", stored)
+            Assert.Equal("s3cret!", CryptMgt.GenericUnCrypt(stored))
+
+            Dim shown As String() = Nothing
+            Assert.True(WithDialog(Of EmailDialog, Boolean)(
+                Sub(d)
+                    shown = {Find(Of TextBox)(d, "TextSMTP").Text, FindItem(d, "TextPort").Text, Find(Of TextBox)(d, "TextPassword").Text, Find(Of TextBox)(d, "TextTo").Text}
+                    Find(Of Button)(d, "OK_Button").PerformClick()
+                End Sub,
+                Function() EmailMgnt.DisplaySendMail(theMessage:="Two")))
+            Assert.Equal({"127.0.0.1", smtp.Port.ToString(), "s3cret!", "to@example.com"}, shown)
+            Assert.Equal(Tuple.Create("SUBJECT:First", "BODY:Two"), smtp.Received())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MailCancelledOrServerDownSendsNothing()
+        PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
+        Assert.False(WithDialog(Of EmailDialog, Boolean)(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick(),
+            Function() EmailMgnt.DisplaySendMail("127.0.0.1", "user", "pw", "from@example.com", "to@example.com", "S", "M")))
+        Assert.NotEqual("127.0.0.1", PreferencesMgnt.GetPreferences("TextSMTP", "", EmailMgnt.XmlEmail))
+        Assert.Empty(messages)
+        ' Nobody listening, then a bad sender: each ends in the library's error box.
+        Assert.False(WithDialog(Of Form, Boolean)(Nothing, Function() EmailMgnt.SendMailSMTP("127.0.0.1", "user", "pw", "from@example.com", "to@example.com", "S", "M", Nothing, False, FreePort(), 5)))
+        Assert.False(WithDialog(Of Form, Boolean)(Nothing, Function() EmailMgnt.SendMailSMTP("127.0.0.1", "user", "pw", "not an address", "to@example.com", "S", "M", Nothing, False, FreePort(), 5)))
+        Assert.Equal({"ErrorMgnt", "ErrorMgnt"}, messages)
+    End Sub
+
+    <Fact>
+    Public Sub PlainSmtpConversationDeliversTheMail()
+        Using smtp As New LocalSmtp(tmp)
+            Dim client As New SMTPMgnt.ClasseSMTP(smtp.Port) With {.ServerSMTP = "127.0.0.1", .MailFrom = "<from@example.com>",
+                .MailTo = "<to@example.com>", .Subject = "Plain SMTP", .Content = "Sent on the wire"}
+            client.SendMail()
+            Assert.Equal(Tuple.Create("SUBJECT:Plain SMTP", "BODY:Sent on the wire"), smtp.Received())
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub IsEmailChecksTheWholeAddress()
+        Assert.True(EmailMgnt.IsEmail("first.last+tag@mail.example.com"))
+        Assert.False(EmailMgnt.IsEmail("user@localhost"))
+        Assert.False(EmailMgnt.IsEmail("two words@example.com"))
+        Assert.False(EmailMgnt.IsEmail("user@example.com trailing"))
+    End Sub
+
+#End Region
+
+#Region "Upload"
+
+    <Fact>
+    Public Sub SamplePostUploadsTheFileToTheServer()
+        Dim port As Integer = FreePort()
+        Dim upload As String = TempFile("report.txt", "uploaded content")
+        Dim received As New List(Of String)
+        Using listener As New HttpListener()
+            listener.Prefixes.Add($"http://127.0.0.1:{port}/")
+            listener.Start()
+            Dim serve = Threading.Tasks.Task.Run(
+                Sub()
+                    For i As Integer = 1 To 2
+                        Dim ctx As HttpListenerContext = listener.GetContext()
+                        Using r As New StreamReader(ctx.Request.InputStream)
+                            received.Add(ctx.Request.HttpMethod & " " & ctx.Request.ContentType & " user=" & ctx.Request.QueryString("user") & vbLf & r.ReadToEnd())
+                        End Using
+                        Dim answer As Byte() = Text.Encoding.ASCII.GetBytes("ok")
+                        ctx.Response.OutputStream.Write(answer, 0, answer.Length)
+                        ctx.Response.Close()
+                    Next
+                End Sub)
+            Assert.True(HttpGetPostMgnt.SamplePost($"http://127.0.0.1:{port}/upload", upload, "ann", "pw"))
+            Assert.True(serve.Wait(5000))
+        End Using
+        Assert.StartsWith("POST multipart/form-data; boundary=", received(0))
+        Assert.Contains("user=ann" & vbLf, received(0))
+        Assert.Contains("filename=""report.txt""", received(0))
+        Assert.Contains("uploaded content", received(0))
+        Assert.StartsWith("GET", received(1))
+        Assert.False(HttpGetPostMgnt.SamplePost($"http://127.0.0.1:{FreePort()}/upload", upload, "ann", "pw"))
+    End Sub
+
+#End Region
+
+#Region "Encryption and hashes"
+
+    <Fact>
+    Public Sub AesDecryptsStringsAndFilesToTheOriginal()
+        Dim aes As New CryptMgt.AEScryptData("my key")
+        Dim crypted As String = aes.CryptString("Account 42; hours=7.5")
+        Assert.NotEqual("Account 42; hours=7.5", crypted)
+        Assert.Equal("Account 42; hours=7.5", New CryptMgt.AEScryptData("my key").UncryptString(crypted))
+
+        Dim original As String = TempFile("plain.xml", "<Root><Item>value</Item></Root>")
+        Assert.True(aes.CryptFile(original, TempFile("crypted.bin")))
+        Assert.NotEqual(File.ReadAllBytes(original), File.ReadAllBytes(TempFile("crypted.bin")))
+        Assert.True(aes.UncryptFile(TempFile("crypted.bin"), TempFile("back.xml")))
+        Assert.Equal(File.ReadAllBytes(original), File.ReadAllBytes(TempFile("back.xml")))
+    End Sub
+
+    <Fact>
+    Public Sub OtherKeysDoNotGiveTheOriginalBack()
+        Dim crypted As String = CryptMgt.GenericCrypt("secret text", "key one")
+        Assert.Equal("secret text", CryptMgt.GenericUnCrypt(crypted, "key one"))
+        Assert.NotEqual("secret text", CryptMgt.GenericUnCrypt(crypted, "key two"))
+        ' Without a key the product name is the key.
+        Assert.Equal("secret text", CryptMgt.GenericUnCrypt(CryptMgt.GenericCrypt("secret text"), Application.ProductName))
+        Assert.Equal("", CryptMgt.GenericCrypt(""))
+
+        Dim des As New CryptMgt.TripleDEScryptData("des key")
+        Dim desCrypted As String = des.EncryptData("Ünïcode text")
+        Assert.Equal("Ünïcode text", New CryptMgt.TripleDEScryptData("des key").DecryptData(desCrypted))
+        Assert.NotEqual("Ünïcode text", New CryptMgt.TripleDEScryptData("other key").DecryptData(desCrypted))
+    End Sub
+
+    <Fact>
+    Public Sub FileHashesMatchTheStandardValues()
+        Dim f As String = TempFile("abc.txt", "abc")
+        Assert.Equal("900150983CD24FB0D6963F7D28E17F72", CryptMgt.GetHashFileMD5(f))
+        Assert.Equal("A9993E364706816ABA3E25717850C26C9CD0D89D", CryptMgt.GetHashFileSHA1(f))
+        Assert.Equal("DDAF35A193617ABACC417349AE20413112E6FA4E89A97EA20A9EEEE64B55D39A2192992A274FC1A836BA3C23A3FEEBBD454D4423643CE80E2A9AC94FA54CA49F", CryptMgt.GetHashFileSHA512(f))
+        Assert.Null(CryptMgt.GetHashFileMD5(TempFile("missing.txt")))
+    End Sub
+
+    <Fact>
+    Public Sub PasswordsAndPseudonymsHaveTheAskedShape()
+        Dim pw As String = CryptMgt.GetPassword(6, 4)
+        Assert.Equal(10, pw.Length)
+        Assert.Equal(4, pw.Count(Function(c) Char.IsDigit(c)))
+        Assert.Equal(6, pw.Count(Function(c) Char.IsLetter(c)))
+        Assert.Null(CryptMgt.GetPassword(0, 0))
+
+        ' A capital consonant, one consonant-vowel pair a syllable, a closing consonant.
+        Assert.Matches("^[BCDFGHJKLMNPQRSTVWXZ]([bcdfghjklmnpqrstvwxz][aeiouy]){3}[bcdfghjklmnpqrstvwxz]$", CryptMgt.GetPseudonyme(3))
+    End Sub
+
+#End Region
+
+End Class
