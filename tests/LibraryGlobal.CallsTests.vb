@@ -257,8 +257,8 @@ c.stop()
         Dim crypted As String = CryptMgt.GenericCrypt("secret text", "key one")
         Assert.Equal("secret text", CryptMgt.GenericUnCrypt(crypted, "key one"))
         Assert.NotEqual("secret text", CryptMgt.GenericUnCrypt(crypted, "key two"))
-        ' Without a key the product name is the key.
-        Assert.Equal("secret text", CryptMgt.GenericUnCrypt(CryptMgt.GenericCrypt("secret text"), Application.ProductName))
+        ' Without a key both sides use the same default key (the product name).
+        Assert.Equal("secret text", CryptMgt.GenericUnCrypt(CryptMgt.GenericCrypt("secret text")))
         Assert.Equal("", CryptMgt.GenericCrypt(""))
 
         Dim des As New CryptMgt.TripleDEScryptData("des key")
