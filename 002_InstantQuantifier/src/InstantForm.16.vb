@@ -82,8 +82,8 @@ Partial Public Class InstantForm
         Try
             ' check for existing activity
             If ListUserStatActivities.Tag Is Nothing Then Exit Sub
-            If TreeViewActivity.Nodes.Find(CType(ListUserStatActivities.Tag, TreeNode).Text, True).Length = 0 Then Exit Sub
-            If InStr(CType(ListUserStatActivities.Tag, TreeNode).ImageKey, cIcoOwn) > 0 Then Exit Sub
+            If TreeViewActivity.Nodes.Find(CType(ListUserStatActivities.Tag, TreeNode).Name, True).Length = 0 Then Exit Sub
+            If InStr(CType(ListUserStatActivities.Tag, TreeNode).ImageKey, cIcoOwn) <= 0 Then Exit Sub
             logIt("Refreshing statistic view.", False)
             UpdateUserStatisticFromNode(CType(ListUserStatActivities.Tag, TreeNode))
         Catch ex As Exception

@@ -128,7 +128,7 @@ Partial Public Class InstantForm
                 If SaveDatabaseAdmin(theNewFile) Then
                     defaultMainDir = selectedDir
                     SplitTreeData.Visible = True
-                    AddRecentDatabase(defaultMainDir)
+                    AddRecentDatabase(theNewFile)
                     SetActivityButtons()
 
                     Dim defaultActivityFile As String = defaultActivityBase
@@ -237,7 +237,7 @@ Partial Public Class InstantForm
                 TreeFile = New TreeXmlMgnt(theTree, logActivity)       'load databases to tree 
                 If TreeFile IsNot Nothing Then
                     Busy(GetFormMessage(theFormName, 55))
-                    If Not TreeFile.SetFile(databaseFile) Then
+                    If Not TreeFile.SetFile(databaseFile, True) Then
                         DialogMessage(GetFormMessage(theFormName, 35))
                         TreeFile = Nothing
                         Exit Function
