@@ -1070,10 +1070,11 @@ Public Module DialogMgnt
 
                         'Fill full list
                         If Not fullList Is Nothing Then
-                            ' fullList receives every row, checked or not, keyed by its 0-based
-                            ' row index. A key it already holds makes Add throw.
+                            ' fullList receives every row, checked or not, keyed by its text,
+                            ' so a caller can remove the checked ones by name. A key it already
+                            ' holds makes Add throw.
                             fullList.Add(tmpForm.ListBoxChecked.Items.Item(nextposition).ToString(),
-                                         nextposition.ToString)
+                                         tmpForm.ListBoxChecked.Items.Item(nextposition).ToString())
                         End If
                     Next
                 End If

@@ -76,6 +76,13 @@ Public Class GridViewDialogList
         End Try
     End Sub
 
+    ''' <summary>
+    ''' An edited, added or deleted value enables OK, which the designer starts disabled.
+    ''' </summary>
+    Private Sub DataGridListInfo_Changed(sender As Object, e As EventArgs) Handles DataGridListInfo.CellValueChanged, DataGridListInfo.UserDeletedRow
+        OK_Button.Enabled = True
+    End Sub
+
     Private Sub Cancel_Button_Click(sender As Object, e As EventArgs) Handles Cancel_Button.Click
         Try
              Me.DialogResult = Cancel

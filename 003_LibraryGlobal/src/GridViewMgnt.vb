@@ -278,9 +278,8 @@ Public Module GridViewMgnt
     ''' <returns>succeed or not</returns>
     ''' <remarks> content is string of values separated by char separator </remarks>
     Public Function DialogListDGV(ByRef theData As Collection, Optional ByVal theTitle As String = Nothing) As Boolean
-        ' Each string becomes a row with the value in the first cell and the second cell
-        ' empty. AddRow drops the row without a log if the list grid does not have exactly two
-        ' columns.
+        ' Each string becomes a row of the list grid's single column. AddRow drops the row
+        ' without a log if the grid does not have exactly one column.
         Dim theResult As Boolean = False
         Try
             If theData Is Nothing Then
@@ -295,7 +294,7 @@ Public Module GridViewMgnt
                     If Len(Trim(theTitle)) > 0 Then theList.Text = theTitle
 
                     For Each oneRow As String In theData
-                        AddRow(theList.DataGridListInfo, {oneRow, Nothing})
+                        AddRow(theList.DataGridListInfo, {oneRow})
                     Next
                     theList.DataGridListInfo.AutoResizeColumns()
 
@@ -305,7 +304,7 @@ Public Module GridViewMgnt
                         ' stays as it was.
                         theData.Clear()
                         For Each oneRow As DataGridViewRow In theList.DataGridListInfo.Rows
-                            theData.Add(oneRow.Cells(1).ToString)
+                            If Not oneRow.IsNewRow Then theData.Add(CStr(oneRow.Cells(0).Value))
                         Next
                         theResult = True
 
@@ -1322,11 +1321,11 @@ Public Module GridViewMgnt
                                      "<title>" & HttpUtility.HtmlEncode(titlePage) & "</title>" & ControlChars.CrLf &
                                      "</head>" & ControlChars.CrLf &
                                      "<body>" & ControlChars.CrLf &
-                                     "<table name=""" & titlePage & """border=1 cellspacing=0 cellpadding=0 width=""100%"">" & ControlChars.CrLf
+                                     "<table name=""" & titlePage & """ border=1 cellspacing=0 cellpadding=0 width=""100%"">" & ControlChars.CrLf
             sb.AppendLine(lineHTML)
 
             If exportHeader Then
-                theHTMLbody = ControlChars.Tab & "<tr" & IIf(usingColAsId <> -1, " name=""" & theDataGridView.Columns(usingColAsId).HeaderText & """", "").ToString & ">" & ControlChars.CrLf
+                theHTMLbody = ControlChars.Tab & "<tr" & If(usingColAsId <> -1, " name=""" & theDataGridView.Columns(usingColAsId).HeaderText & """", "").ToString & ">" & ControlChars.CrLf
                 For Each colHTML As DataGridViewColumn In theDataGridView.Columns
                     If (colHTML.Visible Or exportUnvisible) And usingColAsId <> colHTML.Index Then theHTMLbody &= ControlChars.Tab & ControlChars.Tab & String.Format("<td bgcolor={0} align=center>&nbsp;{1}</td>", headerColor, HttpUtility.HtmlEncode(colHTML.HeaderText)) & ControlChars.CrLf
                 Next
@@ -1343,7 +1342,7 @@ Public Module GridViewMgnt
 
                 If Not rowDTV.IsNewRow Then
 
-                    theHTMLbody &= ControlChars.Tab & "<tr" & IIf(usingColAsId <> -1, " name=""" & rowDTV.Cells(usingColAsId).Value.ToString & """", "").ToString & ">" & ControlChars.CrLf
+                    theHTMLbody &= ControlChars.Tab & "<tr" & If(usingColAsId <> -1, " name=""" & rowDTV.Cells(usingColAsId).Value.ToString & """", "").ToString & ">" & ControlChars.CrLf
                     lineHTML = IIf(lineHTML = rowColor2, rowColor1, rowColor2).ToString
                     For Each oneCell As DataGridViewCell In rowDTV.Cells
                         ' The usingColAsId column becomes the row's name attribute and is not
@@ -1575,20 +1574,20 @@ Public Module GridViewMgnt
             theStream.WriteLine("            <ss:Row ss:StyleID=""1"">")
             For i As Integer = 0 To theDataGridView.Columns.Count - 1
                 theStream.WriteLine("                <ss:Cell>")
-                theStream.WriteLine(String.Format("                   <ss:Data ss:Type=""String"">{0}</ss:Data>", theDataGridView.Columns(i).HeaderText))
+                theStream.WriteLine(String.Format("                   <ss:Data ss:Type=""String"">{0}</ss:Data>", HttpUtility.HtmlEncode(theDataGridView.Columns(i).HeaderText)))
                 theStream.WriteLine("                </ss:Cell>")
             Next
             theStream.WriteLine("            </ss:Row>")
 
-            ' The loop stops at RowCount - 2, so the grid's last row is left out. With
-            ' AllowUserToAddRows on, that row is the new-record row.
-            For iR As Integer = 0 To theDataGridView.RowCount - 2
+            ' The new-record row of a grid with AllowUserToAddRows on is left out.
+            For iR As Integer = 0 To theDataGridView.RowCount - 1
+                If theDataGridView.Rows(iR).IsNewRow Then Continue For
                 theStream.WriteLine(String.Format("            <ss:Row ss:Height =""{0}"">", theDataGridView.Rows(iR).Height))
                 For iI As Integer = 0 To theDataGridView.Columns.Count - 1
                     theStream.WriteLine("                <ss:Cell>")
                     ' Every cell is written with ss:Type String, so numbers reach Excel as
                     ' text.
-                    theStream.WriteLine(String.Format("                   <ss:Data ss:Type=""String"">{0}</ss:Data>", theDataGridView(iI, iR).Value.ToString))
+                    theStream.WriteLine(String.Format("                   <ss:Data ss:Type=""String"">{0}</ss:Data>", HttpUtility.HtmlEncode(theDataGridView(iI, iR).Value.ToString)))
                     theStream.WriteLine("                </ss:Cell>")
                 Next
                 theStream.WriteLine("            </ss:Row>")
