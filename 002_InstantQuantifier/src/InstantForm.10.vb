@@ -344,8 +344,9 @@ Partial Public Class InstantForm
             ' The Tag just set holds the five column options in a fixed order (customer, partner,
             ' project, status, note) joined by "]|[", e.g. "True]|[False]|[True]|[True]|[False".
             ' Whatever reads it back must split and order it the same way. The function returns
-            ' True only when the rows reach the tree and the file is written.
-            If GridViewMgnt.PushDGVrowsToTVnode(DataGridActivity, theNode, cIcoUser, cIcoCustom, True, cIcoInfo) Then
+            ' True only when the rows reach the tree and the file is written; an emptied grid
+            ' has no rows to push and its emptied node is written as it is.
+            If GridViewMgnt.PushDGVrowsToTVnode(DataGridActivity, theNode, cIcoUser, cIcoCustom, True, cIcoInfo) Or DataGridActivity.Rows.Count = 0 Then
                 ' record in the treeview
                 If Not SaveDatabaseActivity() Then
                     Call logIt("Activities are recorded in DataTree but not saved in File.", False)

@@ -243,9 +243,9 @@ Partial Public Class InstantForm
         Try
             ButtonStatusOpenLastFile.Checked = Not ButtonStatusOpenLastFile.Checked
             Call SetPreferences(ButtonStatusOpenLastFile.Name.ToString, ButtonStatusOpenLastFile.Checked, "Global")
-            ' The current database path is stored on every toggle, whichever way the option is
+            ' The current database folder is stored on every toggle, whichever way the option is
             ' set.
-            Call SetPreferences(cTagLastDatabase, defaultDataBase, "Global")
+            Call SetPreferences(cTagLastDatabase, IO.Path.GetDirectoryName(defaultDataBase), "Global")
         Catch ex As Exception
             Call addError("Instant- setting open last password file operation failed.|" & ex.Message, False, False)
         End Try
@@ -469,6 +469,8 @@ Partial Public Class InstantForm
             AddTreeNode(GetFormMessage(theFormName, 3, Nothing), rootNode, cIcoOption, Nothing, Nothing)
             'info activity label
             AddTreeNode(GetFormMessage(theFormName, 2, Nothing), rootNode, cIcoStat, Nothing, Nothing)
+            'trash label
+            AddTreeNode(GetFormMessage(theFormName, 5, Nothing), rootNode, cIcoTrash, Nothing, Nothing)
 
             'user accounts
             theNode = AddTreeNode(GetFormMessage(theFormName, IIf(adminMode, 8, 6), Nothing), rootNode, cIcoMain, Nothing, Nothing)

@@ -494,7 +494,7 @@ Partial Public Class InstantForm
                 If DialogMgnt.DialogTrueFalse(LanguageMgnt.GetFormMessage(theFormName, 21, Nothing) & vbNewLine & vbNewLine & "[TAB]" & currentActivityNode.Text, Nothing) Then
                     ' The node is removed before saving. If the save fails only a log line is
                     ' written, and the tree and file differ until the next successful save.
-                    TreeViewActivity.Nodes.Remove(currentActivityNode)
+                    currentActivityNode.Remove()
                     currentActivityNode = Nothing
                     ' Selection falls back to the first root node after deletion.
                     TreeViewActivity.SelectedNode = TreeViewActivity.Nodes(0)

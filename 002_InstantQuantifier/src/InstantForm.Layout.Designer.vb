@@ -1431,6 +1431,7 @@ Partial Class InstantForm
         Me.LabelActivityTitle.Text = "Title:"
         'TextActivityTitle
         Me.TextActivityTitle.Name = "TextActivityTitle"
+        Me.TextActivityTitle.AutoSize = False
         Me.TextActivityTitle.Size = New System.Drawing.Size(150, 25)
         'ButtonActivityAdd
         Me.ButtonActivityAdd.Name = "ButtonActivityAdd"

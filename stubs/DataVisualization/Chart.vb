@@ -21,7 +21,18 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     End Class
 
     Public Class Title
-        Public Property Text As String = ""
+        Private _Text As String = ""
+        Friend Event Changed()
+
+        Public Property Text As String
+            Get
+                Return _Text
+            End Get
+            Set(value As String)
+                _Text = value
+                RaiseEvent Changed()
+            End Set
+        End Property
     End Class
 
     Public Class Legend
@@ -36,6 +47,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
     End Class
 
     Public Class DataPointCollection : Inherits Collection(Of DataPoint)
+        Friend Event Changed()
         Private Shared ReadOnly thePalette As Color() = {Color.SteelBlue, Color.Orange, Color.SeaGreen, Color.IndianRed, Color.MediumPurple, Color.Goldenrod, Color.CadetBlue, Color.Peru, Color.OliveDrab, Color.HotPink}
 
         Public Overloads Function Add(theValue As Double) As DataPoint
@@ -43,6 +55,16 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             MyBase.Add(thePoint)
             Return thePoint
         End Function
+
+        Protected Overrides Sub InsertItem(index As Integer, item As DataPoint)
+            MyBase.InsertItem(index, item)
+            RaiseEvent Changed()
+        End Sub
+
+        Protected Overrides Sub ClearItems()
+            MyBase.ClearItems()
+            RaiseEvent Changed()
+        End Sub
     End Class
 
     Public Class Series
@@ -68,13 +90,24 @@ Namespace System.Windows.Forms.DataVisualization.Charting
 
     Public Class Chart : Inherits Control
         Public ReadOnly Property ChartAreas As New Collection(Of ChartArea)
-        Public ReadOnly Property Series As New Collection(Of Series)
-        Public ReadOnly Property Titles As New Collection(Of Title)
+        Public ReadOnly Property Series As New ObservableCollection(Of Series)
+        Public ReadOnly Property Titles As New ObservableCollection(Of Title)
         Public ReadOnly Property Legends As New LegendCollection
 
         Public Sub New()
             SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
             BackColor = Color.White
+            ' A chart repaints whenever its points or its title change.
+            AddHandler Series.CollectionChanged, AddressOf WatchNewItems
+            AddHandler Titles.CollectionChanged, AddressOf WatchNewItems
+        End Sub
+
+        Private Sub WatchNewItems(sender As Object, e As Specialized.NotifyCollectionChangedEventArgs)
+            If e.NewItems Is Nothing Then Return
+            For Each theItem As Object In e.NewItems
+                If TypeOf theItem Is Series Then AddHandler CType(theItem, Series).Points.Changed, AddressOf Invalidate
+                If TypeOf theItem Is Title Then AddHandler CType(theItem, Title).Changed, AddressOf Invalidate
+            Next
         End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
