@@ -116,11 +116,11 @@ Partial Public Class InstantForm
             'Load Language from profile
             '
             databaseExist = False
-            filePath = Me.defaultMainDir & "Language\Language.xml"
+            filePath = Me.defaultMainDir & "Language" & IO.Path.DirectorySeparatorChar & "Language.xml"
             If Not IO.File.Exists(filePath) Then
-                If Not IO.File.Exists(Me.defaultMainDir & "Language\Language.xml") Then
+                If Not IO.File.Exists(Me.defaultMainDir & "Language" & IO.Path.DirectorySeparatorChar & "Language.xml") Then
                     databaseExist = True
-                ElseIf Not CopyFile(Me.defaultMainDir & "Language\Language.xml", filePath, True) Then
+                ElseIf Not CopyFile(Me.defaultMainDir & "Language" & IO.Path.DirectorySeparatorChar & "Language.xml", filePath, True) Then
                     databaseExist = True
                 End If
             End If
