@@ -190,8 +190,10 @@ Public Class DialogsTests
                                      End Sub)
             Assert.Equal(3, DialogMgnt.DialogChoice("Pick", choices))
         End Using
-        ' Fewer than three choices show nothing.
-        Assert.Equal(0, DialogMgnt.DialogChoice("Pick", New Microsoft.VisualBasic.Collection From {"a", "b"}))
+        ' Fewer than three choices show no choice, only the library's message once the log is set up.
+        Using Answer(Of Form)(Sub(f) f.Close())
+            Assert.Equal(0, DialogMgnt.DialogChoice("Pick", New Microsoft.VisualBasic.Collection From {"a", "b"}))
+        End Using
     End Sub
 
     <Fact>

@@ -480,7 +480,7 @@ Partial Public Class InstantForm
 
     Private Sub ButtonAccountDuplicate_Click(sender As Object, e As EventArgs) Handles ButtonAccountDuplicate.Click
         Try
-            If ListViewAccount.SelectedItems.Count > 0 AndAlso ListViewAccount.SelectedItems(0).SubItems.Count < 3 Then
+            If ListViewAccount.SelectedItems.Count > 0 AndAlso ListViewAccount.SelectedItems(0).SubItems.Count >= 3 Then
                 Dim theNewItem As ListViewItem = ListViewAccount.Items.Add(ListViewAccount.SelectedItems(0).Text)
                 ' The suffix grows by appending each counter value rather than replacing it. A
                 ' login "bob" is tried as "bob double", then "bob double1", then "bob double12",
