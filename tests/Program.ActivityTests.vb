@@ -28,7 +28,8 @@ Public Class ActivityTests
 
     Friend Shared Function Run(target As Object, name As String, ParamArray args() As Object) As Object
         Dim m = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-            First(Function(x) x.Name = name AndAlso x.GetParameters().Length >= args.Length)
+            First(Function(x) x.Name = name AndAlso x.GetParameters().Length >= args.Length AndAlso
+                      (args.Length > 0 OrElse x.GetParameters().All(Function(a) a.IsOptional)))
         Dim full(m.GetParameters().Length - 1) As Object
         For i As Integer = 0 To full.Length - 1
             full(i) = If(i < args.Length, args(i), m.GetParameters()(i).DefaultValue)

@@ -31,40 +31,15 @@ Public Class DatabaseTests
     End Sub
 
     Private Shared Function Run(target As Object, name As String, ParamArray args() As Object) As Object
-        Dim m = target.GetType().GetMethods(BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).
-            First(Function(x) x.Name = name AndAlso x.GetParameters().Length >= args.Length AndAlso
-                      (args.Length > 0 OrElse x.GetParameters().All(Function(a) a.IsOptional)))
-        Dim full(m.GetParameters().Length - 1) As Object
-        For i As Integer = 0 To full.Length - 1
-            full(i) = If(i < args.Length, args(i), m.GetParameters()(i).DefaultValue)
-        Next
-        Return m.Invoke(target, full)
+        Return ActivityTests.Run(target, name, args)
     End Function
 
     Private Shared Function Field(target As Object, name As String) As Object
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
 
-    ''' <summary>
-    ''' Answers the modal dialogs shown while it lives, one action each, in order. After 10 s, or
-    ''' once the actions are used up, any other dialog is cancelled.
-    ''' </summary>
     Private Shared Function Answers(ParamArray acts() As Action(Of Form)) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        Dim done As New HashSet(Of Form)
-        Dim ticks As Integer = 0
-        AddHandler t.Tick, Sub()
-                               ticks += 1
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not f.Modal OrElse Not f.Visible OrElse done.Contains(f) Then Continue For
-                                   done.Add(f)
-                                   If ticks > 100 OrElse done.Count > acts.Length Then f.DialogResult = DialogResult.Cancel : Exit Sub
-                                   acts(done.Count - 1)(f)
-                                   Exit Sub
-                               Next
-                           End Sub
-        t.Start()
-        Return t
+        Return ActivityTests.Answers(acts)
     End Function
 
     Private Shared ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
