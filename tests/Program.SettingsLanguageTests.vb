@@ -81,6 +81,74 @@ Public Class SettingsLanguageTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Display/Language: an edit applied and recorded (the question on the window grid, which the
+    ''' editor marks as changed when it loads, answered Yes) is in Language.xml and used at the next start.
+    ''' </summary>
+    <Fact>
+    Public Sub LanguageEditorEditAppliedAndRecordedIsUsedAtTheNextStart()
+        Dim dir As String = FreshDataFolder()
+        Try
+            Dim p = StartProgram()
+            Using ActivityTests.Answers(Sub(f)
+                                            Dim d = CType(f, LanguageDialog)
+                                            d.DataGridApplication.Rows(13).Cells(1).Value = "Choisir un dossier"
+                                            d.ButtonApplyApplicationChange.PerformClick()
+                                            Assert.False(d.dataGridApplicationChanged)
+                                            d.BeginInvoke(New Action(AddressOf d.ButtonRecord.PerformClick))
+                                        End Sub, ActivityTests.Yes, Sub(busy) Return)
+                p.DisplayMenuItemLanguage.PerformClick()
+            End Using
+            p.Dispose()
+
+            StartProgram().Dispose()
+            Assert.Equal("Choisir un dossier", LanguageMgnt.currentLanguage.GetMessage(14, "France"))
+        Finally
+            DropDataFolder(dir)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The editor's merge takes the languages of another file: one renamed there (rename copies the
+    ''' class messages too) arrives whole and is recorded.
+    ''' </summary>
+    <Fact>
+    Public Sub MergeDialogAddsTheLanguagesOfAnotherFile()
+        Dim dir As String = FreshDataFolder()
+        Try
+            Dim p = StartProgram()
+            Dim other As String = dir & "Other.xml"
+            Dim source As New LanguageMgnt.Language(dir & "Language" & Path.DirectorySeparatorChar & "Language.xml", Nothing, False, False, Nothing, False, True)
+            Assert.True(source.Rename("English", "Espanol"))
+            Assert.True(source.WriteToFile(other, False, True))
+            Dim editor As LanguageDialog = Nothing
+            Using ActivityTests.Answers(Sub(f)
+                                            editor = CType(f, LanguageDialog)
+                                            editor.BeginInvoke(New Action(AddressOf editor.ButtonMergeDatabase.PerformClick))
+                                        End Sub,
+                                        Sub(merge)
+                                            ActivityTests.Run(merge, "DisplayDatabaseToLoad", other)
+                                            ActivityTests.Click(merge, "OK")
+                                            Dim later As New Timer With {.Interval = 500}
+                                            AddHandler later.Tick, Sub()
+                                                                       later.Stop()
+                                                                       editor.ButtonRecord.PerformClick()
+                                                                   End Sub
+                                            later.Start()
+                                        End Sub, Sub(busy) Return)
+                p.DisplayMenuItemLanguage.PerformClick()
+            End Using
+            p.Dispose()
+
+            Dim back As New LanguageMgnt.Language(dir & "Language" & Path.DirectorySeparatorChar & "Language.xml", Nothing, False, False, Nothing, False, True)
+            Assert.Equal({"France", "English", "Espanol"}, back.GetCountries.Cast(Of String)())
+            Assert.Equal(back.GetLabels("English"), back.GetLabels("Espanol"))
+            Assert.Equal(back.GetClasses("English").Count, back.GetClasses("Espanol").Count)
+        Finally
+            DropDataFolder(dir)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub LanguageFileSavedIsReadBackWithMessagesPerIdAndCountry()
         Dim file As String = Path.Combine(Path.GetTempPath(), "iq-lang-" & Guid.NewGuid().ToString("N"), "Language.xml")

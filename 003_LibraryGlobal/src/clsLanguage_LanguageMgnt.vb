@@ -22,6 +22,7 @@ Partial Public Class LabelLanguage
                     Exit Function
                 End If
             End If
+            If theClone.classList Is Nothing Then theClone.classList = New SortedDictionary(Of String, LabelClass)
             ' now go through all labels and clone it
             Dim theClassObj As LabelClass
             For Each classID In classList.Keys
