@@ -108,6 +108,25 @@ Public Class SettingsLanguageTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CtrlAltLOpensTheEditorOnTheMainWindowLabels()
+        Dim dir As String = FreshDataFolder()
+        Try
+            Dim p = StartProgram()
+            Dim title As String = Nothing
+            Using ActivityTests.Answers(Sub(f)
+                                            title = f.Text
+                                            f.DialogResult = DialogResult.Cancel
+                                        End Sub)
+                ActivityTests.Run(p, "InstantForm_KeyUp", p, New KeyEventArgs(Keys.L Or Keys.Control Or Keys.Alt))
+            End Using
+            Assert.EndsWith(": InstantForm", title)
+            p.Dispose()
+        Finally
+            DropDataFolder(dir)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' The editor's merge takes the languages of another file: one renamed there (rename copies the
     ''' class messages too) arrives whole and is recorded.
