@@ -137,7 +137,8 @@ Public Class SettingsLanguageTests
         Try
             Dim p = StartProgram()
             Dim other As String = dir & "Other.xml"
-            Dim source As New LanguageMgnt.Language(dir & "Language" & Path.DirectorySeparatorChar & "Language.xml", Nothing, False, False, Nothing, False, True)
+            Dim file As String = dir & "Language" & Path.DirectorySeparatorChar & "Language.xml"
+            Dim source As New LanguageMgnt.Language(file, Nothing, False, False, Nothing, False, True)
             Assert.True(source.Rename("English", "Espanol"))
             Assert.True(source.WriteToFile(other, False, True))
             Dim editor As LanguageDialog = Nothing
@@ -159,7 +160,7 @@ Public Class SettingsLanguageTests
             End Using
             p.Dispose()
 
-            Dim back As New LanguageMgnt.Language(dir & "Language" & Path.DirectorySeparatorChar & "Language.xml", Nothing, False, False, Nothing, False, True)
+            Dim back As New LanguageMgnt.Language(file, Nothing, False, False, Nothing, False, True)
             Assert.Equal({"France", "English", "Espanol"}, back.GetCountries.Cast(Of String)())
             Assert.Equal(back.GetLabels("English"), back.GetLabels("Espanol"))
             Assert.Equal(back.GetClasses("English").Count, back.GetClasses("Espanol").Count)
