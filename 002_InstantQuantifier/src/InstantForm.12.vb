@@ -10,31 +10,33 @@ Partial Public Class InstantForm
 
     Private Sub DataGridActivity_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DataGridActivity.CellValidating
         Try
+            Dim typedValue As Object = e.FormattedValue
             Select Case e.ColumnIndex
                 Case 0
                     If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
                         CType(sender, DataGridView).Rows(e.RowIndex).ErrorText = LanguageMgnt.GetFormMessage(theFormName, 28)
                         ' The slash in this pattern is the date separator of the current culture,
                         ' so the stored text follows the same culture that IsDate uses below.
-                        CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = Format(Now, "yyyy/MM/dd")
+                        typedValue = Format(Now, "yyyy/MM/dd")
+                        CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = typedValue
                     End If
-                    ' The test reads the cell's stored Value, not the typed text, so an empty
-                    ' entry that was just replaced by today's date passes. Cancelling keeps the
-                    ' user in the cell until the value parses as a date.
-                    If Not IsDate(CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value) Then
+                    ' The test reads the typed text, or today's date that replaced an empty
+                    ' entry. Cancelling keeps the user in the cell until the value parses as a date.
+                    If Not IsDate(typedValue) Then
                         e.Cancel = True
                     End If
                 Case 1
                     If String.IsNullOrEmpty(e.FormattedValue.ToString()) Then
                         CType(sender, DataGridView).Rows(e.RowIndex).ErrorText = LanguageMgnt.GetFormMessage(theFormName, 29)
-                        CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "00:00" ' default value
+                        typedValue = "00:00" ' default value
+                        CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = typedValue
                     End If
                     Dim hourSplit As String()
                     ' Only the shape is checked: exactly one colon with a numeric part on each
                     ' side. For example, "7:30" and the default "00:00" pass, while "7" or
                     ' "7:30:00" cancel. The parts are not range-checked here, so hours and minutes
                     ' are kept as typed.
-                    hourSplit = CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString.Split(":"c)
+                    hourSplit = typedValue.ToString.Split(":"c)
                     If hourSplit.Length <> 2 Then
                         e.Cancel = True
                     Else
@@ -48,6 +50,9 @@ Partial Public Class InstantForm
                 ' Columns 2 to 6, and any column not listed, are accepted without a check.
                 Case 2, 3, 4, 5, 6
             End Select
+            ' The edited text is written to the cell after this check, so an emptied cell that is
+            ' being edited gets its default again once the edit has ended.
+            If CType(sender, DataGridView).IsCurrentCellInEditMode AndAlso Not typedValue.Equals(e.FormattedValue) Then CType(sender, DataGridView).BeginInvoke(Sub() CType(sender, DataGridView).Rows(e.RowIndex).Cells(e.ColumnIndex).Value = typedValue)
 
         Catch ex As Exception
             ' An exception is logged and not rethrown, so the edit keeps whatever e.Cancel held at

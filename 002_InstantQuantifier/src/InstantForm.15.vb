@@ -562,12 +562,13 @@ Partial Public Class InstantForm
                 sender As Object,
                 e As System.EventArgs)
         Try
-            ' The two hide buttons always end up in opposite states, matching SplitContainer,
-            ' which cannot collapse both panels at once.
+            ' The two hide buttons always end up in opposite states, and the other panel follows
+            ' its button, so one panel always shows.
             Me.ButtonUserStatOptionHideData.Checked = Not Me.ButtonUserStatOptionHideData.Checked
             Me.SplitContainerUserStatType.Panel1Collapsed = Me.ButtonUserStatOptionHideData.Checked
             If Me.ButtonUserStatOptionHideChart.Checked = Me.ButtonUserStatOptionHideData.Checked Then
                 Me.ButtonUserStatOptionHideChart.Checked = Not Me.ButtonUserStatOptionHideChart.Checked
+                Me.SplitContainerUserStatType.Panel2Collapsed = Me.ButtonUserStatOptionHideChart.Checked
             End If
         Catch ex As Exception
             ErrorListMgnt.addError("Instant- setting data hide operation failed." _
@@ -583,6 +584,7 @@ Partial Public Class InstantForm
             Me.SplitContainerUserStatType.Panel2Collapsed = Me.ButtonUserStatOptionHideChart.Checked
             If Me.ButtonUserStatOptionHideChart.Checked = Me.ButtonUserStatOptionHideData.Checked Then
                 Me.ButtonUserStatOptionHideData.Checked = Not Me.ButtonUserStatOptionHideData.Checked
+                Me.SplitContainerUserStatType.Panel1Collapsed = Me.ButtonUserStatOptionHideData.Checked
             End If
         Catch ex As Exception
             ErrorListMgnt.addError("Instant- setting chart hide operation failed." _

@@ -277,9 +277,9 @@ Partial Public Class InstantForm
                    "Source: " & ex.Source & vbNewLine &
                    "Message: " & (ex.Message), MsgBoxStyle.Critical, "Error")
         Finally
-            ' The Finally block runs on every path out of the Try, including the early Exit
-            ' Function and any caught exception.
-            AppMgnt.CloseProgram()
+            ' The Finally block runs on every path out of the Try; the program is closed unless
+            ' CloseDataBase was refused, so the database stays open then.
+            If EndProgram Then AppMgnt.CloseProgram()
         End Try
     End Function
 

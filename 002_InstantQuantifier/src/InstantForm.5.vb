@@ -127,7 +127,9 @@ Partial Public Class InstantForm
 
     Private Sub TmpTxtLostFocusManager(sender As Object, e As EventArgs)
         Try
-            ' Disposing drops any typed text that Enter has not already written to the list.
+            ' Disposing drops any typed text that Enter has not already written to the list. Under
+            ' Mono disposing raises LostFocus again, so the handler is removed first.
+            RemoveHandler DirectCast(sender, TextBox).LostFocus, AddressOf TmpTxtLostFocusManager
             DirectCast(sender, TextBox).Dispose()
 
         Catch ex As Exception

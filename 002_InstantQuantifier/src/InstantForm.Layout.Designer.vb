@@ -1425,7 +1425,7 @@ Partial Class InstantForm
         'ToolActivity
         Me.ToolActivity.Name = "ToolActivity"
         Me.ToolActivity.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
-        Me.ToolActivity.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LabelActivityTitle, Me.TextActivityTitle, Me.ButtonActivityAdd, Me.ButtonActivityChange, Me.ToolActivitySeparator1, Me.ButtonActivityMove, Me.ToolActivitySeparator2, Me.ButtonActivityDuplicate, Me.ToolActivitySeparator3, Me.ButtonActivityDelete, Me.ButtonActivityClear, Me.ToolActivitySeparator4, Me.ButtonActivityExport, Me.ButtonActivityImport, Me.ToolActivitySeparator5, Me.ButtonActivitySearch, Me.ButtonActivityCalendarVue, Me.ToolActivitySeparator6, Me.LabelActivityCount, Me.ToolActivitySeparator7, Me.ButtonActivityOption})
+        Me.ToolActivity.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LabelActivityTitle, Me.TextActivityTitle, Me.ButtonActivityOption, Me.ToolActivitySeparator7, Me.ButtonActivityAdd, Me.ButtonActivityChange, Me.ToolActivitySeparator1, Me.ButtonActivityMove, Me.ToolActivitySeparator2, Me.ButtonActivityDuplicate, Me.ToolActivitySeparator3, Me.ButtonActivityDelete, Me.ButtonActivityClear, Me.ToolActivitySeparator4, Me.ButtonActivityExport, Me.ButtonActivityImport, Me.ToolActivitySeparator5, Me.ButtonActivitySearch, Me.ButtonActivityCalendarVue, Me.ToolActivitySeparator6, Me.LabelActivityCount})
         'LabelActivityTitle
         Me.LabelActivityTitle.Name = "LabelActivityTitle"
         Me.LabelActivityTitle.Text = "Title:"

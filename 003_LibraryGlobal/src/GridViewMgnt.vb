@@ -2214,7 +2214,8 @@ Public Module GridViewMgnt
     Public Function AddIdRowByUser(ByRef theGrid As DataGridView, ByVal DGVevent As DataGridViewRowEventArgs, Optional ByVal parentForm As String = Nothing) As Boolean
         Dim theResult As Boolean = False
 
-        ' Gives the row just above DGVevent.Row an id in column 0 that no other row uses. The
+        ' Gives the row just above DGVevent.Row, when it has none, an id in column 0 that no other
+        ' row uses (under Mono the event is also raised when the new-entry row is entered). The
         ' candidate starts at 1 and jumps past each used value met in row order, so a gap can
         ' be reused: ids 1, 2, 3 give 4, while ids 1, 5 give 2. Column 0 must hold integers. A
         ' value CInt cannot convert throws, and the error is logged with False returned.
@@ -2223,6 +2224,7 @@ Public Module GridViewMgnt
             If theGrid Is Nothing Then Exit Try
             LogEventManagement.WriteTheLog(InfoLabel & "- Row index and New Row are: " & DGVevent.Row.Index & ":" & DGVevent.Row.IsNewRow, "GridMgt " & parentForm)
             LogEventManagement.WriteTheLog(InfoLabel & "- Rows number: " & theGrid.Rows.Count, "GridMgt " & parentForm)
+            If Not String.IsNullOrEmpty(CStr(theGrid.Rows(DGVevent.Row.Index - 1).Cells(0).Value)) Then Exit Try
             ' Zero is written first so the row being numbered holds a known value during the
             ' scan. For the first row the index is -1, which throws and returns False.
             theGrid.Rows(DGVevent.Row.Index - 1).Cells(0).Value = 0

@@ -457,7 +457,7 @@ Public Module LogEventManagement
                         ' The running count is zero-padded to six digits, e.g. 7 becomes "000007".
                         addAttribute(mainMsg, XmlGlobalCount, Format(globalCount, "000000"))
                         ' and add associated attributes
-                        addAttribute(mainMsg, "hour", Format(DateTime.Now, "hh:mm:ss") & ":" & Format(DateTime.Now.Millisecond, "000"))
+                        addAttribute(mainMsg, "hour", Format(DateTime.Now, "HH:mm:ss") & ":" & Format(DateTime.Now.Millisecond, "000"))
                         ' In a .NET custom format the "/" is replaced by the current culture's
                         ' date separator.
                         addAttribute(mainMsg, "date", Format(DateTime.Now, "yyyy/MM/dd"))
@@ -470,7 +470,7 @@ Public Module LogEventManagement
                     ' "\r\n" must be replaced before "\n"; the other way round would leave a stray
                     ' "\r" in front of each new line. The markers are expanded only for display;
                     ' the stored text keeps them.
-                    MsgBox(theCategory & ":" & vbCrLf & Replace(Replace(Replace(Replace(theMessage, "\r\n", vbCrLf), "\n", vbCrLf), "[BR]", vbCrLf), "[TAB]", vbTab), MsgBoxStyle.Information, "Information - " & DateTime.Now.ToShortDateString & " " & Format(Date.Now, "hh:mm:ss"))
+                    MsgBox(theCategory & ":" & vbCrLf & Replace(Replace(Replace(Replace(theMessage, "\r\n", vbCrLf), "\n", vbCrLf), "[BR]", vbCrLf), "[TAB]", vbTab), MsgBoxStyle.Information, "Information - " & DateTime.Now.ToShortDateString & " " & Format(Date.Now, "HH:mm:ss"))
                 End If
                 StartLogCollect = True
             Catch ex As Exception

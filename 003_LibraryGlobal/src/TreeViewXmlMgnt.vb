@@ -183,10 +183,10 @@ Public Module TreeViewXmlMgnt
 										If currentTreeNode.Parent IsNot Nothing Then
 											If Not currentTreeNode.Parent.IsExpanded Then currentTreeNode.Parent.Expand()
 										End If
+										currentTreeNode.Expand()
 									Else
 										currentTreeNode.Collapse()
 									End If
-									currentTreeNode.Expand()
 								Case "Tip"
 									currentTreeNode.ToolTipText = currentXmlNode.Value
 								Case "Tag"
@@ -336,7 +336,7 @@ Public Module TreeViewXmlMgnt
 					If theNode.IsSelected Then addAttribute(partPath, "Selected", theNode.IsSelected.ToString())
 					' Expanded is always written, so a collapsed state is stored as well.
 					addAttribute(partPath, "Expanded", theNode.IsExpanded.ToString())
-					If theNode.NodeFont IsNot Nothing Then addAttribute(partPath, "Font", theNode.NodeFont.ToString())
+					If theNode.NodeFont IsNot Nothing Then addAttribute(partPath, "Font", TypeDescriptor.GetConverter(GetType(Drawing.Font)).ConvertToString(theNode.NodeFont))
 
 					' Success is set before the children are pushed; a failing child is logged but
 					' does not change this result.

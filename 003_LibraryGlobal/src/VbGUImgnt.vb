@@ -87,7 +87,6 @@ Public Module VbGUImgnt
         Try
             If theList Is Nothing Then
             ElseIf theList.Items Is Nothing Then
-            ElseIf theList.Items.Count <= 0 Then
             Else
                 For i = 0 To theList.Items.Count - 1
                     If UCase(theList.Items.Item(i).ToString) = UCase(theValue) Then

@@ -72,8 +72,19 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Property ChartArea As String
         Public Property ChartType As SeriesChartType = SeriesChartType.Pie
         Public Property Legend As String
-        Public Property IsVisibleInLegend As Boolean = True
         Public ReadOnly Property Points As New DataPointCollection
+        Private _IsVisibleInLegend As Boolean = True
+        Friend Event Changed()
+
+        Public Property IsVisibleInLegend As Boolean
+            Get
+                Return _IsVisibleInLegend
+            End Get
+            Set(value As Boolean)
+                _IsVisibleInLegend = value
+                RaiseEvent Changed()
+            End Set
+        End Property
 
         Public Sub New(theName As String)
             Name = theName
@@ -97,7 +108,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
         Public Sub New()
             SetStyle(ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
             BackColor = Color.White
-            ' A chart repaints whenever its points or its title change.
+            ' A chart repaints whenever its points, its legend or its title change.
             AddHandler Series.CollectionChanged, AddressOf WatchNewItems
             AddHandler Titles.CollectionChanged, AddressOf WatchNewItems
         End Sub
@@ -106,6 +117,7 @@ Namespace System.Windows.Forms.DataVisualization.Charting
             If e.NewItems Is Nothing Then Return
             For Each theItem As Object In e.NewItems
                 If TypeOf theItem Is Series Then AddHandler CType(theItem, Series).Points.Changed, AddressOf Invalidate
+                If TypeOf theItem Is Series Then AddHandler CType(theItem, Series).Changed, AddressOf Invalidate
                 If TypeOf theItem Is Title Then AddHandler CType(theItem, Title).Changed, AddressOf Invalidate
             Next
         End Sub
