@@ -15,6 +15,7 @@ Partial Public Class LibraryCallsTests
         table.Columns.Add("Account") : table.Columns.Add("Hours")
         table.Rows.Add("Café Ünïon", "7.5") : table.Rows.Add("Second", "2")
         Assert.True(New CSVdataMgt.CSV(TempFile("accounts.csv"), True).Write(table))
+        Assert.Equal("Account;Hours", File.ReadLines(TempFile("accounts.csv")).First())
 
         Dim back As DataTable = New CSVdataMgt.CSV(TempFile("accounts.csv"), True).Read()
         Assert.Equal({"Account", "Hours"}, back.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
@@ -26,6 +27,7 @@ Partial Public Class LibraryCallsTests
         Dim back As DataTable = New CSVdataMgt.CSV(TempFile("plain.csv", "a;b;c" & vbCrLf & "d;e;f" & vbCrLf)).Read()
         Assert.Equal({"Col. 0", "Col. 1", "Col. 2"}, back.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
         Assert.Equal(2, back.Rows.Count)
+        Assert.Equal({"Café Zoë", "Besançon"}, New CSVdataMgt.CSV(TempFile("utf8.csv", "Café Zoë;Besançon")).Read().Rows(0).ItemArray)
         Assert.Null(New CSVdataMgt.CSV(TempFile("missing.csv")).Read())
     End Sub
 

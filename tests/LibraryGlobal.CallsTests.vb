@@ -188,6 +188,10 @@ c.stop()
                 .MailTo = "<to@example.com>", .Subject = "Plain SMTP", .Content = "Sent on the wire"}
             client.SendMail()
             Assert.Equal(Tuple.Create("SUBJECT:Plain SMTP", "BODY:Sent on the wire"), smtp.Received())
+            ' A first line that looks like a header stays in the body.
+            client.Content = "Note: overtime approved" & vbCrLf & "by HR"
+            client.SendMail()
+            Assert.Equal(Tuple.Create("SUBJECT:Plain SMTP", "BODY:Note: overtime approved|by HR"), smtp.Received())
         End Using
     End Sub
 
@@ -244,6 +248,7 @@ c.stop()
         Dim crypted As String = aes.CryptString("Account 42; hours=7.5")
         Assert.NotEqual("Account 42; hours=7.5", crypted)
         Assert.Equal("Account 42; hours=7.5", New CryptMgt.AEScryptData("my key").UncryptString(crypted))
+        Assert.Equal("Café Zoë – 5 €", aes.UncryptString(aes.CryptString("Café Zoë – 5 €")))
 
         Dim original As String = TempFile("plain.xml", "<Root><Item>value</Item></Root>")
         Assert.True(aes.CryptFile(original, TempFile("crypted.bin")))

@@ -124,6 +124,8 @@ Public Class DialogsTests
         Assert.Equal(#2024-01-02 10:00#, back.HistoryList(1).aDate)
         Assert.Null(back.HistoryList(2).Information)
 
+        ' As for a caller that has loaded no language.
+        LanguageMgnt.currentLanguage = Nothing
         Using grid As New DataGridView With {.ColumnCount = 4}
             Assert.True(back.PushToGrid(grid, Nothing))
             Assert.Equal({"1", "Finished", "done"}, {grid.Rows(0).Cells(0).Value, grid.Rows(0).Cells(2).Value, grid.Rows(0).Cells(3).Value})

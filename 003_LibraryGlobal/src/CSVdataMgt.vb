@@ -90,7 +90,7 @@ Public Module CSVdataMgt
                     Dim Line As String = Nothing '...read a line
                     '...read the file :
                     str = New FileStream(_FileName, FileMode.Open)
-                    sr = New StreamReader(str, System.Text.Encoding.UTF7)
+                    sr = New StreamReader(str, System.Text.Encoding.UTF8)
                     myData = New DataTable()
                     If _ExistColumnHeader Then
                         '...we expect the column names - create the DataTable
@@ -155,7 +155,7 @@ Public Module CSVdataMgt
                 End If
                 '...process the file writing :
                 str = New FileStream(_FileName, FileMode.CreateNew, FileAccess.Write)
-                SW = New StreamWriter(str, System.Text.Encoding.UTF7)
+                SW = New StreamWriter(str, New System.Text.UTF8Encoding(False))
                 If _ExistColumnHeader Then
                     '...we add the columns names
                     H = Nothing

@@ -767,7 +767,7 @@ Public Module CryptMgt
 
                 EncryptedString = String.Empty
 
-                Buffer = System.Text.ASCIIEncoding.ASCII.GetBytes(textToEncrypt.ToCharArray)
+                Buffer = System.Text.Encoding.UTF8.GetBytes(textToEncrypt.ToCharArray)
 
 
                 Dim MemoryStr As New System.IO.MemoryStream
@@ -818,7 +818,7 @@ Public Module CryptMgt
 
                 CrypteStr.Close()
 
-                outputString = System.Text.ASCIIEncoding.ASCII.GetString(Buffer2, 0, readLen)
+                outputString = System.Text.Encoding.UTF8.GetString(Buffer2, 0, readLen)
             Catch ex As Exception
                 Call ErrorListMgnt.addError(InfoLabel & "- uncrypting file operation failed." & "|" & ex.Message, False, False)
                 'do nothing

@@ -603,7 +603,7 @@ Public Module HistoryView
                 If Not HistoryList Is Nothing And Not theGrid Is Nothing AndAlso theGrid.ColumnCount >= 4 Then
                     ReDim aRowInfo(3)
 
-                    aLabel = LanguageMgnt.currentLanguage.GetMessage(28)
+                    aLabel = LanguageMgnt.GetMessage(28)
 
                     For Each aKey In HistoryList.Keys
                         aRowInfo(0) = HistoryList(aKey).Id.ToString

@@ -178,7 +178,7 @@ Public Module SMTPMgnt
                 _etape = 6
 
                 RaiseEvent OnSendCommand("> SUBJECT : " & _subject)
-                _socketCommand.Send(Encoding.ASCII.GetBytes("SUBJECT:" & Convert.ToChar(32) & _subject & Convert.ToChar(13) & Convert.ToChar(10)))
+                _socketCommand.Send(Encoding.ASCII.GetBytes("SUBJECT:" & Convert.ToChar(32) & _subject & Convert.ToChar(13) & Convert.ToChar(10) & Convert.ToChar(13) & Convert.ToChar(10)))
 
                 RaiseEvent OnSendCommand("> content : " & _content)
                 _socketCommand.Send(Encoding.ASCII.GetBytes(_content & Convert.ToChar(13) & Convert.ToChar(10)))
