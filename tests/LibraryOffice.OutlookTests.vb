@@ -68,10 +68,18 @@ Public Class OutlookTests
     End Sub
 
     <Fact>
+    Public Sub TaskImportWithoutWorkTotalLastsFromStartToDue()
+        Call <OutlookStore><TaskItem Subject="untimed" StartDate="2024-05-07T13:05:00" DueDate="2024-05-07T15:05:00"/></OutlookStore>.Save(store)
+        Dim list As New OutlookLib.ClassActivityList()
+        Assert.True(list.GetTaskList(day))
+        Assert.Equal(120L, Assert.Single(list.OutlookList.Values).Duration)
+    End Sub
+
+    <Fact>
     Public Sub MailLandsInTheStoreWithItsAttachment()
         Dim attached As String = IO.Path.GetTempFileName()
         Try
-            OutlookLib.SendEmailOutlook("someone@example.com", "Report", "See the file.", attached)
+            Assert.True(OutlookLib.SendEmailOutlook("someone@example.com", "Report", "See the file.", attached))
             Dim mail = Assert.Single(XDocument.Load(store).Root.Elements("MailItem"))
             Assert.Equal("someone@example.com", mail.@To)
             Assert.Equal("Report", mail.@Subject)

@@ -290,6 +290,7 @@ Bye:
                 ' displaySend is passed as Display's Modal argument; True blocks until the mail
                 ' window closes.
                 .Display(displaySend)
+                salredyDone = True
 
             End With
         Catch ex As Exception
@@ -884,7 +885,7 @@ Bye:
                     ' date keeps a duration of zero or less.
                     If activity.Duration <= 0 And activity.StartDate.CompareTo(activity.Due) <= 0 Then
 
-                        activity.Duration = activity.StartDate.Subtract(activity.Due).TotalMinutes
+                        activity.Duration = activity.Due.Subtract(activity.StartDate).TotalMinutes
                         If activity.Duration <= 0 Then activity.Duration = 60
 
                     End If
