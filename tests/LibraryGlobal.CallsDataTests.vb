@@ -163,9 +163,9 @@ Partial Public Class LibraryCallsTests
     <Fact>
     Public Sub SearchNodeDialogFindsTheNode()
         Dim tree As TreeView = SampleTree()
-        Dim found As TreeNode = WithDialog(Of TreeSearchForm, TreeNode)(Sub(d) Find(Of Button)(d, "OK_Button").PerformClick(),
-            Function() TreeMgnt.SearchNodeDialog(tree.Nodes(0), "gamma"))
-        Assert.Same(tree.Nodes(0).Nodes(0).Nodes(0), found)
+        Using Answers(Sub(d) Find(Of Button)(d, "OK_Button").PerformClick())
+            Assert.Same(tree.Nodes(0).Nodes(0).Nodes(0), TreeMgnt.SearchNodeDialog(tree.Nodes(0), "gamma"))
+        End Using
     End Sub
 
     <Fact>
@@ -173,16 +173,16 @@ Partial Public Class LibraryCallsTests
         Dim tree As TreeView = SampleTree()
         ' Alpha matches; Beta, searched after it, has no match below.
         tree.Nodes(0).Nodes("beta").Nodes.Add("Delta")
-        Dim found As TreeNode = WithDialog(Of TreeSearchForm, TreeNode)(
-            Sub(d)
-                Find(Of CheckBox)(d, "CheckOptionList").Checked = True
-                Find(Of Button)(d, "OK_Button").PerformClick()
-            End Sub,
-            Function() TreeMgnt.SearchNodeDialog(tree.Nodes(0), "ALPHA"))
-        Assert.Same(tree.Nodes(0).Nodes("alpha"), found)
+        Using Answers(Sub(d)
+                          Find(Of CheckBox)(d, "CheckOptionList").Checked = True
+                          Find(Of Button)(d, "OK_Button").PerformClick()
+                      End Sub)
+            Assert.Same(tree.Nodes(0).Nodes("alpha"), TreeMgnt.SearchNodeDialog(tree.Nodes(0), "ALPHA"))
+        End Using
 
-        Assert.Null(WithDialog(Of TreeSearchForm, TreeNode)(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick(),
-            Function() TreeMgnt.SearchNodeDialog(tree.Nodes(0), "alpha")))
+        Using Answers(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick())
+            Assert.Null(TreeMgnt.SearchNodeDialog(tree.Nodes(0), "alpha"))
+        End Using
     End Sub
 
     <Fact>

@@ -34,32 +34,6 @@ Partial Public Class LibraryCallsTests
         Return port
     End Function
 
-    ' Captions of the message boxes closed while a call ran.
-    Private ReadOnly messages As New List(Of String)
-
-    ' Runs the call; when the modal form T shows, acts on it as the user would. Message boxes are closed.
-    Private Function WithDialog(Of T As Form, R)(act As Action(Of T), theCall As Func(Of R)) As R
-        Dim acted As Boolean = False
-        Using tick As New Timer With {.Interval = 100}
-            AddHandler tick.Tick, Sub()
-                                      For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                          If Not f.Visible Then Continue For
-                                          If f.GetType().Name = "MessageBoxForm" Then
-                                              messages.Add(f.Text) : f.Close()
-                                          ElseIf act IsNot Nothing AndAlso Not acted AndAlso TypeOf f Is T Then
-                                              acted = True : act(CType(f, T))
-                                          End If
-                                      Next
-                                  End Sub
-            tick.Start()
-            Return theCall()
-        End Using
-    End Function
-
-    Private Shared Function Find(Of C As Control)(f As Form, name As String) As C
-        Return CType(f.Controls.Find(name, True)(0), C)
-    End Function
-
     ' ToolStrip items are not in the Controls tree.
     Private Shared Function FindItem(f As Form, name As String) As ToolStripItem
         For Each strip As ToolStrip In f.Controls.Find("ToolStrip1", True).OfType(Of ToolStrip)()
@@ -124,7 +98,7 @@ c.stop()
 #Region "Mail"
 
     ' The send dialog: the user gives port, SSL and timeout; the mail reaches the server.
-    Private Shared Sub SendFromDialog(d As EmailDialog, port As Integer)
+    Private Shared Sub SendFromDialog(d As Form, port As Integer)
         FindItem(d, "TextPort").Text = port.ToString()
         FindItem(d, "TextTimeOut").Text = "10"
         Find(Of CheckBox)(d, "CheckSSL").Checked = False
@@ -135,10 +109,9 @@ c.stop()
     Public Sub MailDialogSendsToLocalServer()
         PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
         Using smtp As New LocalSmtp(tmp)
-            Dim sent As Boolean = WithDialog(Of EmailDialog, Boolean)(
-                Sub(d) SendFromDialog(d, smtp.Port),
-                Function() EmailMgnt.DisplaySendMail("127.0.0.1", "user", "secret", "from@example.com", "to@example.com", "Weekly report", "Hours: 37"))
-            Assert.True(sent)
+            Using Answers(Sub(d) SendFromDialog(d, smtp.Port))
+                Assert.True(EmailMgnt.DisplaySendMail("127.0.0.1", "user", "secret", "from@example.com", "to@example.com", "Weekly report", "Hours: 37"))
+            End Using
             Assert.Equal(Tuple.Create("SUBJECT:Weekly report", "BODY:Hours: 37"), smtp.Received())
         End Using
     End Sub
@@ -148,8 +121,9 @@ c.stop()
     Public Sub MailSettingsAreKeptWithThePasswordEncrypted()
         PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
         Using smtp As New LocalSmtp(tmp)
-            Assert.True(WithDialog(Of EmailDialog, Boolean)(Sub(d) SendFromDialog(d, smtp.Port),
-                Function() EmailMgnt.DisplaySendMail("127.0.0.1", "user", "s3cret!", "from@example.com", "to@example.com", "First", "One")))
+            Using Answers(Sub(d) SendFromDialog(d, smtp.Port))
+                Assert.True(EmailMgnt.DisplaySendMail("127.0.0.1", "user", "s3cret!", "from@example.com", "to@example.com", "First", "One"))
+            End Using
             smtp.Received()
 
             Dim stored As String = PreferencesMgnt.GetPreferences("TextPassword", "", EmailMgnt.XmlEmail)
@@ -157,12 +131,12 @@ c.stop()
             Assert.Equal("s3cret!", CryptMgt.GenericUnCrypt(stored))
 
             Dim shown As String() = Nothing
-            Assert.True(WithDialog(Of EmailDialog, Boolean)(
-                Sub(d)
-                    shown = {Find(Of TextBox)(d, "TextSMTP").Text, FindItem(d, "TextPort").Text, Find(Of TextBox)(d, "TextPassword").Text, Find(Of TextBox)(d, "TextTo").Text}
-                    Find(Of Button)(d, "OK_Button").PerformClick()
-                End Sub,
-                Function() EmailMgnt.DisplaySendMail(theMessage:="Two")))
+            Using Answers(Sub(d)
+                              shown = {Find(Of TextBox)(d, "TextSMTP").Text, FindItem(d, "TextPort").Text, Find(Of TextBox)(d, "TextPassword").Text, Find(Of TextBox)(d, "TextTo").Text}
+                              Find(Of Button)(d, "OK_Button").PerformClick()
+                          End Sub)
+                Assert.True(EmailMgnt.DisplaySendMail(theMessage:="Two"))
+            End Using
             Assert.Equal({"127.0.0.1", smtp.Port.ToString(), "s3cret!", "to@example.com"}, shown)
             Assert.Equal(Tuple.Create("SUBJECT:First", "BODY:Two"), smtp.Received())
         End Using
@@ -171,13 +145,22 @@ c.stop()
     <Fact>
     Public Sub MailCancelledOrServerDownSendsNothing()
         PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
-        Assert.False(WithDialog(Of EmailDialog, Boolean)(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick(),
-            Function() EmailMgnt.DisplaySendMail("127.0.0.1", "user", "pw", "from@example.com", "to@example.com", "S", "M")))
+        ' Captions of the message boxes shown, closed as they come.
+        Dim messages As New List(Of String)
+        Dim noted As Action(Of Form) = Sub(box)
+                                           messages.Add(box.Text)
+                                           box.Close()
+                                       End Sub
+        Using Answers(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick(), noted)
+            Assert.False(EmailMgnt.DisplaySendMail("127.0.0.1", "user", "pw", "from@example.com", "to@example.com", "S", "M"))
+        End Using
         Assert.NotEqual("127.0.0.1", PreferencesMgnt.GetPreferences("TextSMTP", "", EmailMgnt.XmlEmail))
         Assert.Empty(messages)
         ' Nobody listening, then a bad sender: each ends in the library's error box.
-        Assert.False(WithDialog(Of Form, Boolean)(Nothing, Function() EmailMgnt.SendMailSMTP("127.0.0.1", "user", "pw", "from@example.com", "to@example.com", "S", "M", Nothing, False, FreePort(), 5)))
-        Assert.False(WithDialog(Of Form, Boolean)(Nothing, Function() EmailMgnt.SendMailSMTP("127.0.0.1", "user", "pw", "not an address", "to@example.com", "S", "M", Nothing, False, FreePort(), 5)))
+        Using Answers(noted, noted)
+            Assert.False(EmailMgnt.SendMailSMTP("127.0.0.1", "user", "pw", "from@example.com", "to@example.com", "S", "M", Nothing, False, FreePort(), 5))
+            Assert.False(EmailMgnt.SendMailSMTP("127.0.0.1", "user", "pw", "not an address", "to@example.com", "S", "M", Nothing, False, FreePort(), 5))
+        End Using
         Assert.Equal({"ErrorMgnt", "ErrorMgnt"}, messages)
     End Sub
 

@@ -11,52 +11,19 @@ Imports Xunit
 
 ''' <summary>
 ''' The library's common dialogs, opened as a caller does and answered by a timer that fills the
-''' shown form and clicks its button; after 10 s any form still open is cancelled.
+''' shown form and clicks its button (Answers).
 ''' </summary>
 Public Class DialogsTests
-
-    Friend Shared Function Find(Of T As Control)(f As Control, name As String) As T
-        Return CType(f.Controls.Find(name, True)(0), T)
-    End Function
-
-    ''' <summary>Runs answer on the first shown form of type TForm, then stops.</summary>
-    Friend Shared Function Answer(Of TForm As Form)(answerIt As Action(Of TForm), Optional isIt As Func(Of Form, Boolean) = Nothing) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        Dim ticks As Integer = 0
-        AddHandler t.Tick, Sub()
-                               ticks += 1
-                               If ticks > 100 Then t.Stop()
-                               For Each f As Form In Application.OpenForms
-                                   If ticks > 100 Then f.DialogResult = DialogResult.Cancel : Continue For
-                                   If TypeOf f Is TForm AndAlso f.Visible AndAlso (isIt Is Nothing OrElse isIt(f)) Then
-                                       t.Stop()
-                                       answerIt(CType(f, TForm))
-                                       Exit Sub
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
-    ''' <summary>Types the path into the shown open/save file dialog and validates it.</summary>
-    Friend Shared Function AnswerFile(path As String) As Timer
-        Return Answer(Of Form)(Sub(f)
-                                   Dim names = f.Controls.OfType(Of ComboBox)().Where(Function(c) c.GetType() Is GetType(ComboBox) AndAlso c.DropDownStyle = ComboBoxStyle.DropDown)
-                                   names.First().Text = path
-                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
-                               End Sub, Function(f) f.GetType().DeclaringType Is GetType(CommonDialog))
-    End Function
 
     <Fact>
     Public Sub ExternalLinkDisplayReturnsTheEnteredLink()
         Dim link As New ClassExternalLink(ExternalType.File)
-        Using Answer(Of ExternalLinkDialog)(Sub(f)
-                                                Find(Of RadioButton)(f, "SelectButtonWeb").Checked = True
-                                                Find(Of TextBox)(f, "TextBoxLink").Text = "http://example.org/doc"
-                                                Find(Of TextBox)(f, "TextBoxCategory").Text = "Docs"
-                                                Find(Of Button)(f, "OK_Button").PerformClick()
-                                            End Sub)
+        Using Answers(Sub(f)
+                          Find(Of RadioButton)(f, "SelectButtonWeb").Checked = True
+                          Find(Of TextBox)(f, "TextBoxLink").Text = "http://example.org/doc"
+                          Find(Of TextBox)(f, "TextBoxCategory").Text = "Docs"
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.True(link.Display("Site"))
         End Using
         Assert.Equal(ExternalType.Url, link.Type)
@@ -95,13 +62,13 @@ Public Class DialogsTests
     Public Sub HistoryDisplayReturnsDateStatusAndText()
         Dim types As New Microsoft.VisualBasic.Collection From {"Differed", "Failed", "Waiting"}
         Dim entry As New ClassHistoryView With {.Status = HistoryStatus.Failed}
-        Using Answer(Of HistoryViewDialog)(Sub(f)
-                                               Assert.Equal("Failed", Find(Of ComboBox)(f, "ListType").Text)
-                                               Find(Of ComboBox)(f, "ListType").SelectedIndex = 2
-                                               Find(Of TextBox)(f, "TextInfo").Text = " called back "
-                                               Find(Of DateTimePicker)(f, "DateInfo").Value = #2024-03-05#
-                                               Find(Of Button)(f, "OK_Button").PerformClick()
-                                           End Sub)
+        Using Answers(Sub(f)
+                          Assert.Equal("Failed", Find(Of ComboBox)(f, "ListType").Text)
+                          Find(Of ComboBox)(f, "ListType").SelectedIndex = 2
+                          Find(Of TextBox)(f, "TextInfo").Text = " called back "
+                          Find(Of DateTimePicker)(f, "DateInfo").Value = #2024-03-05#
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.True(entry.Display(types, "History"))
         End Using
         Assert.Equal(HistoryStatus.Waiting, entry.Status)
@@ -137,14 +104,14 @@ Public Class DialogsTests
         Dim cat As New ClassCategory(False, "Sales")
         cat.SetSelectedFromListString(New List(Of String) From {"Sales", "Support"})
         cat.SetUnSelectedFromListString(New List(Of String) From {"Legal"})
-        Using Answer(Of CategoryListDialog)(Sub(f)
-                                                ' The list is sorted: Legal, Sales, Support.
-                                                Dim items = Find(Of ListView)(f, "ListViewCategory").Items
-                                                items(2).Checked = False
-                                                items(0).Checked = True
-                                                items(0).Selected = True
-                                                Find(Of Button)(f, "OK_Button").PerformClick()
-                                            End Sub)
+        Using Answers(Sub(f)
+                          ' The list is sorted: Legal, Sales, Support.
+                          Dim items = Find(Of ListView)(f, "ListViewCategory").Items
+                          items(2).Checked = False
+                          items(0).Checked = True
+                          items(0).Selected = True
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.True(cat.Display())
         End Using
         Assert.Equal({"Legal", "Sales"}, cat.CategorySelected)
@@ -168,12 +135,12 @@ Public Class DialogsTests
         Dim cat As New ClassCategory(False, "Sales")
         cat.SetSelectedFromListString(New List(Of String) From {"Sales"})
         cat.SetUnSelectedFromListString(New List(Of String) From {"Legal", "Support"})
-        Using Answer(Of DialogListCheck)(Sub(f)
-                                             Dim box = Find(Of CheckedListBox)(f, "ListBoxChecked")
-                                             box.SetItemChecked(box.Items.IndexOf("Support"), True)
-                                             box.SelectedIndex = box.Items.IndexOf("Support")
-                                             Find(Of Button)(f, "OK_Button").PerformClick()
-                                         End Sub)
+        Using Answers(Sub(f)
+                          Dim box = Find(Of CheckedListBox)(f, "ListBoxChecked")
+                          box.SetItemChecked(box.Items.IndexOf("Support"), True)
+                          box.SelectedIndex = box.Items.IndexOf("Support")
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.True(cat.DisplayAll())
         End Using
         Assert.Equal({"Sales", "Support"}, cat.CategorySelected)
@@ -184,14 +151,14 @@ Public Class DialogsTests
     <Fact>
     Public Sub ChoiceReturnsThePositionOfTheCheckedButton()
         Dim choices As New Microsoft.VisualBasic.Collection From {"One", "Two", "Three"}
-        Using Answer(Of DialogRadio)(Sub(f)
-                                         CType(f.Controls.Find("RadioButton_3", True)(0), RadioButton).Checked = True
-                                         f.AcceptButton.PerformClick()
-                                     End Sub)
+        Using Answers(Sub(f)
+                          CType(f.Controls.Find("RadioButton_3", True)(0), RadioButton).Checked = True
+                          f.AcceptButton.PerformClick()
+                      End Sub)
             Assert.Equal(3, DialogMgnt.DialogChoice("Pick", choices))
         End Using
         ' Fewer than three choices show no choice, only the library's message once the log is set up.
-        Using Answer(Of Form)(Sub(f) f.Close())
+        Using Answers(Sub(f) f.Close())
             Assert.Equal(0, DialogMgnt.DialogChoice("Pick", New Microsoft.VisualBasic.Collection From {"a", "b"}))
         End Using
     End Sub
@@ -199,12 +166,12 @@ Public Class DialogsTests
     <Fact>
     Public Sub CheckListReturnsTheCheckedItems()
         Dim items As New Dictionary(Of String, Boolean) From {{"a", True}, {"b", False}, {"c", False}}
-        Using Answer(Of DialogListCheck)(Sub(f)
-                                             Dim box = Find(Of CheckedListBox)(f, "ListBoxChecked")
-                                             box.SetItemChecked(2, True)
-                                             box.SelectedIndex = 2
-                                             Find(Of Button)(f, "OK_Button").PerformClick()
-                                         End Sub)
+        Using Answers(Sub(f)
+                          Dim box = Find(Of CheckedListBox)(f, "ListBoxChecked")
+                          box.SetItemChecked(2, True)
+                          box.SelectedIndex = 2
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.Equal(2, DialogMgnt.DialogCheckList(items))
         End Using
         Assert.Equal({"a", "c"}, items.Keys)
@@ -213,10 +180,10 @@ Public Class DialogsTests
     <Fact>
     Public Sub ValueDialogReturnsTheTypedNumber()
         Dim amount As Decimal
-        Using Answer(Of DialogDecimal)(Sub(f)
-                                           Find(Of TextBox)(f, "TextInfo").Text = (12.5D).ToString
-                                           Find(Of Button)(f, "OK_Button").PerformClick()
-                                       End Sub)
+        Using Answers(Sub(f)
+                          Find(Of TextBox)(f, "TextInfo").Text = (12.5D).ToString
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.True(DialogMgnt.DialogValue(amount, "Amount", "Value", 3D))
         End Using
         Assert.Equal(12.5D, amount)
@@ -227,10 +194,10 @@ Public Class DialogsTests
         Using icons As New ImageList
             icons.Images.Add("red", New Bitmap(16, 16))
             icons.Images.Add("blue", New Bitmap(16, 16))
-            Using Answer(Of DialogIcon)(Sub(f)
-                                            Find(Of ListView)(f, "ListIconView").Items(1).Selected = True
-                                            Find(Of Button)(f, "OK_Button").PerformClick()
-                                        End Sub)
+            Using Answers(Sub(f)
+                              Find(Of ListView)(f, "ListIconView").Items(1).Selected = True
+                              Find(Of Button)(f, "OK_Button").PerformClick()
+                          End Sub)
                 Assert.Equal("blue", DialogMgnt.DialogIconSelection(icons, "Icon", "Icons"))
             End Using
         End Using
@@ -239,7 +206,7 @@ Public Class DialogsTests
     <Fact>
     Public Sub FontSelectionReturnsTheFontOnOk()
         Dim chosen As New Font(FontFamily.GenericSansSerif, 11)
-        Using Answer(Of Form)(Sub(f) f.AcceptButton.PerformClick())
+        Using Answers(Sub(f) f.AcceptButton.PerformClick())
             Assert.True(DialogMgnt.DialogFontSelection(chosen))
         End Using
         Assert.NotNull(chosen)
@@ -247,17 +214,17 @@ Public Class DialogsTests
 
     <Fact>
     Public Sub ChooseFileAndTextResultReturnTheTypedText()
-        Using Answer(Of DialogEnterFile)(Sub(f)
-                                             Find(Of TextBox)(f, "TextInfo").Text = "/tmp/other.txt"
-                                             Find(Of Button)(f, "OK_Button").PerformClick()
-                                         End Sub)
+        Using Answers(Sub(f)
+                          Find(Of TextBox)(f, "TextInfo").Text = "/tmp/other.txt"
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.Equal("/tmp/other.txt", DialogMgnt.DialogChooseFile("/tmp/a.txt"))
         End Using
         Dim value As String = "old"
-        Using Answer(Of DialogEnter)(Sub(f)
-                                         Find(Of TextBox)(f, "TextInfo").Text = " new value "
-                                         f.AcceptButton.PerformClick()
-                                     End Sub)
+        Using Answers(Sub(f)
+                          Find(Of TextBox)(f, "TextInfo").Text = " new value "
+                          f.AcceptButton.PerformClick()
+                      End Sub)
             Assert.True(DialogMgnt.DialogTextResult(value, "Name", "Title"))
         End Using
         Assert.Equal("new value", value)
@@ -276,10 +243,10 @@ Public Class DialogsTests
     <Fact>
     Public Sub DateInfoDialogGivesTodayAndTheText()
         Using dlg As New DialogDateInfo
-            Using Answer(Of DialogDateInfo)(Sub(f)
-                                                Find(Of TextBox)(f, "TextInfo").Text = "met"
-                                                Find(Of Button)(f, "OK_Button").PerformClick()
-                                            End Sub)
+            Using Answers(Sub(f)
+                              Find(Of TextBox)(f, "TextInfo").Text = "met"
+                              Find(Of Button)(f, "OK_Button").PerformClick()
+                          End Sub)
                 Assert.Equal(DialogResult.OK, dlg.ShowDialog())
             End Using
             Assert.Equal(Today, Find(Of DateTimePicker)(dlg, "DateInfo").Value.Date)
@@ -294,11 +261,12 @@ Public Class DialogsTests
         table.Columns.Add("name")
         table.Rows.Add("1", "Ann")
         table.Rows.Add("2", "Bob")
-        Using Answer(Of GridViewDialog)(Sub(f)
-                                            Assert.False(f.DataGVlist.Columns("id").Visible)
-                                            f.DataGVlist.Rows(1).Selected = True
-                                            Find(Of Button)(f, "OK_Button").PerformClick()
-                                        End Sub)
+        Using Answers(Sub(f)
+                          Dim list = CType(f, GridViewDialog).DataGVlist
+                          Assert.False(list.Columns("id").Visible)
+                          list.Rows(1).Selected = True
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.Equal("2]|[Bob", GridViewMgnt.DialogDGV(table, "People"))
         End Using
     End Sub
@@ -306,12 +274,12 @@ Public Class DialogsTests
     <Fact>
     Public Sub ListGridDialogReturnsTheEditedValues()
         Dim values As New Microsoft.VisualBasic.Collection From {"red", "green"}
-        Using Answer(Of GridViewDialogList)(Sub(f)
-                                                Dim grid = Find(Of DataGridView)(f, "DataGridListInfo")
-                                                Assert.Equal("red", grid.Rows(0).Cells(0).Value)
-                                                grid.Rows(1).Cells(0).Value = "blue"
-                                                Find(Of Button)(f, "OK_Button").PerformClick()
-                                            End Sub)
+        Using Answers(Sub(f)
+                          Dim grid = Find(Of DataGridView)(f, "DataGridListInfo")
+                          Assert.Equal("red", grid.Rows(0).Cells(0).Value)
+                          grid.Rows(1).Cells(0).Value = "blue"
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                      End Sub)
             Assert.True(GridViewMgnt.DialogListDGV(values, "Colours"))
         End Using
         Assert.Equal({"red", "blue"}, values.Cast(Of String)())
@@ -327,15 +295,14 @@ Public Class DialogsTests
     Public Sub ImportGridDialogShowsTheFileChosenInTheOptions()
         Dim csv = WriteCsv("name;town", "Ann;Lyon", "Bob;Nice")
         Dim shown As Integer = -1
-        Using Answer(Of ImportOptionDialog)(Sub(f)
-                                                Find(Of TextBox)(f, "TextSourceFile").Text = csv
-                                                Find(Of Button)(f, "ButtonOK").Enabled = True
-                                                Find(Of Button)(f, "ButtonOK").PerformClick()
-                                                Answer(Of GridViewDialog)(Sub(g)
-                                                                              shown = g.DataGVlist.RowCount
-                                                                              g.DialogResult = DialogResult.Cancel
-                                                                          End Sub)
-                                            End Sub)
+        Using Answers(Sub(f)
+                          Find(Of TextBox)(f, "TextSourceFile").Text = csv
+                          Find(Of Button)(f, "ButtonOK").Enabled = True
+                          Find(Of Button)(f, "ButtonOK").PerformClick()
+                      End Sub, Sub(g)
+                                   shown = CType(g, GridViewDialog).DataGVlist.RowCount
+                                   g.DialogResult = DialogResult.Cancel
+                               End Sub)
             GridViewMgnt.DialogDGVimport("Import", True)
         End Using
         Assert.Equal(2, shown)
@@ -346,21 +313,22 @@ Public Class DialogsTests
     Public Sub ImportCsvDialogMapsSourceColumnsToTheCallerFields()
         Dim csv = WriteCsv("name;town", "Ann;Lyon", "Bob;Nice")
         Dim import As New ImportCSCMgnt.ImportCSVMgnt(New SortedDictionary(Of Integer, String) From {{1, "City"}, {2, "Person"}})
-        Using Answer(Of ImportCSVDialog)(Sub(f)
-                                             AnswerFile(csv)
-                                             Find(Of Button)(f, "ButtonSelectFile").PerformClick()
-                                             Find(Of Button)(f, "ButtonNext").PerformClick()
-                                             ' town -> City, name -> Person
-                                             Dim src = Find(Of ListView)(f, "ListHeaderSource")
-                                             Dim dst = Find(Of ListView)(f, "ListFieldDestination")
-                                             src.Items(1).Selected = True : dst.Items(0).Selected = True
-                                             Find(Of Button)(f, "ButtonAssociatedIt").PerformClick()
-                                             src.Items(1).Selected = False : dst.Items(0).Selected = False
-                                             src.Items(0).Selected = True : dst.Items(1).Selected = True
-                                             Find(Of Button)(f, "ButtonAssociatedIt").PerformClick()
-                                             Find(Of Button)(f, "ButtonNext").PerformClick()
-                                             Find(Of Button)(f, "ButtonOK").PerformClick()
-                                         End Sub)
+        Using Answers(Sub(f)
+                          Using Answers(FileAnswer(csv))
+                              Find(Of Button)(f, "ButtonSelectFile").PerformClick()
+                          End Using
+                          Find(Of Button)(f, "ButtonNext").PerformClick()
+                          ' town -> City, name -> Person
+                          Dim src = Find(Of ListView)(f, "ListHeaderSource")
+                          Dim dst = Find(Of ListView)(f, "ListFieldDestination")
+                          src.Items(1).Selected = True : dst.Items(0).Selected = True
+                          Find(Of Button)(f, "ButtonAssociatedIt").PerformClick()
+                          src.Items(1).Selected = False : dst.Items(0).Selected = False
+                          src.Items(0).Selected = True : dst.Items(1).Selected = True
+                          Find(Of Button)(f, "ButtonAssociatedIt").PerformClick()
+                          Find(Of Button)(f, "ButtonNext").PerformClick()
+                          Find(Of Button)(f, "ButtonOK").PerformClick()
+                      End Sub)
             Assert.True(import.Display())
         End Using
         Assert.Equal(2, import.theDataResult.Rows.Count)

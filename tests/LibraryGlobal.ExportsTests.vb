@@ -28,10 +28,10 @@ Public Class ExportsTests
     Public Sub XsltExportIsReadBackIntoAGrid()
         Dim file = TempFile(".xslt")
         Using grid = NewGrid(), back As New DataGridView With {.ColumnCount = 3, .AllowUserToAddRows = False}
-            Using DialogsTests.AnswerFile(file)
+            Using Answers(FileAnswer(file))
                 Assert.True(GridViewMgnt.ExportGridToXSLT(grid))
             End Using
-            Using DialogsTests.AnswerFile(file)
+            Using Answers(FileAnswer(file))
                 Assert.True(GridViewMgnt.ImportGridFromXSLT(back))
             End Using
             Assert.Equal(2, back.RowCount)
@@ -44,13 +44,13 @@ Public Class ExportsTests
     Public Sub HtmlRcAndIniExportsWriteEveryRow()
         Dim html = TempFile(".html"), rc = TempFile(".rc"), ini = TempFile(".ini")
         Using grid = NewGrid()
-            Using DialogsTests.AnswerFile(html)
+            Using Answers(FileAnswer(html))
                 Assert.True(GridViewMgnt.ExportGridToHTML(grid, "Export", "Words"))
             End Using
-            Using DialogsTests.AnswerFile(rc)
+            Using Answers(FileAnswer(rc))
                 Assert.True(GridViewMgnt.ExportGridToRC(grid, "Export", "Strings"))
             End Using
-            Using DialogsTests.AnswerFile(ini)
+            Using Answers(FileAnswer(ini))
                 Assert.True(GridViewMgnt.ExportGridToINI(grid, "Export", "Words"))
             End Using
         End Using
@@ -70,7 +70,7 @@ Public Class ExportsTests
         Dim php = TempFile(".php")
         File.WriteAllLines(php, {"<?php", "$_LANG['ACTION_VIEW']   = ""VIEW"";", "$_lang['QUIT'] = ""Quit"";", "?>"})
         Using grid As New DataGridView With {.ColumnCount = 3, .AllowUserToAddRows = False}
-            Using DialogsTests.AnswerFile(php)
+            Using Answers(FileAnswer(php))
                 Assert.True(GridViewMgnt.ImportGridFromPHP(grid))
             End Using
             Assert.Equal(2, grid.RowCount)
@@ -99,13 +99,11 @@ Public Class ExportsTests
         ' No printer here: Mono builds no preview page, and the library says why.
         Dim message As String = Nothing
         Using grid = NewGrid()
-            Using DialogsTests.Answer(Of GridViewPrinterOptionsDialog)(Sub(f)
-                                                                           DialogsTests.Answer(Of Form)(Sub(box)
-                                                                                                           message = box.Text
-                                                                                                           box.Controls.OfType(Of Button)().First().PerformClick()
-                                                                                                       End Sub, Function(box) box.GetType().Name = "MessageBoxForm")
-                                                                           f.AcceptButton.PerformClick()
-                                                                       End Sub)
+            Using Answers(Sub(f) f.AcceptButton.PerformClick(),
+                          Sub(box)
+                              message = box.Text
+                              box.Controls.OfType(Of Button)().First().PerformClick()
+                          End Sub)
                 Assert.False(GridViewMgnt.PrintPreviewTheGrid(grid, "Words"))
             End Using
         End Using

@@ -13,16 +13,10 @@ Public Class PrinterCalendarTests
                 grid.Rows.Add("Row " & i, i, "text")
             Next
             ' The options dialog is modal: validate it as the user would.
-            Dim clickOk As New Timer With {.Interval = 200}
-            AddHandler clickOk.Tick, Sub()
-                                         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                             If TypeOf f Is GridViewPrinterOptionsDialog Then f.AcceptButton.PerformClick()
-                                         Next
-                                     End Sub
-            clickOk.Start()
             Dim printer As New GridView_Printer(False)
-            Assert.True(printer.setupThePrinting(grid, "Title", False))
-            clickOk.Dispose()
+            Using Answers(Sub(f) f.AcceptButton.PerformClick())
+                Assert.True(printer.setupThePrinting(grid, "Title", False))
+            End Using
 
             Dim pages As Integer = 1
             Using page As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(page)

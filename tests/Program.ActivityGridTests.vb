@@ -32,14 +32,6 @@ Public Class ActivityGridTests
         Return File.ReadAllText(p.defaultMainDir & "Activities.xml")
     End Function
 
-    ''' <summary>Types the path in the shown open/save file dialog and validates it.</summary>
-    Private Shared Function FileAnswer(path As String) As Action(Of Form)
-        Return Sub(f)
-                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
-                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
-               End Sub
-    End Function
-
     Private Shared Sub Select1(grid As DataGridView, index As Integer)
         For Each r As DataGridViewRow In grid.Rows
             r.Selected = (r.Index = index)
@@ -49,7 +41,7 @@ Public Class ActivityGridTests
     <Fact>
     Public Sub GridExportedAsCsvIsImportedBackThroughTheOptionsAndSaved()
         Dim p = TwoActivities()
-        Using A.Answers(A.Yes, FileAnswer(csv))
+        Using Answers(Yes, FileAnswer(csv))
             A.Run(p, "ToolActivityExport_Click", Nothing, EventArgs.Empty)
         End Using
         Dim lines = File.ReadAllLines(csv)
@@ -57,15 +49,15 @@ Public Class ActivityGridTests
         Assert.Equal(3, lines.Length)
 
         p.DataGridActivity.Rows.Clear()
-        Using A.Answers(Sub(f)
-                            Assert.IsType(Of LibraryGlobal.ImportOptionDialog)(f)
-                            DialogsTests.Find(Of TextBox)(f, "TextSourceFile").Text = csv
-                            DialogsTests.Find(Of RadioButton)(f, "RadioButtonCSV").Checked = True
-                            DialogsTests.Find(Of TextBox)(f, "TextCSVvalue").Text = ";"
-                            DialogsTests.Find(Of CheckBox)(f, "CheckBoxHeader").Checked = True
-                            DialogsTests.Find(Of Button)(f, "ButtonOK").Enabled = True
-                            DialogsTests.Find(Of Button)(f, "ButtonOK").PerformClick()
-                        End Sub)
+        Using Answers(Sub(f)
+                          Assert.IsType(Of LibraryGlobal.ImportOptionDialog)(f)
+                          Find(Of TextBox)(f, "TextSourceFile").Text = csv
+                          Find(Of RadioButton)(f, "RadioButtonCSV").Checked = True
+                          Find(Of TextBox)(f, "TextCSVvalue").Text = ";"
+                          Find(Of CheckBox)(f, "CheckBoxHeader").Checked = True
+                          Find(Of Button)(f, "ButtonOK").Enabled = True
+                          Find(Of Button)(f, "ButtonOK").PerformClick()
+                      End Sub)
             A.Run(p, "ToolActivityImport_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(2, p.DataGridActivity.Rows.Count)
@@ -78,13 +70,13 @@ Public Class ActivityGridTests
     Public Sub SearchSelectsTheRowPickedInTheResults()
         Dim p = TwoActivities()
         Select1(p.DataGridActivity, 0)
-        Using A.Answers(Sub(f)
-                            Dim s = CType(f, LibraryGlobal.GridViewSearchDialog)
-                            DialogsTests.Find(Of TextBox)(f, "TextBoxSearched").Text = "parser"
-                            DialogsTests.Find(Of Button)(f, "OK_Button").PerformClick()
-                            Assert.Equal(1, s.DataGVresult.Rows.Count)
-                            A.Run(s, "DataGVresult_CellMouseDoubleClick", s.DataGVresult, New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
-                        End Sub)
+        Using Answers(Sub(f)
+                          Dim s = CType(f, LibraryGlobal.GridViewSearchDialog)
+                          Find(Of TextBox)(f, "TextBoxSearched").Text = "parser"
+                          Find(Of Button)(f, "OK_Button").PerformClick()
+                          Assert.Equal(1, s.DataGVresult.Rows.Count)
+                          A.Run(s, "DataGVresult_CellMouseDoubleClick", s.DataGVresult, New DataGridViewCellMouseEventArgs(0, 0, 0, 0, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)))
+                      End Sub)
             A.Run(p, "ButtonActivitySearch_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(1, p.DataGridActivity.SelectedRows.Count)
@@ -95,10 +87,10 @@ Public Class ActivityGridTests
     Public Sub CalendarViewOpensTheWeekPlanner()
         Dim p = TwoActivities()
         Dim shown As Form = Nothing
-        Using A.Answers(Sub(f)
-                            shown = f
-                            f.DialogResult = DialogResult.OK
-                        End Sub)
+        Using Answers(Sub(f)
+                          shown = f
+                          f.DialogResult = DialogResult.OK
+                      End Sub)
             A.Run(p, "ButtonActivityCalendarVue_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.IsType(Of LibraryGlobal.CalendarDialog)(shown)
@@ -142,7 +134,7 @@ Public Class ActivityGridTests
         Assert.Equal(LibraryOffice.OutlookLib.colorNoColor, colour(1))
 
         Select1(grid, 1)
-        Using A.Answers(A.Yes)
+        Using Answers(Yes)
             A.Run(p, "ButtonActivityDelete_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(2, grid.Rows.Count)
@@ -150,11 +142,11 @@ Public Class ActivityGridTests
         Assert.DoesNotContain("parser fix", Saved(p))
 
         ' No leaves the rows, Yes clears them
-        Using A.Answers(Sub(f) f.DialogResult = DialogResult.No)
+        Using Answers(Sub(f) f.DialogResult = DialogResult.No)
             A.Run(p, "ButtonActivityClear_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(2, grid.Rows.Count)
-        Using A.Answers(A.Yes)
+        Using Answers(Yes)
             A.Run(p, "ButtonActivityClear_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(0, grid.Rows.Count)
@@ -178,7 +170,7 @@ Public Class ActivityGridTests
         A.Run(p, "ActivityBaseButtonOptionPublic_Click", Nothing, EventArgs.Empty)
         Assert.Equal("Own", table.ImageKey)
 
-        Using A.Answers(A.Yes)
+        Using Answers(Yes)
             A.Run(p, "ActivityBaseButtonDelete_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Null(table.TreeView)
@@ -196,7 +188,7 @@ Public Class ActivityGridTests
                                          f.DialogResult = DialogResult.OK
                                      End Sub
         p.TextActivityTitle.Text = ""
-        Using A.Answers(say)
+        Using Answers(say)
             A.Run(p, "TextActivityTitle_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
         End Using
         Assert.Single(said)
@@ -219,7 +211,7 @@ Public Class ActivityGridTests
         Assert.Equal("OwnRead", bob.Nodes(0).ImageKey)
         Assert.True(p.ActivityBaseButtonUserAdd.Enabled)
 
-        Using A.Answers(A.Yes)
+        Using Answers(Yes)
             A.Run(p, "ActivityBaseButtonUserAdd_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal("User", bob.ImageKey)
@@ -241,10 +233,10 @@ Public Class ActivityGridTests
         Assert.True(p.ButtonActivitySave.Visible)
 
         Dim alerts As Integer = 0
-        Using A.Answers(A.Fill(#2024-03-04#, "1", "0", "09:00", "Meeting", "not yet saved"), Sub(f)
-                                                                                                  alerts += 1
-                                                                                                  f.DialogResult = DialogResult.OK
-                                                                                              End Sub)
+        Using Answers(A.Fill(#2024-03-04#, "1", "0", "09:00", "Meeting", "not yet saved"), Sub(f)
+                                                                                                alerts += 1
+                                                                                                f.DialogResult = DialogResult.OK
+                                                                                            End Sub)
             A.Run(p, "ButtonActivityAdd_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(1, alerts)
@@ -265,7 +257,7 @@ Public Class ActivityGridTests
         Assert.Equal(0, p.ListUserStatCustomer.Items.Count)
         p.TabUserStatActivitiesResult.SelectedTab = p.TabStatActivitiesType
 
-        Using A.Answers(FileAnswer(csv))
+        Using Answers(FileAnswer(csv))
             A.Run(p, "ButtonUserStatExport_Click", Nothing, EventArgs.Empty)
         End Using
         Dim lines = File.ReadAllLines(csv)

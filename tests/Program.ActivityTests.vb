@@ -37,42 +37,10 @@ Public Class ActivityTests
         Return m.Invoke(target, full)
     End Function
 
-    ''' <summary>Answers the modal dialogs shown from now on, one action each, in order.</summary>
-    Friend Shared Function Answers(ParamArray acts() As Action(Of Form)) As Timer
-        Dim t As New Timer With {.Interval = 100}
-        Dim done As New HashSet(Of Form)
-        Dim ticks As Integer = 0
-        AddHandler t.Tick, Sub()
-                               ticks += 1
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not f.Modal OrElse Not f.Visible OrElse done.Contains(f) Then Continue For
-                                   If ticks > 100 OrElse done.Count >= acts.Length Then f.DialogResult = DialogResult.Cancel : Continue For
-                                   done.Add(f)
-                                   acts(done.Count - 1)(f)
-                                   Exit Sub
-                               Next
-                           End Sub
-        t.Start()
-        Return t
-    End Function
-
     Friend Shared Sub Click(f As Form, text As String)
-        f.Controls.Find("OK_Button", True).Concat(AllButtons(f).Where(Function(b) b.Text = text)).
+        f.Controls.Find("OK_Button", True).Concat(AllControls(f)).
             OfType(Of Button)().First(Function(b) b.Text = text OrElse b.Name = "OK_Button").PerformClick()
     End Sub
-
-    Private Shared Iterator Function AllButtons(c As Control) As IEnumerable(Of Control)
-        For Each x As Control In c.Controls
-            If TypeOf x Is Button Then Yield x
-            For Each y In AllButtons(x)
-                Yield y
-            Next
-        Next
-    End Function
-
-    Friend Shared ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
-    Friend Shared ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
-    Friend Shared ReadOnly Cancel As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Cancel
 
     ''' <summary>New database in dir with no password, as File/New does; two types in the settings.</summary>
     Friend Function NewProgram() As InstantForm
@@ -196,7 +164,7 @@ Public Class ActivityTests
         Dim p = NewProgram()
         p.TreeViewActivity.SelectedNode = OwnTable(p).Parent
         Using Answers(Sub(f)
-                          f.Controls.Find("TextBoxEnter", True).Concat(AllTextBoxes(f)).First().Text = "Other"
+                          f.Controls.Find("TextBoxEnter", True).Concat(AllControls(f).OfType(Of TextBox)()).First().Text = "Other"
                           f.DialogResult = DialogResult.OK
                       End Sub)
             Run(p, "ActivityBaseButtonAdd_Click", Nothing, EventArgs.Empty)
@@ -223,7 +191,7 @@ Public Class ActivityTests
             r.Selected = (r.Index = 1)
         Next
         Using Answers(Sub(f)
-                          f.Controls.OfType(Of Control)().Concat(f.Controls.Cast(Of Control)().SelectMany(Function(c) c.Controls.Cast(Of Control)())).OfType(Of ComboBox)().First().Text = "Other"
+                          AllControls(f).OfType(Of ComboBox)().First().Text = "Other"
                           f.DialogResult = DialogResult.OK
                       End Sub, Yes, Ok)
             Run(p, "ButtonActivityMove_Click", Nothing, EventArgs.Empty)
@@ -235,14 +203,5 @@ Public Class ActivityTests
         Assert.Equal("moves", grid.Rows(0).Cells(7).Value)
         Assert.Contains("moves", File.ReadAllText(dir & "Activities.xml"))
     End Sub
-
-    Private Shared Iterator Function AllTextBoxes(c As Control) As IEnumerable(Of Control)
-        For Each x As Control In c.Controls
-            If TypeOf x Is TextBox Then Yield x
-            For Each y In AllTextBoxes(x)
-                Yield y
-            Next
-        Next
-    End Function
 
 End Class

@@ -38,14 +38,6 @@ Public Class DatabaseTests
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
 
-    Private Shared Function Answers(ParamArray acts() As Action(Of Form)) As Timer
-        Return ActivityTests.Answers(acts)
-    End Function
-
-    Private Shared ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
-    Private Shared ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
-    Private Shared ReadOnly No As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.No
-
     Private Shared Function Typed(text As String) As Action(Of Form)
         Return Sub(f)
                    f.Controls.Find("TextInfo", True)(0).Text = text
@@ -88,15 +80,6 @@ Public Class DatabaseTests
             Assert.True(CBool(Run(p, "NewDataBase")))
         End Using
         Return p
-    End Function
-
-    Private Shared Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
-        For Each x As Control In c.Controls
-            Yield x
-            For Each y In AllControls(x)
-                Yield y
-            Next
-        Next
     End Function
 
     Private Shared Function UserNode(p As InstantForm) As TreeNode

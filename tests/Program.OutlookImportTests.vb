@@ -30,20 +30,20 @@ Public Class OutlookImportTests
         Dim p = act.NewProgram()
         p.TreeViewActivity.SelectedNode = A.OwnTable(p)
         Dim listed As Integer = -1
-        ' the list dialog opens inside the activity dialog's answer: a timer of its own answers it
-        Using A.Answers(Sub(f)
-                            Using DialogsTests.Answer(Of Form)(Sub(d)
-                                                                   Dim list = DialogsTests.Find(Of ListView)(d, listName)
-                                                                   listed = list.Items.Count
-                                                                   list.Items(0).Checked = True
-                                                                   DialogsTests.Find(Of Button)(d, "OK_Button").PerformClick()
-                                                               End Sub, Function(d) d.Controls.Find(listName, True).Length > 0)
-                                A.Run(f, importHandler, Nothing, EventArgs.Empty)
-                            End Using
-                            ' the type is the user's choice: OK waits for it
-                            CType(f, ActivityForm).ListActivityType.SelectedItem = "Meeting"
-                            CType(f, ActivityForm).OK_Button.PerformClick()
-                        End Sub)
+        ' the list dialog opens inside the activity dialog's answer: a call of its own answers it
+        Using Answers(Sub(f)
+                          Using Answers(Sub(d)
+                                            Dim list = Find(Of ListView)(d, listName)
+                                            listed = list.Items.Count
+                                            list.Items(0).Checked = True
+                                            Find(Of Button)(d, "OK_Button").PerformClick()
+                                        End Sub)
+                              A.Run(f, importHandler, Nothing, EventArgs.Empty)
+                          End Using
+                          ' the type is the user's choice: OK waits for it
+                          CType(f, ActivityForm).ListActivityType.SelectedItem = "Meeting"
+                          CType(f, ActivityForm).OK_Button.PerformClick()
+                      End Sub)
             A.Run(p, "ButtonActivityAdd_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(1, listed)

@@ -6,7 +6,7 @@ Imports Xunit
 
 ''' <summary>
 ''' The program's start, its settings lists, languages, trace log and error list, run as the
-''' menus and buttons run them; modal dialogs are answered by ActivityTests' timer.
+''' menus and buttons run them; modal dialogs are answered by a timer (Answers).
 ''' </summary>
 Public Class SettingsLanguageTests
 
@@ -90,13 +90,13 @@ Public Class SettingsLanguageTests
         Dim dir As String = FreshDataFolder()
         Try
             Dim p = StartProgram()
-            Using ActivityTests.Answers(Sub(f)
-                                            Dim d = CType(f, LanguageDialog)
-                                            d.DataGridApplication.Rows(13).Cells(1).Value = "Choisir un dossier"
-                                            d.ButtonApplyApplicationChange.PerformClick()
-                                            Assert.False(d.dataGridApplicationChanged)
-                                            d.BeginInvoke(New Action(AddressOf d.ButtonRecord.PerformClick))
-                                        End Sub, ActivityTests.Yes, Sub(busy) Return)
+            Using Answers(Sub(f)
+                              Dim d = CType(f, LanguageDialog)
+                              d.DataGridApplication.Rows(13).Cells(1).Value = "Choisir un dossier"
+                              d.ButtonApplyApplicationChange.PerformClick()
+                              Assert.False(d.dataGridApplicationChanged)
+                              d.BeginInvoke(New Action(AddressOf d.ButtonRecord.PerformClick))
+                          End Sub, Yes, Sub(busy) Return)
                 p.DisplayMenuItemLanguage.PerformClick()
             End Using
             p.Dispose()
@@ -114,10 +114,10 @@ Public Class SettingsLanguageTests
         Try
             Dim p = StartProgram()
             Dim title As String = Nothing
-            Using ActivityTests.Answers(Sub(f)
-                                            title = f.Text
-                                            f.DialogResult = DialogResult.Cancel
-                                        End Sub)
+            Using Answers(Sub(f)
+                              title = f.Text
+                              f.DialogResult = DialogResult.Cancel
+                          End Sub)
                 ActivityTests.Run(p, "InstantForm_KeyUp", p, New KeyEventArgs(Keys.L Or Keys.Control Or Keys.Alt))
             End Using
             Assert.EndsWith(": InstantForm", title)
@@ -142,20 +142,20 @@ Public Class SettingsLanguageTests
             Assert.True(source.Rename("English", "Espanol"))
             Assert.True(source.WriteToFile(other, False, True))
             Dim editor As LanguageDialog = Nothing
-            Using ActivityTests.Answers(Sub(f)
-                                            editor = CType(f, LanguageDialog)
-                                            editor.BeginInvoke(New Action(AddressOf editor.ButtonMergeDatabase.PerformClick))
-                                        End Sub,
-                                        Sub(merge)
-                                            ActivityTests.Run(merge, "DisplayDatabaseToLoad", other)
-                                            ActivityTests.Click(merge, "OK")
-                                            Dim later As New Timer With {.Interval = 500}
-                                            AddHandler later.Tick, Sub()
-                                                                       later.Stop()
-                                                                       editor.ButtonRecord.PerformClick()
-                                                                   End Sub
-                                            later.Start()
-                                        End Sub, Sub(busy) Return)
+            Using Answers(Sub(f)
+                              editor = CType(f, LanguageDialog)
+                              editor.BeginInvoke(New Action(AddressOf editor.ButtonMergeDatabase.PerformClick))
+                          End Sub,
+                          Sub(merge)
+                              ActivityTests.Run(merge, "DisplayDatabaseToLoad", other)
+                              ActivityTests.Click(merge, "OK")
+                              Dim later As New Timer With {.Interval = 500}
+                              AddHandler later.Tick, Sub()
+                                                         later.Stop()
+                                                         editor.ButtonRecord.PerformClick()
+                                                     End Sub
+                              later.Start()
+                          End Sub, Sub(busy) Return)
                 p.DisplayMenuItemLanguage.PerformClick()
             End Using
             p.Dispose()
@@ -197,7 +197,7 @@ Public Class SettingsLanguageTests
         Try
             Dim p = StartProgram()
             p.defaultMainDir = dir
-            Using ActivityTests.Answers(Sub(f) ActivityTests.Click(f, "OK"), ActivityTests.Cancel)
+            Using Answers(Sub(f) ActivityTests.Click(f, "OK"), Cancel)
                 Assert.True(CBool(ActivityTests.Run(p, "NewDataBase")))
             End Using
             p.ListSetDefaultCustomer.Items.Add("Acme").SubItems.Add("AC")
@@ -206,12 +206,12 @@ Public Class SettingsLanguageTests
             ' An empty status label is refused with message 66 and nothing is saved
             p.ActivityStatus5Text.Text = " "
             Dim shown As String = Nothing
-            Using ActivityTests.Answers(Sub(f)
-                                            ' Mono's message box draws its text itself
-                                            shown = String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-                                                Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))))
-                                            f.DialogResult = DialogResult.OK
-                                        End Sub)
+            Using Answers(Sub(f)
+                              ' Mono's message box draws its text itself
+                              shown = String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                  Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) CStr(x.GetValue(f))))
+                              f.DialogResult = DialogResult.OK
+                          End Sub)
                 ActivityTests.Run(p, "ButtonOkSetting_Click", Nothing, EventArgs.Empty)
             End Using
             Assert.Contains(LanguageMgnt.GetFormMessage("InstantForm", 66), shown)
@@ -220,17 +220,17 @@ Public Class SettingsLanguageTests
 
             p.ActivityStatus5Text.Text = "Done"
             ActivityTests.Run(p, "ButtonOkSetting_Click", Nothing, EventArgs.Empty)
-            Using ActivityTests.Answers(ActivityTests.Yes)
+            Using Answers(Yes)
                 ActivityTests.Run(p, "CloseDataBase")
             End Using
             p.ListSetDefaultCustomer.Items.Clear()
             p.ActivityStatus3Text.Text = ""
 
             ' Opened again, the lists and status labels come back from the database
-            Using ActivityTests.Answers(Sub(f)
-                                            f.Controls.Find("UsernameTextBox", True)(0).Text = LanguageMgnt.GetMessage(75, Nothing)
-                                            f.DialogResult = DialogResult.OK
-                                        End Sub)
+            Using Answers(Sub(f)
+                              f.Controls.Find("UsernameTextBox", True)(0).Text = LanguageMgnt.GetMessage(75, Nothing)
+                              f.DialogResult = DialogResult.OK
+                          End Sub)
                 Assert.True(CBool(ActivityTests.Run(p, "OpenDataBase", dir)))
             End Using
             Assert.Equal("Acme", p.ListSetDefaultCustomer.Items(0).Text)
@@ -252,11 +252,11 @@ Public Class SettingsLanguageTests
             Assert.True(p.ButtonStatusTraceDisplay.Enabled)
             ActivityTests.Run(p, "DisplayAbout", True)
             Dim rows As Integer = 0
-            Using ActivityTests.Answers(Sub(f)
-                                            rows = f.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.Find("DataGridLog", True).Concat({c})).
-                                                OfType(Of DataGridView)().Sum(Function(g) g.Rows.Count)
-                                            f.DialogResult = DialogResult.OK
-                                        End Sub)
+            Using Answers(Sub(f)
+                              rows = f.Controls.OfType(Of Control)().SelectMany(Function(c) c.Controls.Find("DataGridLog", True).Concat({c})).
+                                  OfType(Of DataGridView)().Sum(Function(g) g.Rows.Count)
+                              f.DialogResult = DialogResult.OK
+                          End Sub)
                 p.ButtonStatusTraceDisplay.PerformClick()
             End Using
             Assert.True(rows > 0)
@@ -265,12 +265,12 @@ Public Class SettingsLanguageTests
             ErrorListMgnt.addError("Test- recorded error|detail")
             Assert.True(p.ButtonStatusError.Enabled)
             Dim errors As String = Nothing
-            Using ActivityTests.Answers(Sub(f)
-                                            errors = String.Join(" ", f.Controls.Find("DataGridError", True).OfType(Of DataGridView)().
-                                                SelectMany(Function(g) g.Rows.Cast(Of DataGridViewRow)()).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)()).
-                                                Select(Function(c) CStr(c.Value)))
-                                            f.DialogResult = DialogResult.OK
-                                        End Sub)
+            Using Answers(Sub(f)
+                              errors = String.Join(" ", f.Controls.Find("DataGridError", True).OfType(Of DataGridView)().
+                                  SelectMany(Function(g) g.Rows.Cast(Of DataGridViewRow)()).SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)()).
+                                  Select(Function(c) CStr(c.Value)))
+                              f.DialogResult = DialogResult.OK
+                          End Sub)
                 p.ButtonStatusError.PerformClick()
             End Using
             Assert.Contains("Test- recorded error", errors)
