@@ -50,7 +50,6 @@ Partial Public Class LibraryCallsTests
         Assert.Null(back)
     End Sub
 
-    ' Issue 3: the dictionary round trip (DataList) through the module's own save/load calls.
     <Fact>
     Public Sub DictionarySavedToXmlIsLoadedBack()
         Dim serial As New ListMgnt.SerialDictionaryXml()
@@ -77,7 +76,6 @@ Partial Public Class LibraryCallsTests
         Return String.Join(",", nodes.Cast(Of TreeNode)().Select(Function(n) $"{n.Name}:{n.Text}:{n.Tag}({Shape(n.Nodes)})"))
     End Function
 
-    ' Issue 3: the tree-to-XML round trip (DataTree/DataNode) through the module's own save/load calls.
     <Fact>
     Public Sub TreeSavedToXmlIsLoadedBack()
         Dim serial As New TreeViewXmlMgnt.SerialTreeXml()
@@ -96,21 +94,13 @@ Partial Public Class LibraryCallsTests
         Assert.Equal(Shape(tree.Nodes), Shape(again.Nodes))
     End Sub
 
-    <Fact>
-    Public Sub CompressedFileIsUncompressedToTheOriginal()
-        Dim original As String = TempFile("data.txt", String.Concat(Enumerable.Repeat("activity;hours;" & vbCrLf, 500)))
-        Assert.True(FileMgnt.CompressFile(original, TempFile("data.gz")))
-        Assert.True(New FileInfo(TempFile("data.gz")).Length < New FileInfo(original).Length)
-        Assert.True(FileMgnt.UncompressFile(TempFile("data.gz"), TempFile("back.txt")))
-        Assert.Equal(File.ReadAllBytes(original), File.ReadAllBytes(TempFile("back.txt")))
-    End Sub
-
-    ' Plain gzip both ways: what the library writes, any gzip reads, and the other way round.
+    ' Plain gzip both ways: what the library writes is smaller and any gzip reads it, and the other way round.
     <Fact>
     Public Sub CompressionIsPlainGzip()
-        Dim original As Byte() = Text.Encoding.UTF8.GetBytes("gzip payload")
+        Dim original As Byte() = Text.Encoding.UTF8.GetBytes(String.Concat(Enumerable.Repeat("activity;hours;" & vbCrLf, 500)))
         File.WriteAllBytes(TempFile("in.bin"), original)
         Assert.True(FileMgnt.CompressFile(TempFile("in.bin"), TempFile("lib.gz")))
+        Assert.True(New FileInfo(TempFile("lib.gz")).Length < original.Length)
         Using gz As New GZipStream(File.OpenRead(TempFile("lib.gz")), CompressionMode.Decompress), ms As New MemoryStream()
             gz.CopyTo(ms)
             Assert.Equal(original, ms.ToArray())

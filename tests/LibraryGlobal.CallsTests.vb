@@ -105,17 +105,6 @@ c.stop()
         Find(Of Button)(d, "OK_Button").PerformClick()
     End Sub
 
-    <Fact>
-    Public Sub MailDialogSendsToLocalServer()
-        PreferencesMgnt.StartPreferences(TempFile("prefs.xml"))
-        Using smtp As New LocalSmtp(tmp)
-            Using Answers(Sub(d) SendFromDialog(d, smtp.Port))
-                Assert.True(EmailMgnt.DisplaySendMail("127.0.0.1", "user", "secret", "from@example.com", "to@example.com", "Weekly report", "Hours: 37"))
-            End Using
-            Assert.Equal(Tuple.Create("SUBJECT:Weekly report", "BODY:Hours: 37"), smtp.Received())
-        End Using
-    End Sub
-
     ' The settings come back from the preferences at the next call, the password kept encrypted.
     <Fact>
     Public Sub MailSettingsAreKeptWithThePasswordEncrypted()
@@ -124,7 +113,7 @@ c.stop()
             Using Answers(Sub(d) SendFromDialog(d, smtp.Port))
                 Assert.True(EmailMgnt.DisplaySendMail("127.0.0.1", "user", "s3cret!", "from@example.com", "to@example.com", "First", "One"))
             End Using
-            smtp.Received()
+            Assert.Equal(Tuple.Create("SUBJECT:First", "BODY:One"), smtp.Received())
 
             Dim stored As String = PreferencesMgnt.GetPreferences("TextPassword", "", EmailMgnt.XmlEmail)
             Assert.NotEqual("s3cret!", stored)

@@ -204,12 +204,17 @@ Public Class DialogsTests
     End Sub
 
     <Fact>
-    Public Sub FontSelectionReturnsTheFontOnOk()
+    Public Sub FontSelectionReturnsTheFontChosenOnOk()
         Dim chosen As New Font(FontFamily.GenericSansSerif, 11)
-        Using Answers(Sub(f) f.AcceptButton.PerformClick())
+        Using Answers(Sub(f)
+                          ' the size list shows the caller's size; the user picks 14
+                          Dim sizes = AllControls(f).OfType(Of ListBox)().First(Function(l) l.Text = "11")
+                          sizes.SelectedIndex = sizes.Items.Cast(Of Object)().Select(Function(x) x.ToString()).ToList().IndexOf("14")
+                          f.AcceptButton.PerformClick()
+                      End Sub)
             Assert.True(DialogMgnt.DialogFontSelection(chosen))
         End Using
-        Assert.NotNull(chosen)
+        Assert.Equal(14.0F, chosen.Size)
     End Sub
 
     <Fact>
@@ -241,16 +246,20 @@ Public Class DialogsTests
     End Sub
 
     <Fact>
-    Public Sub DateInfoDialogGivesTodayAndTheText()
+    Public Sub DateInfoDialogGivesThePickedDateAndTheTextOnceTyped()
         Using dlg As New DialogDateInfo
+            Dim okBeforeText As Boolean = True
             Using Answers(Sub(f)
+                              okBeforeText = Find(Of Button)(f, "OK_Button").Enabled
+                              Find(Of DateTimePicker)(f, "DateInfo").Value = #2024-03-05#
                               Find(Of TextBox)(f, "TextInfo").Text = "met"
                               Find(Of Button)(f, "OK_Button").PerformClick()
                           End Sub)
                 Assert.Equal(DialogResult.OK, dlg.ShowDialog())
             End Using
-            Assert.Equal(Today, Find(Of DateTimePicker)(dlg, "DateInfo").Value.Date)
-            Assert.Equal("met", Find(Of TextBox)(dlg, "TextInfo").Text)
+            Assert.False(okBeforeText)
+            Assert.Equal(#2024-03-05#, dlg.DateInfo.Value.Date)
+            Assert.Equal("met", dlg.TextInfo.Text)
         End Using
     End Sub
 

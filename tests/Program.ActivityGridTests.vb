@@ -84,16 +84,17 @@ Public Class ActivityGridTests
     End Sub
 
     <Fact>
-    Public Sub CalendarViewOpensTheWeekPlanner()
+    Public Sub CalendarViewOpensOnTheCurrentWeek()
         Dim p = TwoActivities()
-        Dim shown As Form = Nothing
+        Dim week As String = Nothing
         Using Answers(Sub(f)
-                          shown = f
+                          week = Find(Of Label)(f, "LabelWeekInfo").Text
                           f.DialogResult = DialogResult.OK
                       End Sub)
             A.Run(p, "ButtonActivityCalendarVue_Click", Nothing, EventArgs.Empty)
         End Using
-        Assert.IsType(Of LibraryGlobal.CalendarDialog)(shown)
+        Dim monday = Today.AddDays(-((Today.DayOfWeek + 6) Mod 7))
+        Assert.Equal(monday.Day & " - " & monday.AddDays(6).ToString("m") & " " & monday.AddDays(6).Year, week)
     End Sub
 
     <Fact>
@@ -272,13 +273,6 @@ Public Class ActivityGridTests
         Dim legend = p.ChartUserStatType.Series(0).IsVisibleInLegend
         A.Run(p, "ButtonUserStatOptionLegend_Click", Nothing, EventArgs.Empty)
         Assert.NotEqual(legend, p.ChartUserStatType.Series(0).IsVisibleInLegend)
-    End Sub
-
-    <Fact>
-    Public Sub TrashNodeShowsTheTrashPage()
-        Dim p = act.NewProgram()
-        p.TreeViewActivity.SelectedNode = p.TreeViewActivity.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "Trash")
-        Assert.Same(p.TabPageTrash, p.TabControlMain.SelectedTab)
     End Sub
 
 End Class

@@ -160,6 +160,10 @@ Public Class DatabaseTests
             Run(p, "ButtonAccountDelete_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(1, p.ListViewAccount.Items.Count)
+        ' A second user gets the base administration flag.
+        Using Answers(Account("Ann", "ann", "pw", True))
+            Run(p, "ButtonAccountAdd_Click", Nothing, EventArgs.Empty)
+        End Using
         Run(p, "ButtonAccountSave_Click", Nothing, EventArgs.Empty)
         Assert.Contains("secret", File.ReadAllText(dir & "Instant.xml"))
 
@@ -181,17 +185,8 @@ Public Class DatabaseTests
         Run(p, "ButtonOkProfile_Click", Nothing, EventArgs.Empty)
         Assert.Contains("Robert", File.ReadAllText(dir & "Activity-bob.xml"))
         Assert.Contains("secret2", File.ReadAllText(dir & "Instant.xml"))
-    End Sub
 
-    <Fact>
-    Public Sub UserWithTheBaseAdministrationFlagMayChangeTheLists()
-        Dim p = NewDatabase("Pw1234")
-        Run(p, "DisplayAccount", UserNode(p), True)
-        Using Answers(Account("Ann", "ann", "pw", True), Ok)
-            Run(p, "ButtonAccountAdd_Click", Nothing, EventArgs.Empty)
-        End Using
-        Run(p, "ButtonAccountSave_Click", Nothing, EventArgs.Empty)
-
+        ' The user with the flag may change the lists, still without the administrator's mode.
         Assert.True(Reopen(p, Login("ann", "pw")))
         Assert.False(CBool(Field(p, "modeAdministrator")))
         Assert.True(CBool(Run(p, "isRightToChangeList")))
@@ -249,21 +244,6 @@ Public Class DatabaseTests
         Assert.True(File.Exists(bk & "2_Instant_bak.xml"))
         Assert.False(File.Exists(bk & "3_Instant_bak.xml"))
         Assert.Empty(Directory.GetFiles(bk, "Instant_bak_*"))
-    End Sub
-
-    <Fact>
-    Public Sub BackupRotationShiftsCopiesAndDropsTheOldest()
-        Directory.CreateDirectory(dir)
-        Dim f = dir & "data.xml"
-        For i As Integer = 1 To 4
-            File.WriteAllText(f, "v" & i)
-            Assert.True(FileSystem.RotaBackupFile(f, 3, dir & "rota"))
-        Next
-        Dim r = dir & "rota" & Path.DirectorySeparatorChar
-        Assert.Equal("v4", File.ReadAllText(r & "1_data_bak.xml"))
-        Assert.Equal("v3", File.ReadAllText(r & "2_data_bak.xml"))
-        Assert.Equal("v2", File.ReadAllText(r & "3_data_bak.xml"))
-        Assert.Equal(3, Directory.GetFiles(r).Length)
     End Sub
 
     <Fact>
