@@ -194,6 +194,22 @@ Public Class ActivityGridTests
         End Using
         Assert.Single(said)
         Assert.NotEqual("", table.Text)
+
+        ' the title of another table is taken
+        p.TreeViewActivity.SelectedNode = table.Parent
+        Using Answers(Sub(f)
+                          Find(Of TextBox)(f, "TextInfo").Text = "Other"
+                          f.DialogResult = DialogResult.OK
+                      End Sub)
+            A.Run(p, "ActivityBaseButtonAdd_Click", Nothing, EventArgs.Empty)
+        End Using
+        p.TreeViewActivity.SelectedNode = table
+        p.TextActivityTitle.Text = "Other"
+        Using Answers(say)
+            A.Run(p, "TextActivityTitle_KeyDown", Nothing, New KeyEventArgs(Keys.Enter))
+        End Using
+        Assert.Equal(2, said.Count)
+        Assert.NotEqual("Other", table.Text)
     End Sub
 
     <Fact>

@@ -115,6 +115,17 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub RecentFileMenuReopensTheNewDatabase()
+        Dim p = NewDatabase("")
+        Assert.True(p.FileMenuRecentFile1.Available)
+        Using Answers(Login(Nothing, "x", True))
+            p.FileMenuRecentFile1.PerformClick()
+        End Using
+        Assert.Equal(dir & "Instant.xml", p.defaultDataBase)
+        Assert.True(p.TreeViewActivity.Nodes.Count > 0)
+    End Sub
+
+    <Fact>
     Public Sub OpenLastFileOptionReopensTheDatabaseAtTheNextStart()
         Dim p = NewDatabase("")
         ' Each click toggles the option and stores the open database's folder.

@@ -200,7 +200,13 @@ Public Class SettingsLanguageTests
             Using Answers(Sub(f) ActivityTests.Click(f, "OK"), Cancel)
                 Assert.True(CBool(ActivityTests.Run(p, "NewDataBase")))
             End Using
-            p.ListSetDefaultCustomer.Items.Add("Acme").SubItems.Add("AC")
+            Using Answers(Sub(f)
+                              Find(Of TextBox)(f, "TextInfo1").Text = "Acme"
+                              Find(Of TextBox)(f, "TextInfo2").Text = "AC"
+                              Find(Of Button)(f, "OK_Button").PerformClick()
+                          End Sub)
+                p.ToolSetDefaultListCustomerAdd.PerformClick()
+            End Using
             p.ActivityStatus3Text.Text = "Waiting"
 
             ' An empty status label is refused with message 66 and nothing is saved
