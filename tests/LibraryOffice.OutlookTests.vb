@@ -22,15 +22,11 @@ Public Class OutlookTests
 
     Private Sub AddAppointment(subject As String, start As Date, minutes As Integer,
                                Optional state As Outlook.OlRecurrenceState = Outlook.OlRecurrenceState.olApptNotRecurring)
-        Dim item As Outlook.AppointmentItem = New Outlook.Application().CreateItem(Outlook.OlItemType.olAppointmentItem)
-        item.Subject = subject : item.Start = start : item.Duration = minutes : item.RecurrenceState = state
-        item.Save()
+        AddToOutlookStore(<AppointmentItem Subject=<%= subject %> Start=<%= start %> End=<%= start.AddMinutes(minutes) %> RecurrenceState=<%= state %>/>)
     End Sub
 
     Private Sub AddTask(subject As String, start As Date, status As Outlook.OlTaskStatus, Optional completed As Date = #1/1/4501#)
-        Dim item As Outlook.TaskItem = New Outlook.Application().CreateItem(Outlook.OlItemType.olTaskItem)
-        item.Subject = subject : item.StartDate = start : item.Status = status : item.DateCompleted = completed : item.TotalWork = 90
-        item.Save()
+        AddToOutlookStore(<TaskItem Subject=<%= subject %> StartDate=<%= start %> Status=<%= status %> DateCompleted=<%= completed %> TotalWork="90"/>)
     End Sub
 
     <Fact>

@@ -3,7 +3,6 @@ Imports System.Windows.Forms
 Imports InstantQuantifier
 Imports Xunit
 Imports A = Tests.ActivityTests
-Imports Outlook = Microsoft.Office.Interop.Outlook
 
 ''' <summary>
 ''' The activity dialog's Outlook imports, run from Add on the activity grid against the Outlook
@@ -52,12 +51,8 @@ Public Class OutlookImportTests
 
     <Fact>
     Public Sub CalendarImportFillsTheActivityFromTheCheckedAppointment()
-        Dim item As Outlook.AppointmentItem = New Outlook.Application().CreateItem(Outlook.OlItemType.olAppointmentItem)
-        item.Subject = "Review" : item.Location = "Room 2" : item.Start = day.AddHours(10) : item.Duration = 90
-        item.Save()
-        item = New Outlook.Application().CreateItem(Outlook.OlItemType.olAppointmentItem)
-        item.Subject = "Weekly" : item.Start = day.AddHours(8) : item.Duration = 30 : item.RecurrenceState = Outlook.OlRecurrenceState.olApptMaster
-        item.Save()
+        AddToOutlookStore(<AppointmentItem Subject="Review" Location="Room 2" Start=<%= day.AddHours(10) %> End=<%= day.AddHours(11.5) %>/>,
+                          <AppointmentItem Subject="Weekly" Start=<%= day.AddHours(8) %> End=<%= day.AddHours(8.5) %> RecurrenceState="olApptMaster"/>)
 
         Dim row = AddImported("ToolBarOfficeImportCalendar_Click", "ListOulookCalendar")
         Assert.Equal(Format(day, "yyyy/MM/dd"), row.Cells(0).Value)
@@ -68,9 +63,7 @@ Public Class OutlookImportTests
 
     <Fact>
     Public Sub TaskImportFillsTheActivityAndItsStatusFromTheCheckedTask()
-        Dim task As Outlook.TaskItem = New Outlook.Application().CreateItem(Outlook.OlItemType.olTaskItem)
-        task.Subject = "Report" : task.StartDate = day.AddDays(-2).AddHours(9) : task.Status = Outlook.OlTaskStatus.olTaskInProgress : task.TotalWork = 45
-        task.Save()
+        AddToOutlookStore(<TaskItem Subject="Report" StartDate=<%= day.AddDays(-2).AddHours(9) %> Status="olTaskInProgress" TotalWork="45"/>)
 
         Dim row = AddImported("ToolBarOfficeImportTask_Click", "ListOulookTask")
         Assert.Equal(Format(day.AddDays(-2), "yyyy/MM/dd"), row.Cells(0).Value)

@@ -1,8 +1,9 @@
+Imports System.IO
 Imports System.Windows.Forms
 
 ''' <summary>
-''' What the test classes share: the answerer of modal dialogs, the actions it is given most and the control
-''' walker.
+''' What the test classes share: the answerer of modal dialogs, the actions it is given most, the control
+''' walker, and the filling of the Outlook stand-in's store.
 ''' </summary>
 Friend Module Helpers
 
@@ -57,5 +58,16 @@ Friend Module Helpers
     Friend Function Find(Of T As Control)(f As Control, name As String) As T
         Return CType(f.Controls.Find(name, True)(0), T)
     End Function
+
+    ''' <summary>
+    ''' Adds items to the Outlook stand-in's store file named by OUTLOOK_STANDIN_STORE, as a run fills it
+    ''' (the format is in the header of stubs/Outlook/Application.vb).
+    ''' </summary>
+    Friend Sub AddToOutlookStore(ParamArray items() As XElement)
+        Dim store As String = Environment.GetEnvironmentVariable("OUTLOOK_STANDIN_STORE")
+        Dim root As XElement = If(File.Exists(store), XDocument.Load(store).Root, <OutlookStore/>)
+        root.Add(items)
+        root.Save(store)
+    End Sub
 
 End Module

@@ -1,12 +1,13 @@
 ' Stand-in for Microsoft Outlook (its interop assembly Microsoft.Office.Interop.Outlook), which can't be had here.
 ' Only what LibraryOffice uses: the Application (also made by CreateObject("Outlook.Application")), its session's
-' Calendar and Tasks folders, and the items and mails it creates.
+' Calendar and Tasks folders with their items, and the mails it creates.
 '
 ' The store: every Application shares one Calendar, one Tasks and one Drafts folder (Drafts gets the mails shown
 ' with Display). When the environment variable OUTLOOK_STANDIN_STORE names an XML file, the store is read from it
-' when an Application is made (if the file is new or changed) and written back each time an item is saved or a mail
-' displayed, so a run can fill it before starting the program. One element per item, its properties as attributes,
-' dates written yyyy-MM-ddTHH:mm:ss, enums by name; a property left out keeps its default (an unset date is 1/1/4501):
+' when an Application is made (if the file is new or changed) and written back each time a mail is displayed, so a
+' run fills it with appointments and tasks before starting the program. One element per item, its settable
+' properties as attributes, dates written yyyy-MM-ddTHH:mm:ss, enums by name; a property left out keeps its default
+' (an unset date is 1/1/4501):
 '   <OutlookStore>
 '     <AppointmentItem Subject="Review" Location="Room 2" Start="2024-05-07T10:00:00" End="2024-05-07T11:00:00" RecurrenceState="olApptNotRecurring" />
 '     <TaskItem Subject="Report" StartDate="2024-05-06T09:00:00" Status="olTaskInProgress" TotalWork="90" />
@@ -26,12 +27,11 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Public ReadOnly Property Session As New [NameSpace]
 
+        ''' <summary>
+        ''' A new mail: the only kind of item LibraryOffice creates.
+        ''' </summary>
         Public Function CreateItem(ByVal ItemType As OlItemType) As Object
-            Select Case ItemType
-                Case OlItemType.olAppointmentItem : Return New AppointmentItem
-                Case OlItemType.olTaskItem : Return New TaskItem
-                Case Else : Return New MailItem
-            End Select
+            Return New MailItem
         End Function
 
     End Class
@@ -100,7 +100,7 @@ Namespace Microsoft.Office.Interop.Outlook
                     Dim item As Object = Activator.CreateInstance(GetType(MAPIFolder).Assembly.GetType(GetType(MAPIFolder).Namespace & "." & element.Name.LocalName, True))
                     For Each attribute In element.Attributes
                         Dim prop = item.GetType.GetProperty(attribute.Name.LocalName)
-                        If prop Is Nothing Then Throw New IO.InvalidDataException("Unknown property in " & path & ": " & element.Name.LocalName & "." & attribute.Name.LocalName)
+                        If prop Is Nothing OrElse Not prop.CanWrite Then Throw New IO.InvalidDataException("Unknown property in " & path & ": " & element.Name.LocalName & "." & attribute.Name.LocalName)
                         prop.SetValue(item, If(prop.PropertyType.IsEnum, [Enum].Parse(prop.PropertyType, attribute.Value),
                                                Convert.ChangeType(attribute.Value, prop.PropertyType, CultureInfo.InvariantCulture)))
                     Next
@@ -117,7 +117,8 @@ Namespace Microsoft.Office.Interop.Outlook
         End Sub
 
         ''' <summary>
-        ''' Puts the item in its folder (once) and writes the whole store to its file.
+        ''' Puts the item in its folder (once) and writes the whole store to its file: every item with its settable
+        ''' properties, as Load reads them.
         ''' </summary>
         Friend Sub Save(ByVal item As Object)
             Dim folder As MAPIFolder = FolderOf(item)
@@ -128,7 +129,7 @@ Namespace Microsoft.Office.Interop.Outlook
             Dim root As New XElement("OutlookStore")
             For Each anItem In Calendar.List.Concat(Tasks.List).Concat(Drafts.List)
                 Dim node As New XElement(anItem.GetType.Name)
-                For Each prop In anItem.GetType.GetProperties
+                For Each prop In anItem.GetType.GetProperties.Where(Function(p) p.CanWrite OrElse p.PropertyType Is GetType(Attachments))
                     Dim value As Object = prop.GetValue(anItem)
                     If TypeOf value Is Date Then
                         node.SetAttributeValue(prop.Name, CDate(value).ToString("s", CultureInfo.InvariantCulture))

@@ -10,8 +10,6 @@ Namespace Microsoft.Office.Interop.Outlook
 
     Public Enum OlItemType
         olMailItem = 0
-        olAppointmentItem = 1
-        olTaskItem = 3
     End Enum
 
     Public Enum OlImportance

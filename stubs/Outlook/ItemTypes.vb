@@ -1,6 +1,6 @@
 ' Stand-in for Microsoft Outlook (its interop assembly Microsoft.Office.Interop.Outlook), which can't be had here.
-' The appointment, task and mail items, with the properties LibraryOffice reads or sets. Save puts an item in its
-' folder of the shared store (see Application.vb).
+' The appointment, task and mail items, with the properties LibraryOffice reads or sets. Display puts a mail in the
+' shared store (see Application.vb).
 
 Namespace Microsoft.Office.Interop.Outlook
 
@@ -16,22 +16,13 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Property LastModificationTime As Date = OutlookStore.None
 
         ''' <summary>
-        ''' Minutes from Start to End; setting it moves End.
+        ''' Minutes from Start to End.
         ''' </summary>
-        Public Property Duration As Integer
+        Public ReadOnly Property Duration As Integer
             Get
                 Return CInt(([End] - Start).TotalMinutes)
             End Get
-            Set(ByVal value As Integer)
-                [End] = Start.AddMinutes(value)
-            End Set
         End Property
-
-        Public Sub Save()
-            If CreationTime = OutlookStore.None Then CreationTime = Now
-            LastModificationTime = Now
-            OutlookStore.Save(Me)
-        End Sub
 
     End Class
 
@@ -49,12 +40,6 @@ Namespace Microsoft.Office.Interop.Outlook
         Public Property ToDoTaskOrdinal As Date = OutlookStore.None
         Public Property CreationTime As Date = OutlookStore.None
         Public Property LastModificationTime As Date = OutlookStore.None
-
-        Public Sub Save()
-            If CreationTime = OutlookStore.None Then CreationTime = Now
-            LastModificationTime = Now
-            OutlookStore.Save(Me)
-        End Sub
 
     End Class
 
