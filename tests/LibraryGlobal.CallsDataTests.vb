@@ -52,7 +52,6 @@ Partial Public Class LibraryCallsTests
         Assert.Null(back)
     End Sub
 
-    ' Issue 3: the dictionary round trip (DataList) through the module's own save/load calls.
     <Fact>
     Public Sub DictionarySavedToXmlIsLoadedBack()
         Dim serial As New ListMgnt.SerialDictionaryXml()
@@ -79,7 +78,6 @@ Partial Public Class LibraryCallsTests
         Return String.Join(",", nodes.Cast(Of TreeNode)().Select(Function(n) $"{n.Name}:{n.Text}:{n.Tag}({Shape(n.Nodes)})"))
     End Function
 
-    ' Issue 3: the tree-to-XML round trip (DataTree/DataNode) through the module's own save/load calls.
     <Fact>
     Public Sub TreeSavedToXmlIsLoadedBack()
         Dim serial As New TreeViewXmlMgnt.SerialTreeXml()
@@ -98,21 +96,13 @@ Partial Public Class LibraryCallsTests
         Assert.Equal(Shape(tree.Nodes), Shape(again.Nodes))
     End Sub
 
-    <Fact>
-    Public Sub CompressedFileIsUncompressedToTheOriginal()
-        Dim original As String = TempFile("data.txt", String.Concat(Enumerable.Repeat("activity;hours;" & vbCrLf, 500)))
-        Assert.True(FileMgnt.CompressFile(original, TempFile("data.gz")))
-        Assert.True(New FileInfo(TempFile("data.gz")).Length < New FileInfo(original).Length)
-        Assert.True(FileMgnt.UncompressFile(TempFile("data.gz"), TempFile("back.txt")))
-        Assert.Equal(File.ReadAllBytes(original), File.ReadAllBytes(TempFile("back.txt")))
-    End Sub
-
-    ' Plain gzip both ways: what the library writes, any gzip reads, and the other way round.
+    ' Plain gzip both ways: what the library writes is smaller and any gzip reads it, and the other way round.
     <Fact>
     Public Sub CompressionIsPlainGzip()
-        Dim original As Byte() = Text.Encoding.UTF8.GetBytes("gzip payload")
+        Dim original As Byte() = Text.Encoding.UTF8.GetBytes(String.Concat(Enumerable.Repeat("activity;hours;" & vbCrLf, 500)))
         File.WriteAllBytes(TempFile("in.bin"), original)
         Assert.True(FileMgnt.CompressFile(TempFile("in.bin"), TempFile("lib.gz")))
+        Assert.True(New FileInfo(TempFile("lib.gz")).Length < original.Length)
         Using gz As New GZipStream(File.OpenRead(TempFile("lib.gz")), CompressionMode.Decompress), ms As New MemoryStream()
             gz.CopyTo(ms)
             Assert.Equal(original, ms.ToArray())
@@ -165,9 +155,9 @@ Partial Public Class LibraryCallsTests
     <Fact>
     Public Sub SearchNodeDialogFindsTheNode()
         Dim tree As TreeView = SampleTree()
-        Dim found As TreeNode = WithDialog(Of TreeSearchForm, TreeNode)(Sub(d) Find(Of Button)(d, "OK_Button").PerformClick(),
-            Function() TreeMgnt.SearchNodeDialog(tree.Nodes(0), "gamma"))
-        Assert.Same(tree.Nodes(0).Nodes(0).Nodes(0), found)
+        Using Answers(Sub(d) Find(Of Button)(d, "OK_Button").PerformClick())
+            Assert.Same(tree.Nodes(0).Nodes(0).Nodes(0), TreeMgnt.SearchNodeDialog(tree.Nodes(0), "gamma"))
+        End Using
     End Sub
 
     <Fact>
@@ -175,16 +165,16 @@ Partial Public Class LibraryCallsTests
         Dim tree As TreeView = SampleTree()
         ' Alpha matches; Beta, searched after it, has no match below.
         tree.Nodes(0).Nodes("beta").Nodes.Add("Delta")
-        Dim found As TreeNode = WithDialog(Of TreeSearchForm, TreeNode)(
-            Sub(d)
-                Find(Of CheckBox)(d, "CheckOptionList").Checked = True
-                Find(Of Button)(d, "OK_Button").PerformClick()
-            End Sub,
-            Function() TreeMgnt.SearchNodeDialog(tree.Nodes(0), "ALPHA"))
-        Assert.Same(tree.Nodes(0).Nodes("alpha"), found)
+        Using Answers(Sub(d)
+                          Find(Of CheckBox)(d, "CheckOptionList").Checked = True
+                          Find(Of Button)(d, "OK_Button").PerformClick()
+                      End Sub)
+            Assert.Same(tree.Nodes(0).Nodes("alpha"), TreeMgnt.SearchNodeDialog(tree.Nodes(0), "ALPHA"))
+        End Using
 
-        Assert.Null(WithDialog(Of TreeSearchForm, TreeNode)(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick(),
-            Function() TreeMgnt.SearchNodeDialog(tree.Nodes(0), "alpha")))
+        Using Answers(Sub(d) Find(Of Button)(d, "Cancel_Button").PerformClick())
+            Assert.Null(TreeMgnt.SearchNodeDialog(tree.Nodes(0), "alpha"))
+        End Using
     End Sub
 
     <Fact>

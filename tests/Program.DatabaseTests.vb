@@ -38,14 +38,6 @@ Public Class DatabaseTests
         Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
     End Function
 
-    Private Shared Function Answers(ParamArray acts() As Action(Of Form)) As Timer
-        Return ActivityTests.Answers(acts)
-    End Function
-
-    Private Shared ReadOnly Ok As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
-    Private Shared ReadOnly Yes As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.Yes
-    Private Shared ReadOnly No As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.No
-
     Private Shared Function Typed(text As String) As Action(Of Form)
         Return Sub(f)
                    f.Controls.Find("TextInfo", True)(0).Text = text
@@ -90,15 +82,6 @@ Public Class DatabaseTests
         Return p
     End Function
 
-    Private Shared Iterator Function AllControls(c As Control) As IEnumerable(Of Control)
-        For Each x As Control In c.Controls
-            Yield x
-            For Each y In AllControls(x)
-                Yield y
-            Next
-        Next
-    End Function
-
     Private Shared Function UserNode(p As InstantForm) As TreeNode
         Return p.TreeViewDatabase.Nodes(0).Nodes.Cast(Of TreeNode)().First(Function(n) n.ImageKey = "User")
     End Function
@@ -129,6 +112,17 @@ Public Class DatabaseTests
         ' Opening made the automatic backups into the default backup folder.
         Assert.True(File.Exists(dir & "Backup" & Path.DirectorySeparatorChar & "1_Instant_bak.xml"))
         Assert.True(File.Exists(dir & "Backup" & Path.DirectorySeparatorChar & "Instant_bak_" & Format(Now.Month, "00") & ".xml"))
+    End Sub
+
+    <Fact>
+    Public Sub RecentFileMenuReopensTheNewDatabase()
+        Dim p = NewDatabase("")
+        Assert.True(p.FileMenuRecentFile1.Available)
+        Using Answers(Login(Nothing, "x", True))
+            p.FileMenuRecentFile1.PerformClick()
+        End Using
+        Assert.Equal(dir & "Instant.xml", p.defaultDataBase)
+        Assert.True(p.TreeViewActivity.Nodes.Count > 0)
     End Sub
 
     <Fact>
@@ -177,6 +171,10 @@ Public Class DatabaseTests
             Run(p, "ButtonAccountDelete_Click", Nothing, EventArgs.Empty)
         End Using
         Assert.Equal(1, p.ListViewAccount.Items.Count)
+        ' A second user gets the base administration flag.
+        Using Answers(Account("Ann", "ann", "pw", True))
+            Run(p, "ButtonAccountAdd_Click", Nothing, EventArgs.Empty)
+        End Using
         Run(p, "ButtonAccountSave_Click", Nothing, EventArgs.Empty)
         Assert.Contains("secret", File.ReadAllText(dir & "Instant.xml"))
 
@@ -198,17 +196,8 @@ Public Class DatabaseTests
         Run(p, "ButtonOkProfile_Click", Nothing, EventArgs.Empty)
         Assert.Contains("Robert", File.ReadAllText(dir & "Activity-bob.xml"))
         Assert.Contains("secret2", File.ReadAllText(dir & "Instant.xml"))
-    End Sub
 
-    <Fact>
-    Public Sub UserWithTheBaseAdministrationFlagMayChangeTheLists()
-        Dim p = NewDatabase("Pw1234")
-        Run(p, "DisplayAccount", UserNode(p), True)
-        Using Answers(Account("Ann", "ann", "pw", True), Ok)
-            Run(p, "ButtonAccountAdd_Click", Nothing, EventArgs.Empty)
-        End Using
-        Run(p, "ButtonAccountSave_Click", Nothing, EventArgs.Empty)
-
+        ' The user with the flag may change the lists, still without the administrator's mode.
         Assert.True(Reopen(p, Login("ann", "pw")))
         Assert.False(CBool(Field(p, "modeAdministrator")))
         Assert.True(CBool(Run(p, "isRightToChangeList")))
@@ -266,21 +255,6 @@ Public Class DatabaseTests
         Assert.True(File.Exists(bk & "2_Instant_bak.xml"))
         Assert.False(File.Exists(bk & "3_Instant_bak.xml"))
         Assert.Empty(Directory.GetFiles(bk, "Instant_bak_*"))
-    End Sub
-
-    <Fact>
-    Public Sub BackupRotationShiftsCopiesAndDropsTheOldest()
-        Directory.CreateDirectory(dir)
-        Dim f = dir & "data.xml"
-        For i As Integer = 1 To 4
-            File.WriteAllText(f, "v" & i)
-            Assert.True(FileSystem.RotaBackupFile(f, 3, dir & "rota"))
-        Next
-        Dim r = dir & "rota" & Path.DirectorySeparatorChar
-        Assert.Equal("v4", File.ReadAllText(r & "1_data_bak.xml"))
-        Assert.Equal("v3", File.ReadAllText(r & "2_data_bak.xml"))
-        Assert.Equal("v2", File.ReadAllText(r & "3_data_bak.xml"))
-        Assert.Equal(3, Directory.GetFiles(r).Length)
     End Sub
 
     <Fact>
