@@ -191,6 +191,22 @@ Partial Public Class LibraryCallsTests
         Assert.Equal(1, texts("sub").Nodes.Count)
     End Sub
 
+    ' The program's database file: a collapsed node stays collapsed and a node's font comes back.
+    <Fact>
+    Public Sub TreeFileKeepsExpandedStatesAndNodeFonts()
+        Dim tree As TreeView = SampleTree()
+        tree.Nodes(0).Expand()
+        tree.Nodes(0).Nodes(0).NodeFont = New Drawing.Font(Drawing.FontFamily.GenericSansSerif, 13)
+        Assert.True(New TreeViewXmlMgnt.TreeXmlMgnt(TempFile("nodes.xml"), tree).SaveUnderFile())
+        Dim back As New TreeView()
+        Dim loader As New TreeViewXmlMgnt.TreeXmlMgnt(back)
+        Assert.True(loader.SetFile(TempFile("nodes.xml"), True))
+        Assert.True(loader.LoadDataToTree())
+        Assert.True(back.Nodes(0).IsExpanded)
+        Assert.False(back.Nodes(0).Nodes(0).IsExpanded)
+        Assert.Equal(13.0F, back.Nodes(0).Nodes(0).NodeFont.Size)
+    End Sub
+
     <Fact>
     Public Sub TreeViewSavedToFileIsLoadedBack()
         Dim tree As TreeView = SampleTree()

@@ -65,7 +65,7 @@ Public Class OutlookTests
 
     <Fact>
     Public Sub TaskImportWithoutWorkTotalLastsFromStartToDue()
-        Call <OutlookStore><TaskItem Subject="untimed" StartDate="2024-05-07T13:05:00" DueDate="2024-05-07T15:05:00"/></OutlookStore>.Save(store)
+        AddToOutlookStore(<TaskItem Subject="untimed" StartDate=<%= day.AddHours(13) %> DueDate=<%= day.AddHours(15) %>/>)
         Dim list As New OutlookLib.ClassActivityList()
         Assert.True(list.GetTaskList(day))
         Assert.Equal(120L, Assert.Single(list.OutlookList.Values).Duration)

@@ -101,6 +101,13 @@ Public Class ActivityGridTests
     Public Sub HiddenColumnIsKeptInTheTableNodeAndShownAgainOnReturn()
         Dim p = TwoActivities()
         Dim table = A.OwnTable(p)
+        ' at the window's default size a click on the Columns arrow opens its drop-down
+        Dim arrow As Drawing.Rectangle = p.ButtonActivityOption.Bounds
+        Dim onArrow As New MouseEventArgs(MouseButtons.Left, 1, arrow.Right - 3, arrow.Top + arrow.Height \ 2, 0)
+        A.Run(p.ToolActivity, "OnMouseMove", onArrow)
+        A.Run(p.ToolActivity, "OnMouseDown", onArrow)
+        Assert.True(p.ButtonActivityOption.DropDown.Visible)
+        p.ButtonActivityOption.HideDropDown()
         A.Run(p, "ButtonActivityOptionNote_Click", Nothing, EventArgs.Empty)
         A.Run(p, "ButtonActivityOptionPartner_Click", Nothing, EventArgs.Empty)
         Assert.False(p.DataGridActivity.Columns(7).Visible)

@@ -88,13 +88,23 @@ Public Class ActivityTests
     Public Sub ActivityAddedThroughTheDialogIsSavedAndReadBackAfterReopening()
         Dim p = NewProgram()
         p.TreeViewActivity.SelectedNode = OwnTable(p)
-        AddActivity(p, Fill(#2024-03-04#, "1", "30", "09:30", "Meeting", "first meeting", 2))
+        ' the customer list is empty: "+" adds the typed customer and selects it
+        AddActivity(p, Sub(f)
+                           Using Answers(Sub(d)
+                                             Find(Of TextBox)(d, "TextInfo").Text = "Acme"
+                                             d.DialogResult = DialogResult.OK
+                                         End Sub)
+                               CType(f, ActivityForm).ButtonAddCustomer.PerformClick()
+                           End Using
+                           Fill(#2024-03-04#, "1", "30", "09:30", "Meeting", "first meeting", 2)(f)
+                       End Sub)
 
         Assert.Equal(1, p.DataGridActivity.Rows.Count)
         Dim row = p.DataGridActivity.Rows(0)
         Assert.Equal(Format(#2024-03-04#, "yyyy/MM/dd"), row.Cells(0).Value)
         Assert.Equal("01:30", row.Cells(1).Value)
         Assert.Equal("Meeting", row.Cells(2).Value)
+        Assert.Equal("Acme", row.Cells(3).Value)
         Assert.Equal("2", row.Cells(6).Tag)
         Assert.Equal("1", p.LabelActivityCount.Text)
         Assert.Contains("first meeting", File.ReadAllText(dir & "Activities.xml"))
@@ -137,6 +147,12 @@ Public Class ActivityTests
         Assert.Contains(rows, Function(r) r.EndsWith("|3|03:00|100%"))
         Assert.Equal(2, p.ChartUserStatType.Series(0).Points.Count)
         Assert.Equal("Meeting", p.ChartUserStatType.Series(0).Points(0).LegendText)
+        ' hiding the data, then the chart, shows the data again: one panel always shows, as the marks say
+        p.ButtonUserStatOptionHideData.PerformClick()
+        p.ButtonUserStatOptionHideChart.PerformClick()
+        Assert.False(p.SplitContainerUserStatType.Panel1Collapsed)
+        Assert.True(p.SplitContainerUserStatType.Panel2Collapsed)
+        Assert.False(p.ButtonUserStatOptionHideData.Checked)
 
         ' PM only: the 09:30 meeting leaves
         Run(p, "ButtonUserStatOptionPeriodAM_Click", Nothing, EventArgs.Empty)
@@ -174,17 +190,25 @@ Public Class ActivityTests
         AddActivity(p, Fill(#2024-03-04#, "1", "0", "09:00", "Meeting", "stays"))
         AddActivity(p, Fill(#2024-03-05#, "2", "0", "10:00", "Dev", "moves"))
 
-        ' an emptied date cell becomes today, an emptied hour 00:00, each with the row's error text
+        ' what is typed in a date or hour cell is checked; an emptied date becomes today, an emptied
+        ' hour 00:00
         Dim grid = p.DataGridActivity
-        Dim validate = Sub(col As Integer)
-                           Dim e = CType(Activator.CreateInstance(GetType(DataGridViewCellValidatingEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {col, 0, ""}, Nothing), DataGridViewCellValidatingEventArgs)
-                           Run(p, "DataGridActivity_CellValidating", grid, e)
-                           Assert.False(e.Cancel)
-                       End Sub
-        validate(0)
+        Dim typeIn = Function(col As Integer, text As String) As Boolean
+                         grid.CurrentCell = grid.Rows(0).Cells(col)
+                         grid.BeginEdit(True)
+                         grid.EditingControl.Text = text
+                         grid.NotifyCurrentCellDirty(True)
+                         Dim accepted As Boolean = grid.EndEdit()
+                         If Not accepted Then grid.CancelEdit() : grid.EndEdit()
+                         Application.DoEvents()
+                         Return accepted
+                     End Function
+        Assert.False(typeIn(0, "notadate"))
+        Assert.True(typeIn(0, ""))
         Assert.Equal(Format(Now, "yyyy/MM/dd"), grid.Rows(0).Cells(0).Value)
-        Assert.False(String.IsNullOrEmpty(grid.Rows(0).ErrorText))
-        validate(1)
+        Assert.False(typeIn(1, "abc"))
+        Assert.True(typeIn(1, "7:30"))
+        Assert.True(typeIn(1, ""))
         Assert.Equal("00:00", grid.Rows(0).Cells(1).Value)
 
         For Each r As DataGridViewRow In grid.Rows

@@ -276,12 +276,20 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub CloseAsksFirstWhenSomethingIsUnsaved()
+    Public Sub CloseAndExitAskFirstWhenSomethingIsUnsaved()
         Dim p = NewDatabase("")
         p.ButtonStatusAlert.Enabled = True
-        Using Answers(No)
-            Assert.False(CBool(Run(p, "CloseDataBase")))
+        ' Exit answered No asks once and keeps the program and its database
+        Dim asked As Integer = 0
+        Dim answerNo As Action(Of Form) = Sub(f)
+                                              asked += 1
+                                              f.DialogResult = DialogResult.No
+                                          End Sub
+        Using Answers(answerNo, answerNo)
+            Assert.False(CBool(Run(p, "EndProgram")))
         End Using
+        Assert.Equal(1, asked)
+        Assert.False(p.IsDisposed)
         Assert.True(p.TreeViewDatabase.Nodes.Count > 0)
         Using Answers(Yes)
             Assert.True(CBool(Run(p, "CloseDataBase")))

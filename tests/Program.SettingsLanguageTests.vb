@@ -191,6 +191,25 @@ Public Class SettingsLanguageTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The editor's grids number a row the user adds (GridViewMgnt.AddIdRowByUser on UserAddedRow, which
+    ''' Mono raises as soon as the new-entry row is entered): only a row without an id gets one.
+    ''' </summary>
+    <Fact>
+    Public Sub EditorGivesAFreeIdToAnAddedMessageAndKeepsTheOthers()
+        Dim grid As New DataGridView()
+        grid.Columns.Add("Id", "Id")
+        grid.Columns.Add("Message", "Message")
+        For Each id In {1, 2, 4}
+            grid.Rows.Add(id, "message " & id)
+        Next
+        Assert.False(GridViewMgnt.AddIdRowByUser(grid, New DataGridViewRowEventArgs(grid.Rows(grid.NewRowIndex))))
+        Assert.Equal(4, grid.Rows(2).Cells(0).Value)
+        grid.Rows.Add(Nothing, "typed")
+        Assert.True(GridViewMgnt.AddIdRowByUser(grid, New DataGridViewRowEventArgs(grid.Rows(grid.NewRowIndex))))
+        Assert.Equal({1, 2, 4, 3}, grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) CInt(r.Cells(0).Value)))
+    End Sub
+
     <Fact>
     Public Sub SettingsListsAreSavedInTheDatabaseAndAnEmptyStatusIsRefused()
         Dim dir As String = FreshDataFolder()
@@ -226,6 +245,19 @@ Public Class SettingsLanguageTests
 
             p.ActivityStatus5Text.Text = "Done"
             ActivityTests.Run(p, "ButtonOkSetting_Click", Nothing, EventArgs.Empty)
+            ' A double-click edits the cell in place: Enter writes the text and flags the settings
+            Dim list = p.ListSetDefaultCustomer
+            p.TabControlMain.SelectedTab = p.TabPageSetting
+            p.TabControlSetting.SelectedTab = p.TabPageSettingCustomer
+            list.Items(0).Selected = True
+            ActivityTests.Run(p, "ListSetDefaultCustomer_MouseDoubleClick", list, New MouseEventArgs(MouseButtons.Left, 2, list.Columns(0).Width + 5, 5, 0))
+            Dim box = list.Controls.OfType(Of TextBox)().Single()
+            box.Text = "ACM"
+            box.Focus()
+            p.TmpTxtConfCustomer_PreviewKeyDown(box, New PreviewKeyDownEventArgs(Keys.Enter))
+            Assert.True(box.IsDisposed)
+            Assert.True(p.ButtonOkSetting.Enabled)
+            ActivityTests.Run(p, "ButtonOkSetting_Click", Nothing, EventArgs.Empty)
             Using Answers(Yes)
                 ActivityTests.Run(p, "CloseDataBase")
             End Using
@@ -240,7 +272,7 @@ Public Class SettingsLanguageTests
                 Assert.True(CBool(ActivityTests.Run(p, "OpenDataBase", dir)))
             End Using
             Assert.Equal("Acme", p.ListSetDefaultCustomer.Items(0).Text)
-            Assert.Equal("AC", p.ListSetDefaultCustomer.Items(0).SubItems(1).Text)
+            Assert.Equal("ACM", p.ListSetDefaultCustomer.Items(0).SubItems(1).Text)
             Assert.Equal("Waiting", p.ActivityStatus3Text.Text)
             Assert.Equal("Done", p.ActivityStatus5Text.Text)
             p.Dispose()
@@ -254,6 +286,7 @@ Public Class SettingsLanguageTests
         Dim dir As String = FreshDataFolder()
         Try
             Dim p = StartProgram()
+            Dim before As Date = Now
             p.ButtonStatusTraceActivate.PerformClick()
             Assert.True(p.ButtonStatusTraceDisplay.Enabled)
             ActivityTests.Run(p, "DisplayAbout", True)
@@ -266,7 +299,9 @@ Public Class SettingsLanguageTests
                 p.ButtonStatusTraceDisplay.PerformClick()
             End Using
             Assert.True(rows > 0)
-            Assert.True(Directory.GetFiles(dir & "Log").Length > 0)
+            ' Entries are stamped with the 24-hour clock
+            Dim hours = Text.RegularExpressions.Regex.Matches(String.Join("", Directory.GetFiles(dir & "Log").Select(Function(x) File.ReadAllText(x))), "hour=""(\d\d)")
+            Assert.Contains(hours(hours.Count - 1).Groups(1).Value, {Format(before, "HH"), Format(Now, "HH")})
 
             ErrorListMgnt.addError("Test- recorded error|detail")
             Assert.True(p.ButtonStatusError.Enabled)
