@@ -39,7 +39,7 @@ Public Class AccountForm
 
         Try
             InitializeComponent()
-            InitializeForm(activateLog, False)
+            InitializeForm(activateLog, forceLabels)
 
             ' Add any initialization after the InitializeComponent() call.
             If theItem IsNot Nothing Then
