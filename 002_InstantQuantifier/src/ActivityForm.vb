@@ -85,9 +85,10 @@ Public Class ActivityForm
             ' Add any initialization after the InitializeComponent() call.
 
             DateTimeActivity.Value = Now
-            ' An empty or missing statusList makes this throw, and the catch then skips loading
-            ' every value from theSource.
-            ListActivityStatus.SelectedIndex = 0 ' default is Else
+            ' An empty or missing statusList leaves the status unselected.
+            If ListActivityStatus.Items.Count > 0 Then
+                ListActivityStatus.SelectedIndex = 0 ' default is Else
+            End If
             ' Expected row layout: 0 date, 1 duration "H:MM" with the start time in its Tag, 2
             ' type, 3 customer, 4 partner, 5 project, 6 status text with a fallback index in its
             ' Tag, 7 note.
@@ -118,9 +119,8 @@ Public Class ActivityForm
                             t(0) = "00"
                         End If
                         If Len(t(1)) < 2 Then
-                            ' A one-character minute gains two zeros, so "5" becomes "500" and
-                            ' then wraps with Mod 60 to 20.
-                            t(1) &= "00"
+                            ' A one-character minute gains a leading zero, so "5" becomes "05".
+                            t(1) = "0" & t(1)
                         End If
                         If Not IsNumeric(t(1)) Then
                             t(1) = "00"
