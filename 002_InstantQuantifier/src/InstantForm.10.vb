@@ -73,6 +73,12 @@ Partial Public Class InstantForm
                     End If
                 End If
 
+                theStringLogin = LibraryGlobal.FileSystem.CheckPath(System.IO.Path.GetDirectoryName(theNode.Tag.ToString), False, Nothing) +
+                    ActivityLabel + theDialog.TextLogin.Text + ".xml"
+                If theNode.Tag.ToString <> theStringLogin AndAlso System.IO.File.Exists(theStringLogin) Then
+                    ErrorListMgnt.addError("Unable to import User, activity file already exists: " + theStringLogin, False, False)
+                    Exit Sub
+                End If
                 ' The list item is added first and then filled from the dialog.
                 If Not SetAccountFromDialog(theDialog, ListViewAccount.Items.Add(theDialog.TextUser.Text)) Then
                     Call logIt("Unable to import User in main database: " + theNode.Text, False)
@@ -80,9 +86,8 @@ Partial Public Class InstantForm
                 End If
                 AddAccountListInTree(True)
                 ' The account is recorded in the main database before the activity file is renamed
-                ' below. If File.Move throws (it does when the target name already exists), the
-                ' Catch only logs it. The account then stays recorded while the node keeps its old
-                ' path and error icon.
+                ' below. A target name that already exists is refused above, before the account is
+                ' added, so the rename does not meet an existing file here.
                 If Not SaveDatabaseAdmin(Nothing) Then
                     Call logIt("Unable to record main database.", False)
                 End If
@@ -150,8 +155,8 @@ Partial Public Class InstantForm
                 Case cIcoOption : DisplayDisplayOptions(e.Node, True)
                 Case cIcoStat : DisplayUserStatistic(e.Node)
                 Case cIcoTrash
-                    If e.Node.Nodes IsNot Nothing Then
-                        If e.Node.Nodes.Count > 0 Then TrashButtonEmpty.Enabled = True
+                    If e.Node.Nodes IsNot Nothing AndAlso e.Node.Nodes.Count > 0 Then
+                        TrashButtonEmpty.Enabled = True
                     Else
                         TrashButtonEmpty.Enabled = False
                     End If
