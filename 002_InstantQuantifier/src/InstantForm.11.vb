@@ -123,6 +123,7 @@ Partial Public Class InstantForm
 
                         'Record the row
                         If Not UpdateActivityRowFromDialog(ff, DataGridActivity.Rows(.Index)) Then
+                            DataGridActivity.Rows.RemoveAt(.Index)
                             ErrorListMgnt.addError("Unable to add new activity record.", True, False)
                         Else
                             'Save table to database
@@ -195,6 +196,9 @@ Partial Public Class InstantForm
                     If Not DataGridActivity.Rows(.Index).Displayed Then _
                         DataGridActivity.FirstDisplayedScrollingRowIndex = .Index
 
+                Else
+                    DataGridActivity.Rows.RemoveAt(.Index)
+                    ErrorListMgnt.addError("Unable to duplicate activity record.", True, False)
                 End If
 
             End With
@@ -276,7 +280,9 @@ Partial Public Class InstantForm
 
                                             'Move each row
                                             For Each dgvR As DataGridViewRow In DataGridActivity.SelectedRows
-                                                If Not CopyActivityRow(tempDGV.Rows(tempDGV.Rows.Add), dgvR) Then
+                                                Dim tempIdx As Integer = tempDGV.Rows.Add()
+                                                If Not CopyActivityRow(tempDGV.Rows(tempIdx), dgvR) Then
+                                                    tempDGV.Rows.RemoveAt(tempIdx)
                                                     ErrorListMgnt.addError("Instant- Copying activity row operation failed: " & dgvR.Index & "|" & dgvR.Cells(0).Value.ToString, False, False)
                                                 Else
                                                     logIt("Instant- Removing original row after copy: " & dgvR.Index, False)
