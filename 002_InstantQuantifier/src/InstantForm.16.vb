@@ -233,7 +233,7 @@ Partial Public Class InstantForm
     Private Sub SplitterPaintVertical(sender As Object, e As PaintEventArgs) Handles SplitMain.Paint, SplitContainerUserStatType.Paint, SplitContainerUserStatCustomer.Paint, SplitContainerUserStatPartner.Paint, SplitContainerUserStatProject.Paint
         Try
             Dim scSender As SplitContainer = sender
-            Dim identifyRect As Image = My.Resources.SplitVertical
+            Using identifyRect As Image = My.Resources.SplitVertical
             ' The splitter width is reset to 9 on every paint, so any width set elsewhere is
             ' overridden.
             If scSender.SplitterWidth <> 9 Then scSender.SplitterWidth = 9
@@ -250,6 +250,7 @@ Partial Public Class InstantForm
             Dim rectRelative As Rectangle = rectExternal
             ' The whole source bitmap is drawn at its own size, with no scaling.
             e.Graphics.DrawImage(identifyRect, rectRelative, 0, 0, identifyRect.Width, identifyRect.Height, GraphicsUnit.Pixel)
+            End Using
         Catch ex As Exception
             ErrorListMgnt.addError("Instant- painting vertical splitter content operation failed." & "|" & ex.Message, False, False)
         End Try
@@ -259,7 +260,7 @@ Partial Public Class InstantForm
     Private Sub SplitterPaintHorizontal(sender As Object, e As PaintEventArgs) Handles AboutSplitPanel.Paint, SplitTreeData.Paint
         Try
             Dim scSender As SplitContainer = sender
-            Dim identifyRect As Image = My.Resources.SplitHorizontal
+            Using identifyRect As Image = My.Resources.SplitHorizontal
             ' The splitter width is reset to 9 on every paint, the same as in the vertical
             ' handler.
             If scSender.SplitterWidth <> 9 Then scSender.SplitterWidth = 9
@@ -274,6 +275,7 @@ Partial Public Class InstantForm
             rectExternal.Size = identifyRect.Size
             Dim rectRelative As Rectangle = rectExternal
             e.Graphics.DrawImage(identifyRect, rectRelative, 0, 0, identifyRect.Width, identifyRect.Height, GraphicsUnit.Pixel)
+            End Using
         Catch ex As Exception
             ErrorListMgnt.addError("Instant- painting horizontal splitter content operation failed." & "|" & ex.Message, False, False)
         End Try
