@@ -103,6 +103,8 @@ Partial Public Class InstantForm
             Call DialogMessageLong(GetSystemInformation() & vbCrLf & GetSystemMainBoardCard() & vbCrLf & GetSystemProcessor(), ApplicationTitle.Text & " " & ApplicationVersion.Text)
         Catch ex As Exception
             Call addError("Instant- display system information operation failed.|" & ex.Message, False, False)
+        Finally
+            NotBusy(False)
         End Try
     End Sub
 
@@ -441,6 +443,7 @@ Partial Public Class InstantForm
                 End If
             Next
             theNode.Expand()
+            AddUserDataInTree = True
         Catch ex As Exception
             Call addError("Instant- adding user data list in tree operation failed.|" & ex.Message, False, False)
         End Try
