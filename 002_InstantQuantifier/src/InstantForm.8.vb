@@ -196,8 +196,8 @@ Partial Public Class InstantForm
                                     If theAccount.SubItems(1).Text = Split(currentCredential, "]|[")(0).ToString _
                                         And theAccount.SubItems(2).Text = Split(currentCredential, "]|[")(1).ToString Then
                                         theAccount.Text = TextProfileUser.Text
-                                        theAccount.SubItems(1).Text = TextProfileLogin.Text
-                                        theAccount.SubItems(2).Text = TextProfilePassword.Text
+                                        theAccount.SubItems(1).Text = Trim(TextProfileLogin.Text)
+                                        theAccount.SubItems(2).Text = Trim(TextProfilePassword.Text)
                                         If AddAccountListInTree(True) Then
                                             bFound = True
                                             Exit For
@@ -220,7 +220,7 @@ Partial Public Class InstantForm
                     ' The credential is rebuilt from the new values before the activity path is
                     ' recomputed, because that path uses the first field (the login), not the user
                     ' name.
-                    currentCredential = TextProfileLogin.Text & "]|[" & TextProfilePassword.Text & "]|[" & TextProfileUser.Text
+                    currentCredential = Trim(TextProfileLogin.Text) & "]|[" & Trim(TextProfilePassword.Text) & "]|[" & TextProfileUser.Text
                     ' The old activity file is backed up with a "_previous" suffix into the backup
                     ' folder, then deleted, so that only one activity file per login remains after
                     ' a login change.
@@ -301,6 +301,7 @@ Partial Public Class InstantForm
                     End If
                 Else
                     TreeViewDatabase.BackColor = System.Drawing.Color.FromName("Window")
+                    TreeViewActivity.BackColor = System.Drawing.Color.FromName("Window")
                 End If
                 ' Sizes are 9, 11 and 14 points. Large is the fallback whenever neither Small nor
                 ' Medium is checked. Only the family name is kept from the current font.
@@ -397,6 +398,8 @@ Partial Public Class InstantForm
                     End If
                     If AdminOptionCheckAutoBackupMonth.Checked Then
                         currentLanguage.backupMonth = True
+                    Else
+                        currentLanguage.backupMonth = False
                     End If
                 End If
                 bREs = True
