@@ -222,6 +222,7 @@ Partial Public Class InstantForm
                             ' bounds it.
                             LanguageMgnt.currentLanguage.backupRotation = AdminOptionNumberAutoBackup.Value
                         End If
+                        LanguageMgnt.currentLanguage.backupMonth = False
                         If AdminOptionCheckAutoBackupMonth.Checked Then
                             LanguageMgnt.currentLanguage.backupMonth = True
                         End If
