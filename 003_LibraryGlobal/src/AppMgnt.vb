@@ -6,6 +6,8 @@
 Public Module AppMgnt
 
     Private Const InfoLabel As String = "AppMgnt"
+    Private uniqIdLast As ULong = 0
+    Private ReadOnly uniqIdLock As New Object
 
     Public Sub CloseProgram()
         ' Application.Exit sits in Finally so the program still exits when any cleanup step
@@ -32,11 +34,12 @@ Public Module AppMgnt
             Dim newRandom As Random
             Randomize()
             newRandom = New Random
-            ' The date parts and time parts are each summed, then the sums are joined as text
-            ' rather than added. Date parts summing to 2041, time parts to 123 and a random part
-            ' of 7 give 20411237. Two calls in the same millisecond can repeat an id when the
-            ' random draw matches.
-            newId = CStr(Now.Year + Now.Month + Now.Day) & CStr(Now.Hour + Now.Minute + Now.Second + Now.Millisecond) & CStr(newRandom.Next(0, 1000) + addThisValue)
+            ' The id is the current tick count plus addThisValue, kept strictly above the last
+            ' id handed out, so calls in the same tick still get distinct ids.
+            SyncLock uniqIdLock
+                uniqIdLast = Math.Max(CULng(Now.Ticks) + addThisValue, uniqIdLast + 1UL)
+                newId = CStr(uniqIdLast)
+            End SyncLock
             Return CULng(newId)
         Catch ex As Exception
             Call addError(InfoLabel & "- new Id operation failed: " & CStr(addThisValue) & "|" & ex.Message)
@@ -248,9 +251,9 @@ Public Module AppMgnt
             Const MinutesPerHour As Integer = 60
             Const HoursPerDay As Integer = 24
 
-            ' Environment.TickCount is a signed 32-bit millisecond count since startup. It turns
-            ' negative after about 24.9 days.
-            Dim tickCount As Integer = Environment.TickCount
+            ' The millisecond count since startup is read from the system's 64-bit timestamp, so it
+            ' does not wrap as the 32-bit Environment.TickCount does after about 24.9 days.
+            Dim tickCount As Long = Stopwatch.GetTimestamp() \ (Stopwatch.Frequency \ MsPerSecond)
             ' Int floors each step. 90061000 ms gives 90061 s, 1501 min, 25 h and 1 day. That
             ' prints "1 J 01:01:01" with days, or "25 h 01 min 01 sec" without.
             Dim seconds As Integer = CInt(Int(tickCount / MsPerSecond))
