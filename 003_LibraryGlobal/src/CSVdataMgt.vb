@@ -82,6 +82,7 @@ Public Module CSVdataMgt
             Dim str As FileStream = Nothing
             Dim sr As StreamReader = Nothing
             Dim b As Boolean = False '...first row bin
+            Dim readErr As Exception = Nothing
             Try
                 ' A non-empty argument also replaces FileName for later calls.
                 If Len(theFile) > 0 Then _FileName = theFile
@@ -89,7 +90,7 @@ Public Module CSVdataMgt
                 If IO.File.Exists(_FileName) Then
                     Dim Line As String = Nothing '...read a line
                     '...read the file :
-                    str = New FileStream(_FileName, FileMode.Open)
+                    str = New FileStream(_FileName, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
                     sr = New StreamReader(str, System.Text.Encoding.UTF8)
                     myData = New DataTable()
                     If _ExistColumnHeader Then
@@ -124,11 +125,12 @@ Public Module CSVdataMgt
                     Loop
                 End If
             Catch ex As Exception
+                readErr = ex
                 ErrorListMgnt.addError("CSV- read operation failed.|" & ex.Message, False, False)
             Finally
                 ' Raised in Finally, so EndRead fires also after a failure or a missing file,
                 ' and before the streams are closed.
-                RaiseEvent EndRead(Me, New CSVEventArgs)
+                RaiseEvent EndRead(Me, New CSVEventArgs With {.Error = readErr})
                 If Not sr Is Nothing Then sr.Close()
                 If Not sr Is Nothing Then sr.Dispose()
                 If Not str Is Nothing Then str.Dispose()
@@ -142,6 +144,7 @@ Public Module CSVdataMgt
             RaiseEvent StartWrite(Me, New EventArgs)
             Dim str As FileStream = Nothing
             Dim SW As StreamWriter = Nothing
+            Dim writeErr As Exception = Nothing
             Try
                 If theTable Is Nothing Then Exit Try
 
@@ -174,9 +177,8 @@ Public Module CSVdataMgt
                     l = Nothing
                     '...add separator :
                     For i As Integer = 0 To theTable.Columns.Count - 1
-                        ' CStr throws on a DBNull cell. By then the old file is deleted and
-                        ' part of the new one is written.
-                        l &= CStr(dr(i)) & _Separator
+                        ' A DBNull cell is written as an empty field.
+                        l &= If(IsDBNull(dr(i)), "", CStr(dr(i))) & _Separator
                     Next
                     '...clean the end :
                     l = l.Remove(Len(l) - 1, 1)
@@ -185,10 +187,11 @@ Public Module CSVdataMgt
                 ' True only once every row has been written.
                 s = True
             Catch ex As Exception
+                writeErr = ex
                 ErrorListMgnt.addError("CSV- write operation failed.|" & ex.Message, False, False)
             Finally
                 ' Fires on success and on failure alike, before the writer is closed.
-                RaiseEvent EndWrite(Me, New CSVEventArgs)
+                RaiseEvent EndWrite(Me, New CSVEventArgs With {.Error = writeErr})
                 If Not SW Is Nothing Then SW.Close()
                 If Not SW Is Nothing Then SW.Dispose()
                 If Not str Is Nothing Then str.Dispose()
