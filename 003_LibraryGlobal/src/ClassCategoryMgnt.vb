@@ -297,7 +297,7 @@ Public Module ClassCategoryMgnt
                     End If
                 Next
 
-                If Not forList.Contains(Category) And Len(Category) > 0 Then
+                If Len(Category) > 0 AndAlso Not forList.Contains(Category) Then
                     forList.Add(Category + "]#[" + addList.ToString, Category)
                 End If
 
@@ -339,7 +339,7 @@ Public Module ClassCategoryMgnt
                         logIt("Unable to create unselected category.")
                     End If
 
-                    If forList.Contains(choiceIndex.ToString) Then
+                    If choiceIndex >= 1 AndAlso choiceIndex <= forList.Count Then
 
                         Category = forList(choiceIndex).ToString.Trim
 
@@ -621,7 +621,7 @@ Public Module ClassCategoryMgnt
                 theSubNode = Nothing
 
                 '刪除節點資料
-                If mainNode Is Nothing AndAlso Not DeleteXmlNode(theXml, XmlCategories, False) Then
+                If mainNode Is Nothing AndAlso theXml.isPathExist(rootPath + "/Category", False, Nothing) > 0 AndAlso Not DeleteXmlNode(theXml, theRoot, False) Then
                     addError(InfoLabel + "- unable to push values to Xml database." + "|Existing path or deleting operation failed.")
                     Exit Function
                 End If
