@@ -88,6 +88,7 @@ Public Class GridViewPrinterOptionsDialog
             txtTitle.Text = PrintTitle
             ' The clear button is enabled only when the title has text.
             ButtonClearTitle.Enabled = IIf(txtTitle.TextLength > 0, True, False)
+            theResult = True
         Catch ex As Exception
             ErrorListMgnt.addError("DataGridPrintDlg- new form failed|" & ex.Message, False, False)
         End Try
@@ -122,7 +123,7 @@ Public Class GridViewPrinterOptionsDialog
     End Sub
     Private Sub btnFont_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFont.Click
         Try
-            Dim theFontDlg As New FontDialog
+            Using theFontDlg As New FontDialog
             theFontDlg.ShowColor = True
             ' Reads the field directly. It is already filled with the default font and colour by
             ' the PrintFont and PrintFontColor calls in CheckAllItems during Load.
@@ -135,6 +136,7 @@ Public Class GridViewPrinterOptionsDialog
                 chklst.Font = m_Font
                 chklst.ForeColor = m_FontColor
             End If
+            End Using
         Catch ex As Exception
             ErrorListMgnt.addError("DataGridPrintDlg- button font failed|" & ex.Message, False, False)
         End Try
@@ -337,7 +339,7 @@ Public Class GridViewPrinterOptionsDialog
 
     Private Sub btnTitleFont_Click(sender As System.Object, e As System.EventArgs) Handles btnTitleFont.Click
         Try
-            Dim theFontDlg As New FontDialog
+            Using theFontDlg As New FontDialog
             theFontDlg.ShowColor = True
             ' Reads the field, not PrintTitleFont. The Load handler runs CheckAllItems, which
             ' fills m_TitleFont and m_TitleFontColor through their getters, so the dialog opens on
@@ -351,6 +353,7 @@ Public Class GridViewPrinterOptionsDialog
                 txtTitle.Font = m_TitleFont
                 txtTitle.ForeColor = m_TitleFontColor
             End If
+            End Using
         Catch ex As Exception
             ErrorListMgnt.addError("DataGridPrintDlg- button title font operation failed.|" & ex.Message, False, False)
         End Try
