@@ -104,6 +104,7 @@ Public Class DialogDecimal
                 If CDec(TextInfo.Text) < minValue Then OK_Button.Enabled = False
             End If
         Catch ex As Exception
+            OK_Button.Enabled = False
             ErrorListMgnt.addError("DecimalDlg- changing text operation failed.|" & ex.Message, True, False)
         End Try
     End Sub
