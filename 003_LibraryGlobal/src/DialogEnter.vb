@@ -103,19 +103,19 @@ Public Class DialogEnter
     End Sub
 
     ''' <summary>
-    ''' This handler does nothing yet, apart from reporting exceptions.
+    ''' This handler sets the initial state of the OK button.
     ''' </summary>
     Private Sub DialogEnter_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
-
+            Me.OK_Button.Enabled = acceptEmptyValue OrElse TextInfo.Text.Length > 0
         Catch ex As Exception
             addError("EnterDlg- loading window operation failed.|" & ex.Message, False, False)
         End Try
     End Sub
 
     Private Sub TextInfo_TextChanged(sender As Object, e As EventArgs) Handles TextInfo.TextChanged
-        ' OK starts disabled in the designer and is only updated here, so with acceptEmptyValue
-        ' set it still stays disabled until the text first changes.
+        ' OK starts disabled in the designer; its state is set at load and updated here on
+        ' each text change.
         Try
             'Verifier si on accepte les valeurs vides
             If acceptEmptyValue Then
