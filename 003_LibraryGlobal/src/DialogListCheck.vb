@@ -83,10 +83,11 @@ Public Class DialogListCheck
                     End If
                 Next
                 'Else change item
+                Dim wasChecked As Boolean = Me.ListBoxChecked.GetItemChecked(Me.ListBoxChecked.SelectedIndex)
                 Me.ListBoxChecked.Items.Remove(Me.ListBoxChecked.SelectedItem)
                 ' Add returns the new index, which is used to select the new entry. A renamed item
                 ' is removed and re-added, so it moves to the end of the list.
-                Me.ListBoxChecked.SelectedItem = Me.ListBoxChecked.Items(Me.ListBoxChecked.Items.Add(theTexts))
+                Me.ListBoxChecked.SelectedItem = Me.ListBoxChecked.Items(Me.ListBoxChecked.Items.Add(theTexts, wasChecked))
             End If
         Catch ex As Exception
             addError("CheckLstDlg- changing item operation failed.|" & ex.Message, False, False)
@@ -107,15 +108,14 @@ Public Class DialogListCheck
             ButtonDown.Enabled = False
             ButtonDownBottom.Enabled = False
 
+            'check if at least one item is selected
+            If Me.ListBoxChecked.SelectedItems.Count > 0 Then
+                ' Change and Delete are enabled whenever an item is selected.
+                ButtonChange.Enabled = True
+                ButtonDelete.Enabled = True
+            End If
             'check if more than one item in list
             If Me.ListBoxChecked.Items.Count > 1 Then
-                'check if at least one item is selected
-                If Me.ListBoxChecked.SelectedItems.Count > 0 Then
-                    ' Change and Delete are enabled only when the list holds at least two items
-                    ' and one is selected.
-                    ButtonChange.Enabled = True
-                    ButtonDelete.Enabled = True
-                End If
                 'if index selected is the last one 
                 If Me.ListBoxChecked.SelectedIndex = Me.ListBoxChecked.Items.Count - 1 Then
                     ' On the last index only upward moves make sense.
@@ -156,8 +156,12 @@ Public Class DialogListCheck
                 ' ToString text.
                 index1 = Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex).ToString
                 index2 = Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex - 1).ToString
+                Dim state1 As CheckState = Me.ListBoxChecked.GetItemCheckState(Me.ListBoxChecked.SelectedIndex)
+                Dim state2 As CheckState = Me.ListBoxChecked.GetItemCheckState(Me.ListBoxChecked.SelectedIndex - 1)
                 Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex) = index2
                 Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex - 1) = index1
+                Me.ListBoxChecked.SetItemCheckState(Me.ListBoxChecked.SelectedIndex, state2)
+                Me.ListBoxChecked.SetItemCheckState(Me.ListBoxChecked.SelectedIndex - 1, state1)
                 'set index selected to updated index
                 Me.ListBoxChecked.SelectedIndex = Me.ListBoxChecked.SelectedIndex - 1
                 ' Returns False at index 0 or with no selection; ButtonUpTop_Click relies on this
@@ -179,8 +183,12 @@ Public Class DialogListCheck
             If Me.ListBoxChecked.SelectedIndex < Me.ListBoxChecked.Items.Count - 1 Then
                 index1 = Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex).ToString
                 index2 = Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex + 1).ToString
+                Dim state1 As CheckState = Me.ListBoxChecked.GetItemCheckState(Me.ListBoxChecked.SelectedIndex)
+                Dim state2 As CheckState = Me.ListBoxChecked.GetItemCheckState(Me.ListBoxChecked.SelectedIndex + 1)
                 Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex) = index2
                 Me.ListBoxChecked.Items(Me.ListBoxChecked.SelectedIndex + 1) = index1
+                Me.ListBoxChecked.SetItemCheckState(Me.ListBoxChecked.SelectedIndex, state2)
+                Me.ListBoxChecked.SetItemCheckState(Me.ListBoxChecked.SelectedIndex + 1, state1)
                 'set index selected to updated index
                 Me.ListBoxChecked.SelectedIndex = Me.ListBoxChecked.SelectedIndex + 1
                 ' Returns False once the item is last, which ends the loop in
