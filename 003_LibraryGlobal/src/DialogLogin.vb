@@ -98,7 +98,8 @@ Public Class DialogLogin
 
     Private Sub DialogLogin_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            ' nothing needed for the time being
+            ' apply the Validate rule to the initial text, as the text changed handlers do
+            UsernameTextBox_TextChanged(UsernameTextBox, System.EventArgs.Empty)
         Catch ex As Exception
             ErrorListMgnt.addError(InfoLabel & "- loading login window operation failed." & "|" & ex.Message, False, False)
         End Try
