@@ -179,11 +179,11 @@ Public Module DialogMgnt
         Try
             Call logIt("Insert date in notes field", False)
 
-            ' hh is the 12-hour clock with no AM/PM marker, so 14:05:09 prints as 02:05:09. "/"
+            ' HH is the 24-hour clock, so 14:05:09 prints as 14:05:09. "/"
             ' and ":" become the current culture's separators. The surrounding spaces and brackets
             ' set the stamp apart from the neighbouring text.
             Dim theRawContent As String = " [" _
-                                          & Format(Now(), "dd/MM/yyyy hh:mm:ss") _
+                                          & Format(Now(), "dd/MM/yyyy HH:mm:ss") _
                                           & "] "
             'Option one: Paste from clipboard
             Clipboard.Clear()
@@ -285,7 +285,7 @@ Public Module DialogMgnt
                             CStr(IIf(addAllFilesFilter,
                                      LanguageMgnt.GetMessage(22, Nothing),
                                      ""))
-                    Else
+                    ElseIf addAllFilesFilter Then
                         tmpOpenFileDialog.Filter &= "|" _
                                                     & CStr(IIf(addAllFilesFilter,
                                                                LanguageMgnt.GetMessage(22, Nothing),
