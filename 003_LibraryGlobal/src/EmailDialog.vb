@@ -125,7 +125,7 @@ Public Class EmailDialog
     ''' <summary>
     ''' Every edit of a listed field reruns the validation that enables the send button.
     ''' </summary>
-    Private Sub Text_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextSubject.TextChanged, TextPassword.TextChanged, TextTo.TextChanged, TextSMTP.TextChanged, TextLogin.TextChanged, TextFrom.TextChanged
+    Private Sub Text_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextSubject.TextChanged, TextPassword.TextChanged, TextTo.TextChanged, TextSMTP.TextChanged, TextLogin.TextChanged, TextFrom.TextChanged, TextPort.TextChanged, TextTimeOut.TextChanged
         Try
             CheckOk()
         Catch ex As Exception
