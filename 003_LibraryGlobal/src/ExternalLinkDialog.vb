@@ -232,7 +232,7 @@ Public Class ExternalLinkDialog
     End Sub
 
     ''' <summary>
-    ''' This handler only ever enables OK. It is turned off again only by checkSelectData.
+    ''' This handler keeps OK enabled only while the link holds more than the bare web prefix.
     ''' </summary>
     Private Sub TextBoxLink_TextChanged(sender As Object, e As EventArgs) Handles TextBoxLink.TextChanged
         ' ------------------------------------------------------------------------------------------------
@@ -240,9 +240,7 @@ Public Class ExternalLinkDialog
         ' ------------------------------------------------------------------------------------------------
 
         ' Check if something has been added as a valid link and enable the control buttons
-        If Len(TextBoxLink.Text) > 0 And TextBoxLink.Text <> "http://" Then
-            OK_Button.Enabled = True
-        End If
+        OK_Button.Enabled = Len(TextBoxLink.Text) > 0 And TextBoxLink.Text <> "http://"
     End Sub
 
     ''' <summary>
