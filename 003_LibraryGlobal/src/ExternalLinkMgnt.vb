@@ -293,12 +293,12 @@ Public Module ExternalLinkMgnt
             Try
                 If theValues IsNot Nothing AndAlso theValues.Length >= 7 Then
                     If addId Then MyClass.Id = theValues(0)
-                    aDate = theValues(1)
                     MyClass.Type = GetExternalType(theValues(2))
                     MyClass.Category = theValues(3).ToString
                     MyClass.Data = theValues(4).ToString
                     MyClass.Parameters = theValues(5).ToString
                     MyClass.Notes = theValues(6).ToString
+                    aDate = theValues(1)
                     Return True
 
                 End If
