@@ -30,6 +30,7 @@ Public Module FileSystem
                 If theResult.Length >= 3 Then
                     theResult(2) = File.GetLastAccessTime(theFileName).ToString()
                 End If
+                bResult = True
             End If
         Catch ex As Exception
             ErrorListMgnt.addError("FS- getting file dates operation failed: " & ex.Message & "|" & theFileName, False, False) ' log error.
@@ -57,6 +58,7 @@ Public Module FileSystem
                 If theResult.Length >= 3 Then
                     theResult(2) = File.GetLastAccessTime(theFileName)
                 End If
+                bResult = True
             End If
         Catch ex As Exception
             ErrorListMgnt.addError("FS- getting file date values operation failed: " & ex.Message & "|" & theFileName, False, False) ' log error.
@@ -102,9 +104,9 @@ Public Module FileSystem
             If theFile IsNot Nothing Then
                 ' The stream is closed at once so no handle stays open on the new file.
                 theFile.Close()
+                bResult = True
             End If
             theFile = Nothing
-            bResult = True
         Catch ex As Exception
             ErrorListMgnt.addError("FS- creating new file operation failed: " & ex.Message & "|" & theFileName, False, False)
         End Try
@@ -136,7 +138,7 @@ Public Module FileSystem
     Public Function GetTempFile(Optional theExt As String = ".tmp") As String
         Dim theTempFile As String = Nothing
         Try
-            ' The loop repeats until a name has been built. TEMP is read only when TMP is not
+            ' The loop stops once a name is built, or after a pass that builds none. TEMP is read only when TMP is not
             ' defined at all, not when TMP points to a missing folder.
             While Len(theTempFile) <= 0
                 Dim theHash As IDictionary = Environment.GetEnvironmentVariables
@@ -153,6 +155,7 @@ Public Module FileSystem
                         End If
                     End If
                 End If
+                If Len(theTempFile) <= 0 Then Exit While
             End While
         Catch ex As Exception
             ErrorListMgnt.addError("FS- getting temporary file operation failed." & "|" & ex.Message, False, False)
@@ -246,7 +249,7 @@ Public Module FileSystem
         Try
             If File.Exists(theFile) Then
                 Dim destDir As String = CheckPath(dirDestination)
-                If Len(destDir) <= 0 Then
+                If Len(dirDestination) <= 0 Then
                     destDir = CheckPath(Path.GetDirectoryName(theFile), , pathSeparator:=Path.DirectorySeparatorChar)
                 End If
                 ' CreatePath also builds missing parent folders. If it fails, the method logs
@@ -423,7 +426,7 @@ Public Module FileSystem
         Try
             ' This returns full paths of both files and subfolders matching the filter. The
             ' result is Nothing on any failure.
-            theFiles = Directory.GetFileSystemEntries(thePath, theFilter)
+            theFiles = Directory.GetFileSystemEntries(thePath, If(theFilter, "*"))
         Catch ex As System.ArgumentNullException
             ErrorListMgnt.addError("FS- unable to list user data file: Path is a Null Reference: " & thePath & "|" & ex.Message, False, False)
         Catch ex As System.Security.SecurityException
