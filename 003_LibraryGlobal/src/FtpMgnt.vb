@@ -137,6 +137,7 @@ errorExit:
             ' server throws WebException before this line, so True means the server accepted the
             ' delete.
             LogEventManagement.WriteTheLog("FTP file deleting result: " & ftpResp.StatusDescription, InfoLabel, False, False, False)
+            ftpResp.Close()
 
             ' Return True
             functionReturnValue = True
