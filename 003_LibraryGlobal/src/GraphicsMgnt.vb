@@ -58,7 +58,10 @@ Public Module GraphicsMgnt
 
 		' Below 32 bits per pixel there is no alpha channel to keep, so the icon's own conversion
 		' is used.
-		If (Image.GetPixelFormatSize(bmp.PixelFormat) < 32) Then Return ico.ToBitmap()
+		If (Image.GetPixelFormatSize(bmp.PixelFormat) < 32) Then
+			bmp.Dispose()
+			Return ico.ToBitmap()
+		End If
 
 		Dim bmpData As System.Drawing.Imaging.BitmapData = bmp.LockBits(New Rectangle(0, 0, bmp.Width, bmp.Height), System.Drawing.Imaging.ImageLockMode.[ReadOnly], bmp.PixelFormat)
 		Dim dst As New Bitmap(bmpData.Width, bmpData.Height, bmpData.Stride, System.Drawing.Imaging.PixelFormat.Format32bppArgb, bmpData.Scan0)
@@ -78,10 +81,14 @@ Public Module GraphicsMgnt
 			If IsAlpha Then Exit For
 		Next
 
+		Dim result As Bitmap = Nothing
+		If IsAlpha Then result = New Bitmap(dst)
+		dst.Dispose()
 		bmp.UnlockBits(bmpData)
+		bmp.Dispose()
 
-		If IsAlpha Then Return New Bitmap(dst)
-		Return New Bitmap(ico.ToBitmap())
+		If result IsNot Nothing Then Return result
+		Return ico.ToBitmap()
 	End Function
 
 	Public Sub SaveImage(ByVal pb As PictureBox, ByVal sFile As String)
@@ -89,6 +96,7 @@ Public Module GraphicsMgnt
 		Dim bmp As New Bitmap(pb.Width, pb.Height)
 		Dim g As Graphics = Graphics.FromImage(bmp)
 		Dim pea As New PaintEventArgs(g, New Rectangle(Point.Empty, bmp.Size))
+		pb.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
 
 		Dim ifm As Imaging.ImageFormat
 		Dim sLower As String = sFile.ToLower
@@ -146,10 +154,11 @@ Public Module GraphicsMgnt
 			Try
 				If IO.File.Exists(ImagePath) Then
 					getThumbnailImageAbortCallback = New System.Drawing.Image.GetThumbnailImageAbort(AddressOf ThumbnailCallback)
-					Dim myBitmap As Bitmap = New Bitmap(ImagePath)
-					' The thumbnail is always 32 by 32; on failure Nothing is returned and the
-					' error logged.
-					objThumbnail = myBitmap.GetThumbnailImage(32, 32, getThumbnailImageAbortCallback, IntPtr.Zero)
+					Using myBitmap As Bitmap = New Bitmap(ImagePath)
+						' The thumbnail is always 32 by 32; on failure Nothing is returned and the
+						' error logged.
+						objThumbnail = myBitmap.GetThumbnailImage(32, 32, getThumbnailImageAbortCallback, IntPtr.Zero)
+					End Using
 				End If
 			Catch ex As Exception
 				addError("Thumb- getting: " & ImagePath & "|" & ex.Message, False, False)
@@ -185,7 +194,7 @@ Public Module GraphicsMgnt
 	<System.Runtime.InteropServices.DllImport("user32.dll")>
 	Private Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
 	End Function
-	<DllImport("user32.dll", CallingConvention:=CallingConvention.Cdecl)>
+	<DllImport("user32.dll")>
 	Private Function GetIconInfo(hIcon As IntPtr, ByRef piconinfo As ICONINFO) As Boolean
 	End Function
 
