@@ -313,6 +313,7 @@ Public Class GridViewSearchDialog
         Try
             ' This index is a row of DataGVresult, not of the searched grid. DataGVresult is
             ' public, so the caller can read that row's id cell to find the source row.
+            If e.RowIndex < 0 Then Exit Sub
             selectIndex = e.RowIndex
             ' Setting DialogResult closes a dialog shown modally and returns OK to the caller.
             DialogResult = Windows.Forms.DialogResult.OK
