@@ -27,6 +27,7 @@ Public Class HistoryViewDialog
         ' Cet appel est requis par le concepteur.
         Try
             InitializeComponent()
+            Me.KeyPreview = True
             ' Defaults to the current date and time of day.
             DateInfo.Value = Now
 
