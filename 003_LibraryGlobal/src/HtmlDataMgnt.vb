@@ -97,7 +97,7 @@ Module HtmlDataMgnt
 
         ''' <summary>
         ''' idTable is 1-based, from 1 to tableCount. The list is filled in place, and a row whose
-        ''' raw key text is already present is skipped, so the existing value stays. Each table
+        ''' key, as it would be stored, is already present is skipped, so the existing value stays. Each table
         ''' needs at least two columns. Otherwise reading the value fails, the call returns False,
         ''' and rows added before the failure remain in the list. An empty table returns True and
         ''' leaves the list unchanged.
@@ -114,7 +114,7 @@ Module HtmlDataMgnt
                 If theList Is Nothing Then Return False
 
                 For Each theRow As DataRow In _tablesList(idTable - 1).Rows
-                    If theList.ContainsKey(theRow.Item(0).ToString) = False Then
+                    If theList.ContainsKey(If(decodeValue, HttpUtility.HtmlDecode(theRow.Item(0).ToString), theRow.Item(0).ToString)) = False Then
                         If decodeValue = True Then
                             theList.Add(HttpUtility.HtmlDecode(theRow.Item(0).ToString), HttpUtility.HtmlDecode(theRow.Item(1).ToString))
                         Else
@@ -220,6 +220,7 @@ Module HtmlDataMgnt
                     ' Each call makes a new browser. Assigning a WithEvents field moves the
                     ' DocumentCompleted handler to the new instance, so a page still loading in
                     ' the old browser no longer fills this object.
+                    If _theWebBrowser IsNot Nothing Then _theWebBrowser.Dispose()
                     _theWebBrowser = New Windows.Forms.WebBrowser
 
                     If _theWebBrowser IsNot Nothing Then
@@ -261,6 +262,7 @@ Module HtmlDataMgnt
 
                 If Len(theUrl) > 0 Then
 
+                    If _theWebBrowser IsNot Nothing Then _theWebBrowser.Dispose()
                     _theWebBrowser = New Windows.Forms.WebBrowser
 
                     If _theWebBrowser IsNot Nothing Then
@@ -379,7 +381,7 @@ Module HtmlDataMgnt
 
                                             ' When the row has a name, it becomes the first cell
                                             ' and every td value moves one column right.
-                                            If theTrChildren.Name IsNot Nothing Then
+                                            If Not String.IsNullOrEmpty(theTrChildren.Name) Then
                                                 listColumn.Add(theTrChildren.Name.ToString)
                                             End If
 
