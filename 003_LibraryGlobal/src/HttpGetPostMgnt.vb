@@ -186,17 +186,20 @@ errorExit:
             ' Check if COOKIES is requiered
             If Not cookies = "" Then
                 myWebRequest.CookieContainer = New CookieContainer()
-                myWebRequest.CookieContainer.SetCookies(New Uri(url.Substring(0, url.IndexOf("/", 8))), cookies)
+                myWebRequest.CookieContainer.SetCookies(New Uri(New Uri(url).GetLeftPart(UriPartial.Authority)), cookies)
             End If
 
             '// Send the GET Web Request and get respons
-            Dim myWebResponse As HttpWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
+            Dim page As String = Nothing
+            Using myWebResponse As HttpWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
 
-            '// Read the response
-            Dim myReader As New StreamReader(myWebResponse.GetResponseStream())
-            Dim page As String = myReader.ReadToEnd()
-            myReader.Close()
-            myWebResponse.Close()
+                '// Read the response
+                Using myReader As New StreamReader(myWebResponse.GetResponseStream())
+                    page = myReader.ReadToEnd()
+                    myReader.Close()
+                    myWebResponse.Close()
+                End Using
+            End Using
 
             '// Return the page
             result = page
@@ -242,7 +245,7 @@ errorExit:
             '// Check if COOKIES is requiered
             If Not cookies = "" Then
                 myWebRequest.CookieContainer = New CookieContainer()
-                myWebRequest.CookieContainer.SetCookies(New Uri(url.Substring(0, url.IndexOf("/", 8))), cookies)
+                myWebRequest.CookieContainer.SetCookies(New Uri(New Uri(url).GetLeftPart(UriPartial.Authority)), cookies)
             End If
 
             '// Writes the posted data
@@ -259,10 +262,12 @@ errorExit:
             myWriter.Close()
 
             '// Reads the response
-            Dim myWebResponse As HttpWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
-            Dim myReader As New StreamReader(myWebResponse.GetResponseStream())
-            page = myReader.ReadToEnd()
-            myReader.Close()
+            Using myWebResponse As HttpWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
+                Using myReader As New StreamReader(myWebResponse.GetResponseStream())
+                    page = myReader.ReadToEnd()
+                    myReader.Close()
+                End Using
+            End Using
 
             '//Return the page
             result = page
