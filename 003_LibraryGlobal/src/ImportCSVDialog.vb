@@ -345,7 +345,7 @@ Public Class ImportCSVDialog
                 Dim theDestinationItem As ListViewItem = Nothing
                 For Each theSourceItem As ListViewItem In ListHeaderSource.Items
                     ' Déjà associé ?
-                    If theSourceItem.ForeColor <> Color.Gray Then
+                    If theSourceItem.ForeColor <> Color.DarkBlue Then
                         ' Non
                         ' Champ suivant à associer
                         theDestinationItem = ListFieldDestination.Items(theLastItem)
@@ -355,7 +355,7 @@ Public Class ImportCSVDialog
                         End If
                         theDestinationItem.SubItems(1).Text = theSourceItem.Text
                         ' Actualise la couleur de l'item Source > Utilisé
-                        ListHeaderSource.Items(theLastItem).ForeColor = Color.DarkBlue
+                        theSourceItem.ForeColor = Color.DarkBlue
                         ' Prépare l'index pour passage au champ Destination suivant
                         theLastItem += 1
                         ' Tous les champs sont associés ?
@@ -421,6 +421,7 @@ Public Class ImportCSVDialog
         Try
             If ListFieldDestination.SelectedItems IsNot Nothing Then
                 For Each theDestinationItem As ListViewItem In ListFieldDestination.SelectedItems
+                    If theDestinationItem.SubItems.Count <= 1 Then Continue For
                     For Each theSearchItem As ListViewItem In ListHeaderSource.Items
                         ' An exact match covers a single source name. The ElseIf branch covers a
                         ' combined "a;b" association.
@@ -460,6 +461,7 @@ Public Class ImportCSVDialog
         Try
             If ListFieldDestination.Items IsNot Nothing Then
                 For Each theDestinationItem As ListViewItem In ListFieldDestination.Items
+                    If theDestinationItem.SubItems.Count <= 1 Then Continue For
                     For Each theSearchItem As ListViewItem In ListHeaderSource.Items
                         If theSearchItem.Text = theDestinationItem.SubItems(1).Text Then
                             ' Enlève l'association, retour à la couleur par défaut
