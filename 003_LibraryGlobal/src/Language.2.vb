@@ -203,7 +203,7 @@ Partial Public Module LanguageMgnt
                         End If
 
                         'Message per Form
-                        If _XmlData.GetValueList($"/Root/{countryName}{XmlGUI}{entry}{XmlMessage}", dControlList, Nothing) Then
+                        If theXml.GetValueList($"/Root/{countryName}{XmlGUI}{entry}{XmlMessage}", dControlList, Nothing) Then
 
                             For Each subEntry In dControlList.Keys
                                 labelIdx = CInt(subEntry.Replace("Label", vbNullString))
@@ -311,7 +311,7 @@ Partial Public Module LanguageMgnt
                             End If
 
                             'Message for Class
-                            If _XmlData.GetValueList($"/Root/{countryName}{XmlCLASS}{classEntry}{XmlMessage}", dControlList, Nothing) Then
+                            If theXml.GetValueList($"/Root/{countryName}{XmlCLASS}{classEntry}{XmlMessage}", dControlList, Nothing) Then
 
                                 For Each subEntry In dControlList.Keys
                                     labelIdx = CInt(subEntry.Replace("Label", vbNullString))
@@ -367,6 +367,12 @@ Partial Public Module LanguageMgnt
             Dim result As Boolean = False
             Dim dConfList As Dictionary(Of String, String) = Nothing
             Dim value As String = Nothing
+            Dim autoLoad As Boolean
+            Dim autoSave As Boolean
+            If _XmlData IsNot Nothing Then
+                autoLoad = _XmlData.AutoFileLoading
+                autoSave = _XmlData.AutoFileSaving
+            End If
 
             Try
                 If _LabelsByCountry Is Nothing Then
@@ -382,8 +388,6 @@ Partial Public Module LanguageMgnt
                     Exit Try
                 End If
 
-                Dim autoLoad As Boolean = _XmlData.AutoFileLoading
-                Dim autoSave As Boolean = _XmlData.AutoFileSaving
                 _XmlData.AutoFileLoading = False
                 _XmlData.AutoFileSaving = False
 
@@ -435,6 +439,10 @@ Partial Public Module LanguageMgnt
             Catch ex As Exception
                 addError(InfoLabel & "- reading from Xml file operation failed.|" & ex.Message, False, False)
             Finally
+                If _XmlData IsNot Nothing Then
+                    _XmlData.AutoFileLoading = autoLoad
+                    _XmlData.AutoFileSaving = autoSave
+                End If
                 dConfList = Nothing
             End Try
 
