@@ -667,7 +667,7 @@ Partial Public Module LanguageMgnt
 
                     ' Prepare add message
                     theLanguageWindow.DataGridApplication.AllowUserToAddRows = allowAddMsg
-                    theLanguageWindow.DataGridApplication.AllowUserToDeleteRows = allowAddMsg
+                    theLanguageWindow.DataGridApplication.AllowUserToDeleteRows = allowRemoveMsg
 
                     ' Set display tab
                     If Not displayMsgApplication Then theLanguageWindow.TabDatabase.TabPages.RemoveByKey("TabPageApplication")
@@ -690,7 +690,7 @@ Partial Public Module LanguageMgnt
                             ' Prepare add message
                         Else
                             theLanguageWindow.DataGridMessage.AllowUserToAddRows = allowAddMsg
-                            theLanguageWindow.DataGridMessage.AllowUserToDeleteRows = allowAddMsg
+                            theLanguageWindow.DataGridMessage.AllowUserToDeleteRows = allowRemoveMsg
 
                         End If
 
@@ -737,7 +737,7 @@ Partial Public Module LanguageMgnt
                         ' Prepare add message
                     Else
                         theLanguageWindow.DataGridClass.AllowUserToAddRows = allowAddMsg
-                        theLanguageWindow.DataGridClass.AllowUserToDeleteRows = allowAddMsg
+                        theLanguageWindow.DataGridClass.AllowUserToDeleteRows = allowRemoveMsg
 
                     End If
 
