@@ -206,7 +206,7 @@ Partial Public Class LanguageDialog
             Dim languageOptions As Integer = 0
             ' When nothing is collected from the selection, the sub does nothing and leaves every
             ' cell unchanged.
-            If GridViewMgnt.DGVselectedToCollection(listValues, Me.DataGridControl, languageOptions, True) Then
+            If GridViewMgnt.DGVselectedToCollection(listValues, theGrid, languageOptions, True) Then
 
                 ' Create the list to be translated
                 Dim theCollection As New Microsoft.VisualBasic.Collection
@@ -232,7 +232,7 @@ Partial Public Class LanguageDialog
                     ' numberOfTranslatedChar count before any cell is changed.
                     If Not stillCharacters Then
                         ' Check the number of characters to be translated?
-                        If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Me.Name, 17, Nothing) & "[BR][BR]" & LanguageMgnt.GetFormMessage(Me.Name, 18, Nothing) & BingTranslator.numberOfTranslatedChar, Nothing, MsgBoxStyle.YesNoCancel) = vbNo Then Exit Sub
+                        If DialogMgnt.DialogYesNo(LanguageMgnt.GetFormMessage(Me.Name, 17, Nothing) & "[BR][BR]" & LanguageMgnt.GetFormMessage(Me.Name, 18, Nothing) & BingTranslator.numberOfTranslatedChar, Nothing, MsgBoxStyle.YesNoCancel) <> vbYes Then Exit Sub
                     End If
 
                     ' Go back...
@@ -244,7 +244,7 @@ Partial Public Class LanguageDialog
                         ' Where do I insert the information?
                         Dim theItem As String() = CType(listValues.Item(idCell), String())
                         ' Update the information only if not read only!
-                        If Not Me.DataGridControl(CInt(theItem(1)), CInt(theItem(2))).ReadOnly Then Me.DataGridControl(CInt(theItem(1)), CInt(theItem(2))).Value = theContent
+                        If Not theGrid(CInt(theItem(1)), CInt(theItem(2))).ReadOnly Then theGrid(CInt(theItem(1)), CInt(theItem(2))).Value = theContent
                     Next
                 End If
 
