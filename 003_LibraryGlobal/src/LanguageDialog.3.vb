@@ -54,8 +54,8 @@ Partial Public Class LanguageDialog
                             For columnIndex = 0 To stringList.Count - 1
                                 ' Read-only cells keep their text, so locked cells are never
                                 ' overwritten by the translation.
-                                If Not theGrid.Item(currentRow, columnIndex).ReadOnly Then
-                                    theGrid.Item(currentRow, columnIndex).Value = stringList(columnIndex)
+                                If Not theGrid.Item(columnIndex, currentRow).ReadOnly Then
+                                    theGrid.Item(columnIndex, currentRow).Value = stringList(columnIndex)
                                 End If
                             Next
                         Next
@@ -90,7 +90,7 @@ Partial Public Class LanguageDialog
 
                 If theGrid.SelectedCells.Count = 1 Then
                     If theGrid.SelectedCells(0).ColumnIndex > 0 Then
-                        searchText = theGrid.Item(theGrid.SelectedCells(0).ColumnIndex, theGrid.SelectedCells(0).RowIndex).Value.ToString
+                        searchText = Convert.ToString(theGrid.Item(theGrid.SelectedCells(0).ColumnIndex, theGrid.SelectedCells(0).RowIndex).Value)
                         fromRow = theGrid.SelectedCells(0).RowIndex
                     End If
                 ElseIf theGrid.SelectedRows.Count > 0 Then
