@@ -92,6 +92,7 @@ Partial Public Class LanguageDialog
                                     logIt("Unable to rename language title to new one: " & theCountry, False, True)
                                     Exit Sub
                                 End If
+                                CountryList.Items.Remove(CountryList.Text)
                             Case 3
                                 If theLanguageDB.CheckCountryAndForm(theCountry, WindowList.Text) = False Then
                                     logIt("Unable to push country adding with Form: " & WindowList.Text, False, True)
@@ -216,6 +217,7 @@ Partial Public Class LanguageDialog
                 ' and the import stops in the Catch below.
                 theCount = LabelNbTotalAll.Text
                 theLanguage = DialogMgnt.DialogText(GetMessage(1), Nothing, CountryDisplay.Text, False, Nothing, True)
+                If theLanguage Is Nothing Then Exit Sub
                 BusyMgnt.Busy("Import... " & CountryDisplay.Text)
                 If theLanguageDB.InitCountryFromXml(CountryDisplay.Text, theLanguageMgnt, theLanguage) = False Then
                     ErrorListMgnt.addError("Error on importing from current language: " & CountryDisplay.Text & "|LanguageDialog", True)
@@ -594,14 +596,16 @@ Partial Public Class LanguageDialog
     ' Output- False when not recorded
     '**************************************************************************
     Private Function StoreApplicationLabel(Optional askingFileStore As Boolean = True) As Boolean
-        ' True means a country was selected and the counters were refreshed. It is returned even
-        ' when StoreLabelsApplication reported failure.
+        ' True means a country was selected and StoreLabelsApplication reported success. The
+        ' counters are refreshed in both cases.
         StoreApplicationLabel = False
         Try
             If Len(CountryList.Text) > 0 Then
                 BusyMgnt.Busy()
                 logIt("Recording Application-Label from [" & CountryDisplay.Text & "]")
                 If theLanguageDB.StoreLabelsApplication(Me, CountryDisplay.Text) Then
+                    dataGridApplicationChanged = False
+                    StoreApplicationLabel = True
                     If askingFileStore Then
                         If DialogMgnt.DialogYesNo(GetFormMessage(Me.Name, 9), Nothing, MsgBoxStyle.YesNoCancel) = vbYes Then
                             BusyMgnt.Busy("Writing language database to Source file...")
@@ -611,8 +615,6 @@ Partial Public Class LanguageDialog
                     End If
                 End If
                 LabelNbApplication.Text = theLanguageDB.CountryMessageCount(CountryList.Text).ToString
-                dataGridApplicationChanged = False
-                StoreApplicationLabel = True
             End If
         Catch ex As Exception
             ErrorListMgnt.addError("LanguageDialog- storing Application-Label operation failed: " & CountryDisplay.Text & "|" & ex.Message)
