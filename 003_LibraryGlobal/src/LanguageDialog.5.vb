@@ -286,12 +286,13 @@ Partial Public Class LanguageDialog
                     End If
                 Else
                     ErrorListMgnt.addError("LanguageDialog- storing Label's Form operation failed." & "|" & Me.WindowList.Tag.ToString)
+                    Exit Function
                 End If
                 Me.LabelNbMessage.Text = theLanguageDB.CountryMsgFormCount(Me.CountryList.Text).ToString
                 Me.LabelNbControl.Text = theLanguageDB.CountryControlCount(Me.CountryList.Text).ToString
                 Me.LabelNbTip.Text = theLanguageDB.CountryTipCount(Me.CountryList.Text).ToString
-                ' True here means only that a window name was present. A failed StoreLabelsForm is
-                ' logged, but the flag is still cleared and the counts are still refreshed.
+                ' True here means the labels were stored. A failed StoreLabelsForm is logged and
+                ' returns False, leaving the flag set so the edits still count as pending.
                 dataGridWindowChanged = False
                 StoreFormLabel = True
             End If
@@ -462,11 +463,15 @@ Partial Public Class LanguageDialog
                         Case DialogResult.Yes : StoreFormLabel(False)
                         Case DialogResult.No : dataGridWindowChanged = False
                         Case DialogResult.Cancel
-                            ' The flag is cleared before Text is reset so that any re-entry of
-                            ' this handler raised by that change skips the save prompt. It is then
-                            ' forced back to True so the edits still count as pending and the
-                            ' Finally block keeps Apply enabled.
-                            If Me.WindowList.Tag IsNot Nothing Then dataGridWindowChanged = False : Me.WindowList.Text = Me.WindowList.Tag.ToString
+                            ' The handler is detached while Text is reset so that the change does
+                            ' not re-enter it and reload the old window over the edits. The flag
+                            ' stays True so the edits still count as pending and the Finally block
+                            ' keeps Apply enabled.
+                            If Me.WindowList.Tag IsNot Nothing Then
+                                RemoveHandler Me.WindowList.SelectedIndexChanged, AddressOf WindowList_SelectedIndexChanged
+                                Me.WindowList.Text = Me.WindowList.Tag.ToString
+                                AddHandler Me.WindowList.SelectedIndexChanged, AddressOf WindowList_SelectedIndexChanged
+                            End If
                             dataGridWindowChanged = True
                             Exit Sub
                     End Select
