@@ -17,7 +17,7 @@ Partial Public Class LanguageDialog
     Private Sub ButtonSearchReplaceMessage_Click(sender As Object, e As EventArgs) Handles ButtonSearchReplaceMessage.Click
 
         Try
-            ReplaceSearch(DataGridApplication, -1, TabPageMessage.Text)
+            ReplaceSearch(DataGridMessage, -1, TabPageMessage.Text)
 
         Catch ex As Exception
             addError("LanguageDialog- replacing Message label operation failed: " & CountryDisplay.Text & "|" & ex.Message, False, False)
@@ -93,7 +93,7 @@ Partial Public Class LanguageDialog
         Try
             ' The same count call is made for the Control grid with True as the last argument and
             ' this one passes False, so the two tabs can report different totals for similar text.
-            DialogMessage(GetFormMessage(Me.Name, 15, Nothing) & " " & DGVcountCharaters(DataGridMessage, 0, False), TabPageWindow.Text)
+            DialogMessage(GetFormMessage(Me.Name, 15, Nothing) & " " & DGVcountCharaters(DataGridMessage, 0, False), TabPageMessage.Text)
 
         Catch ex As Exception
             addError("LanguageDialog- calculing count characters operation failed." & "|" & ex.Message, False, False)
