@@ -61,6 +61,9 @@ Partial Public Class LanguageDialog
 
   Private Sub DataGridControl_CellMouseClick(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridControl.CellMouseClick
     Try
+      If e.ColumnIndex < 0 OrElse e.RowIndex < 0 Then
+        Exit Sub
+      End If
       ' if not read only = show a message
       If DataGridControl.Item(e.ColumnIndex, e.RowIndex).ReadOnly Then
         ' The literal sequences \r\n and \n and the [BR] and [TAB] markers become spaces so the
@@ -170,6 +173,7 @@ Partial Public Class LanguageDialog
         ' store 
         Dim ClassNameToUpdate = ClassList.Tag.ToString
         If theLanguageDB.StoreLabelsClass(Me, CountryDisplay.Text, ClassNameToUpdate, True) Then
+          dataGridClassChanged = False
           ' record 
           If askingFileStore Then
             ' The labels are already stored in theLanguageDB at this point; No and Cancel only
@@ -185,14 +189,13 @@ Partial Public Class LanguageDialog
         End If
 
         LabelNbClass.Text = theLanguageDB.CountryClassCount(CountryList.Text).ToString
-        dataGridClassChanged = False
         StoreClassLabel = True
       End If
     Catch ex As Exception
       addError("LanguageDialog- storing Class-Label operation failed: " & ClassList.Tag.ToString & "|" & ex.Message, False, False)
     Finally
-      ' Runs on every path. After a completed pass the flag is False and Apply is disabled; after
-      ' an exception the flag keeps its earlier value.
+      ' Runs on every path. After a successful store the flag is False and Apply is disabled; after
+      ' a failed store or an exception the flag keeps its earlier value.
       ButtonApplyClass.Enabled = dataGridClassChanged
       BusyMgnt.NotBusy(False)
     End Try
@@ -347,6 +350,9 @@ Partial Public Class LanguageDialog
             Case vbNo
               dataGridClassChanged = False
             Case vbCancel
+              RemoveHandler ClassList.SelectedIndexChanged, AddressOf ClassList_SelectedIndexChanged
+              ClassList.SelectedItem = ClassList.Tag
+              AddHandler ClassList.SelectedIndexChanged, AddressOf ClassList_SelectedIndexChanged
               Exit Sub
           End Select
         End If
