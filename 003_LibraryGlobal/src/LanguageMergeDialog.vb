@@ -144,6 +144,7 @@ Public Class LanguageMergeDialog
             addError("LanguageMergeDlg- selecting file operation failed.|" & ex.Message, True, False)
         Finally
             tmpdataXML = Nothing
+            NotBusy(False)
         End Try
 
     End Sub
