@@ -182,10 +182,10 @@ Partial Module LanguageMgnt
 
                 If toolStripObject IsNot Nothing Then
 
-                    ' A drop-down strip is read through its DropDownItems instead of Items.
+                    ' A drop-down strip is read through its own Items collection as a ToolStripDropDown.
                     If toolStripObject.IsDropDown Then
 
-                        ReadItemsColl(CTypeDynamic(Of ToolStripDropDownItem)(toolStripObject).DropDownItems, theLabelControl, dontLoadEmptyLabel)
+                        ReadItemsColl(CTypeDynamic(Of ToolStripDropDown)(toolStripObject).Items, theLabelControl, dontLoadEmptyLabel)
 
                     Else
 
