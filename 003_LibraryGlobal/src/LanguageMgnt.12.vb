@@ -190,7 +190,7 @@ Partial Public Module LanguageMgnt
                             ' When several stored items match the stored text, the last match sets
                             ' the selection.
                             If theText = theLabelControl.theControlList.Item(theList.Name) Then
-                                theList.SelectedIndex = j
+                                theList.SelectedIndex = theList.Items.IndexOf(theText)
                             End If
                             j = j + 1
                         Loop
@@ -296,6 +296,7 @@ Partial Public Module LanguageMgnt
                     logIt("Load combo's content: " & forceLoading, False, False)
                     If Not theLabelControl.theControlList.ContainsKey(theList.Name) Then
                         theLabelControl.theControlList.Add(theList.Name, theList.Text)
+                        theLabelControl.theControlListChanged = Now
                         For i = 0 To theList.Items.Count - 1
                             theControlName = "_item" & i
                             If Not theLabelControl.theControlList.ContainsKey(theList.Name & theControlName) Then
@@ -308,6 +309,7 @@ Partial Public Module LanguageMgnt
                         Next
                     ElseIf forceLoading Then
                         theLabelControl.theControlList.Item(theList.Name) = theList.Text
+                        theLabelControl.theControlListChanged = Now
                         For i = 0 To theList.Items.Count - 1
                             theControlName = "_item" & i
                             If Not theLabelControl.theControlList.ContainsKey(theList.Name & theControlName) Then
@@ -366,9 +368,9 @@ Partial Public Module LanguageMgnt
             Try
                 If theList IsNot Nothing And theLabelControl IsNot Nothing Then
                     logIt("Load combo's columns: " & forceLoading, False, False)
-                    ' If the column name is already a key, items are written only with
+                    ' If the first item entry is already a key, items are written only with
                     ' forceLoading, and then every item entry is overwritten.
-                    If Not theLabelControl.theControlList.ContainsKey(theList.Name) Then
+                    If Not theLabelControl.theControlList.ContainsKey(theList.Name & "_item0") Then
                         For i = 0 To theList.Items.Count - 1
                             theControlName = "_item" & i
                             If Not theLabelControl.theControlList.ContainsKey(theList.Name & theControlName) Then
