@@ -676,7 +676,8 @@ Partial Public Module LanguageMgnt
                 SetControlTip(DialogFormName, "ButtonImportMessage", "Import from CSV file.", sCountry, True, updateMsg)
                 'Control message tab
                 SetControlTip(DialogFormName, "ButtonSearchControl", "Search string in Label/Tip.", sCountry, True, updateMsg)
-                SetControlTip(DialogFormName, "ButtonTranslateControl", "Help to translate selected row Label/Tip.", sCountry, True, updateMsg)
+                SetControlTip(DialogFormName, "ButtonWRTranslateControl", "Help to translate selected row Label/Tip.", sCountry, True, updateMsg)
+                SetControlTip(DialogFormName, "ButtonBingTranslateControl", "Translate selection with Microsoft Bing service.", sCountry, True, updateMsg)
                 SetControlTip(DialogFormName, "ButtonPreviewControl", "Preview before printing.", sCountry, True, updateMsg)
                 SetControlTip(DialogFormName, "ButtonPrintControl", "Print table.", sCountry, True, updateMsg)
                 SetControlTip(DialogFormName, "ButtonExportControl", "Export to CSV file.", sCountry, True, updateMsg)
