@@ -95,6 +95,7 @@ Partial Public Module LanguageMgnt
             ' Nothing, the language is unknown, or the setup fails.
             Dim result As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.No
 
+            Dim languageWindow As LanguageDialog = Nothing
             Try
                 If theMDI Is Nothing Then Exit Try
 
@@ -105,7 +106,7 @@ Partial Public Module LanguageMgnt
                     Exit Try
                 End If
 
-                Dim languageWindow As New LanguageDialog(Me, logActivity, False) With {.CheckReadOnlyRow = CheckReadOnlyRow}
+                languageWindow = New LanguageDialog(Me, logActivity, False) With {.CheckReadOnlyRow = CheckReadOnlyRow}
                 'Display the country's values in the non modal window
                 If SetBeforeDisplay(languageWindow, theCountry, allowAddMsg, allowRemoveMsg,
                                    displayMsgApplication, displayMsgForm, displayMsgFormMsg, displayMsgFormLabelTip, displayMsgClass, defaultForm) Then
@@ -118,6 +119,8 @@ Partial Public Module LanguageMgnt
 
             Catch ex As Exception
                 addError(Me.InfoLabel & "- display Labels: " & countryName & "|" & ex.Message, False, False)
+            Finally
+                If result <> System.Windows.Forms.DialogResult.OK AndAlso languageWindow IsNot Nothing Then languageWindow.Dispose()
             End Try
 
             Return result
