@@ -82,13 +82,20 @@ Partial Public Module LanguageMgnt
                         End If
 
                         theMsg = _LabelsByCountry(theCountry).labelList(idName)
-                        If (CheckCrossMessage(theMsg)) Then
-                            ' A reference is followed by its numeric id in the same country, with
-                            ' returnNullIfEmpty forced off. A broken reference therefore yields
-                            ' unkownValue rather than Nothing. Text that Val cannot read gives id
-                            ' 0, which the check on idName rejects.
-                            theMsg = GetMessage(CInt(Val(GetCrossMessage(theMsg))), countryName, False)
-                        End If
+                        Dim seenIds As New HashSet(Of Integer)
+                        seenIds.Add(idName)
+                        Do While (CheckCrossMessage(theMsg))
+                            ' A reference is followed by its numeric id in the same country. A
+                            ' broken or circular reference yields unkownValue rather than Nothing.
+                            ' Text that Val cannot read gives id 0, which is rejected.
+                            Dim crossId As Integer = CInt(Val(GetCrossMessage(theMsg)))
+                            If (crossId <= 0 OrElse Not seenIds.Add(crossId) OrElse Not _LabelsByCountry(theCountry).labelList.ContainsKey(crossId)) Then
+                                logIt("Unknow Message Country: " & crossId, False, False)
+                                theMsg = unkownValue
+                                Exit Do
+                            End If
+                            theMsg = _LabelsByCountry(theCountry).labelList(crossId)
+                        Loop
                     Else
                         addError(InfoLabel & "- message-id list is empty: " & idName & "|" & theCountry, False, False)
                     End If
@@ -213,6 +220,7 @@ Partial Public Module LanguageMgnt
 
             Catch ex As Exception
                 addError(InfoLabel & "- importing INI file data operation failed: " & ex.Message & "|" & theFile, False, False)
+                bErr = False
             End Try
 
             Return bErr
@@ -256,6 +264,7 @@ Partial Public Module LanguageMgnt
                         Continue Do
                     ElseIf (Len(theLine) > 0 AndAlso theLine.Chars(0).ToString = "[") Then
                         theArr = Nothing
+                        theSeek = Nothing
                         theKey = StrBefore(StrAfter(theLine, "["), "]")
                         If (Not theLabels.ContainsKey(theKey)) Then
                             theLabels.Add(theKey, New LabelControl(logActivity, Nothing))
@@ -346,6 +355,7 @@ Partial Public Module LanguageMgnt
 
             Catch ex As Exception
                 addError(InfoLabel & "- importing LNG file data operation failed: " & ex.Message & "|" & theFile, False, False)
+                bErr = False
             End Try
 
             Return bErr
@@ -408,6 +418,8 @@ Partial Public Module LanguageMgnt
                                     ElseIf (replaceValues) Then
                                         theLabels(theKey).theMessageList.Item(CInt(theSeek)) = theArr(1)
                                     End If
+                                Else
+                                    theSeek = Nothing
                                 End If
                             Else
                                 ' A line without "=" continues the last message, joined with
