@@ -106,6 +106,7 @@ Partial Public Module LanguageMgnt
                 End If
 
             Catch ex As Exception
+                e.Result = False
                 ErrorListMgnt.addError(InfoLabel + "- starting background language database loading operation failed." + "|" + ex.Message, False, False)
             End Try
         End Sub
@@ -141,6 +142,11 @@ Partial Public Module LanguageMgnt
                     logIt("Loading language database operation cancelled.", False, False)
                     If theBusyDialog IsNot Nothing Then
                         theBusyDialog.DialogResult = DialogResult.Cancel
+                    End If
+                ElseIf e.Result IsNot Nothing AndAlso Not CBool(e.Result) Then
+                    logIt("Loading language database operation failed.", False, False)
+                    If theBusyDialog IsNot Nothing Then
+                        theBusyDialog.DialogResult = DialogResult.Abort
                     End If
                 Else
                     logIt("Successful loading language database operation.", False, False)
@@ -240,8 +246,8 @@ Partial Public Module LanguageMgnt
                         End Try
 
 
-                        ' SaveIt's Boolean becomes e.Result, which the completion handler only
-                        ' logs.
+                        ' SaveIt's Boolean becomes e.Result, which the completion handler logs
+                        ' and checks.
                         e.Result = _XmlData.SaveIt(True, Nothing, saveFileBefore)
                     Else
                         e.Result = False
@@ -258,6 +264,7 @@ Partial Public Module LanguageMgnt
                 End If
 
             Catch ex As Exception
+                e.Result = False
                 ErrorListMgnt.addError(InfoLabel + "- starting background language database saving operation failed." + "|" + ex.Message, False, False)
             End Try
         End Sub
@@ -283,6 +290,11 @@ Partial Public Module LanguageMgnt
                     logIt("Saving language database operation cancelled.", False, False)
                     If theBusyDialog IsNot Nothing Then
                         theBusyDialog.DialogResult = DialogResult.Cancel
+                    End If
+                ElseIf e.Result IsNot Nothing AndAlso Not CBool(e.Result) Then
+                    logIt("Saving language database operation failed.", False, False)
+                    If theBusyDialog IsNot Nothing Then
+                        theBusyDialog.DialogResult = DialogResult.Abort
                     End If
                 Else
                     logIt("Successful saving language database operation.", False, False)
@@ -512,7 +524,7 @@ Partial Public Module LanguageMgnt
                         'Initialize datas to Xml object:
                         If InitToXML(Nothing, False) Then
                             'Save the base xml data without the messages data always reading from file (saved separately)
-                            WriteToFile = _XmlData.SaveIt(True, Nothing, False)
+                            WriteToFile = _XmlData.SaveIt(True, Nothing, saveFileBefore)
                         Else
                             logIt("Unable to set all data to Xml file: " + _XmlData.theXmlFile, False, False)
                             Exit Try
@@ -567,7 +579,7 @@ Partial Public Module LanguageMgnt
                     '
                     'Create directories if not existing:
                     '
-                    If Not Directory.Exists(Path.GetDirectoryName(dataFile)) Then Directory.CreateDirectory(Path.GetDirectoryName(dataFile))
+                    If Len(Path.GetDirectoryName(dataFile)) > 0 AndAlso Not Directory.Exists(Path.GetDirectoryName(dataFile)) Then Directory.CreateDirectory(Path.GetDirectoryName(dataFile))
 
                 End If
 
@@ -624,7 +636,7 @@ Partial Public Module LanguageMgnt
                     '
                     'Create directories if not existing:
                     '
-                    If Not Directory.Exists(Path.GetDirectoryName(dataFile)) Then Directory.CreateDirectory(Path.GetDirectoryName(dataFile))
+                    If Len(Path.GetDirectoryName(dataFile)) > 0 AndAlso Not Directory.Exists(Path.GetDirectoryName(dataFile)) Then Directory.CreateDirectory(Path.GetDirectoryName(dataFile))
 
                 End If
 
