@@ -16,8 +16,8 @@ Partial Public Module LanguageMgnt
             Dim bSuccess As Boolean = False
             ' The caller's auto loading and saving flags are kept here so the Finally block can
             ' put them back after they are switched off below.
-            Dim AutoFileLoading As Boolean = theXml.AutoFileLoading
-            Dim AutoFileSaving As Boolean = theXml.AutoFileSaving
+            Dim AutoFileLoading As Boolean = theXml IsNot Nothing AndAlso theXml.AutoFileLoading
+            Dim AutoFileSaving As Boolean = theXml IsNot Nothing AndAlso theXml.AutoFileSaving
             Try
                 Dim controlKey As String
                 Dim messageKey As Integer
