@@ -348,7 +348,7 @@ Public Module ListMgnt
 
                 '   load list in dictionary
                 theList.Clear()
-                If smallToHigh Then
+                If Not smallToHigh Then
                     For i As Integer = mySortList.Count - 1 To 0 Step -1
                         mySPList = Split(mySortList.Values(i).ToString, myEntityKey)
                         ' Keys come from the original dictionary, so Add cannot meet a duplicate
@@ -440,7 +440,7 @@ Public Module ListMgnt
 
                 '   load list in collection
                 theList.Clear()
-                If smallToHigh Then
+                If Not smallToHigh Then
                     For i As Integer = mySortList.Count - 1 To 0 Step -1
                         theList.Add(mySortList.Values(i).ToString)
                     Next
@@ -594,7 +594,7 @@ Public Module ListMgnt
 
                 '   load list in collection
                 theList.Clear()
-                If smallToHigh Then
+                If Not smallToHigh Then
                     For i As Integer = mySortList.Count - 1 To 0 Step -1
                         theList.Add(mySortList.Values(i).ToString)
                     Next
