@@ -1053,7 +1053,7 @@ passo:
         Try : If theList Is Nothing Then Exit Try
             theList.SelectedItems.Clear()
 
-            Valor = DialogText(defaultValue, theTitle)
+            Valor = DialogText(, theTitle, defaultValue)
             If Not IsExistItemString(theList, Valor) Then
                 theItem = theList.Items.Add(Valor.Trim)
 
@@ -1390,7 +1390,7 @@ isEnd:
                 theHeader = StreamRead.ReadLine
                 Dim stringBites() As String = Split(theHeader, theSeparator)
 
-                If theList.Columns Is Nothing And stringBites.Length > 0 Then
+                If theList.Columns.Count = 0 And stringBites.Length > 0 Then
                     For i = 1 To stringBites.Length
                         theList.Columns.Add("item #" & i)
                     Next
@@ -1416,7 +1416,7 @@ isEnd:
                     ' Now, fill values into the array
                     Dim stringBites() As String = Split(theLine, theSeparator)
 
-                    If theList.Columns Is Nothing And stringBites.Length > 0 Then
+                    If theList.Columns.Count = 0 And stringBites.Length > 0 Then
                         For i = 1 To stringBites.Length
                             theList.Columns.Add("item #" & i)
                         Next
@@ -1490,7 +1490,7 @@ isEnd:
                 Next
 
                 ' Drops the trailing separator left by the loop.
-                valorstring = valorstring.Remove(valorstring.LastIndexOf(separatorValue), 1)
+                valorstring = valorstring.Remove(valorstring.LastIndexOf(separatorValue), separatorValue.Length)
                 stringBuilder.AppendLine(valorstring)
             End If
 
@@ -1501,7 +1501,7 @@ isEnd:
                     valorstring &= lstvRow.SubItems.Item(x).Text & separatorValue
                 Next
 
-                valorstring = valorstring.Remove(valorstring.LastIndexOf(separatorValue), 1)
+                valorstring = valorstring.Remove(valorstring.LastIndexOf(separatorValue), separatorValue.Length)
                 stringBuilder.AppendLine(valorstring)
             Next
 
@@ -1627,7 +1627,7 @@ isEnd:
                     If Len(Nom) <= 0 Then Continue For
                     ' UNIQUE VALUE
                     If uniqValue Then
-                        If Not LView.Items.ContainsKey(Nom) Then LView.Items.Add(Nom)
+                        If Not IsExistItemString(LView, Nom) Then LView.Items.Add(Nom)
                     Else
                         LView.Items.Add(Nom)
                     End If
@@ -2150,6 +2150,7 @@ isEnd:
                 End If
 
                 If Items Is Nothing Then Items = New System.Collections.Generic.SortedList(Of Integer, ListViewItemStore)
+                If Not Items Is Nothing Then Items.Clear()
                 If Not Items Is Nothing AndAlso Not theListV.Items Is Nothing AndAlso theListV.Items.Count > 0 Then
 
                     For sub_Item As Integer = 0 To theListV.Items.Count - 1
