@@ -265,9 +265,13 @@ Public Class LogEventForm
     End Sub
     'Clicked on link to open Log file
     Private Sub LinkLogFile_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLogFile.LinkClicked
-        ' Process.Start opens the file with the program associated with its type. This handler has
-        ' no Try, unlike the others.
-        System.Diagnostics.Process.Start(LinkLogFile.Text)
+        ' Process.Start opens the file with the program associated with its type. Like the other
+        ' handlers, a failure is added to the error list.
+        Try
+            System.Diagnostics.Process.Start(LinkLogFile.Text)
+        Catch ex As Exception
+            ErrorListMgnt.addError("LogDialog- opening log file operation failed: " & LinkLogFile.Text & "|" & ex.Message, True, False)
+        End Try
     End Sub
     'Move the splitter for the form dialog
     Private Sub SplitContainerLog_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SplitContainerLog.Paint
