@@ -37,6 +37,7 @@ Public Module LogEventManagement
         Try
             If theAppLogs IsNot Nothing Then
                 If stopIt = False Then
+                    theAppLogs.StartLogCollect = True
                     WriteTheLog("Start Logging", "Global")
                 Else
                     ' The stop message is written before collecting is switched off, so it is
@@ -476,6 +477,7 @@ Public Module LogEventManagement
             Catch ex As Exception
                 ' sending error operation report
                 addError(InfoLabel & "- adding category message operation failed: " & ex.Message & "|" & theCategory & ":" & theMessage, False, True)
+                StartLogCollect = True
             End Try
         End Function
         Public Function WriteLog(ByVal theMessage As String, Optional ByVal displayIt As Boolean = False, Optional ByVal addEventSystem As Boolean = False) As Boolean
@@ -692,11 +694,15 @@ Public Module LogEventManagement
     ''' </summary>
     Private Function writeThreadLog(ByVal theMessage As String, ByVal theCategory As String, Optional ByVal displayIt As Boolean = False, Optional ByVal addEventSystem As Boolean = False) As InfoThreadLog
         writeThreadLog = Nothing
+        Dim theMutex As Mutex = Nothing
+        Dim mutexOwned As Boolean = False
         Try
             If mMutex IsNot Nothing Then
                 ' The wait and the release in Finally must stay paired. A mutex owned but not
-                ' released by a thread that ends is abandoned.
-                mMutex.WaitOne()
+                ' released by a thread that ends is abandoned. A separate handle to the same
+                ' named mutex stays valid even if CloseLog disposes the shared one meanwhile.
+                theMutex = New Mutex(False, "LogThreadMutex")
+                mutexOwned = theMutex.WaitOne()
             End If
             ' test if theAppLog is open and a message is available
             If theAppLogs IsNot Nothing AndAlso Len(theMessage) > 0 Then
@@ -714,8 +720,11 @@ Public Module LogEventManagement
             ' sending error operation report
             addError(InfoLabel & "- writing Thread Log operation failed: " & ex.Message & "|" & theMessage & ":" & theCategory, displayIt, True)
         Finally
-            If mMutex IsNot Nothing Then
-                mMutex.ReleaseMutex()
+            If theMutex IsNot Nothing Then
+                If mutexOwned Then
+                    theMutex.ReleaseMutex()
+                End If
+                theMutex.Dispose()
             End If
         End Try
     End Function
@@ -724,7 +733,12 @@ Public Module LogEventManagement
     ''' </summary>
     Private Function writeLog(ByVal theMessage As String, ByVal theCategory As String, Optional ByVal displayIt As Boolean = False, Optional ByVal addEventSystem As Boolean = False) As Boolean
         writeLog = False
+        Dim theMutex As Mutex = mMutex
+        Dim mutexOwned As Boolean = False
         Try
+            If theMutex IsNot Nothing Then
+                mutexOwned = theMutex.WaitOne()
+            End If
             ' test if theAppLog is open and a message is available
             If theAppLogs IsNot Nothing AndAlso Len(theMessage) > 0 Then
                 Dim theSplitMsg() As String = Split(theMessage, vbCrLf)
@@ -736,6 +750,10 @@ Public Module LogEventManagement
         Catch ex As Exception
             ' sending error operation report
             addError(InfoLabel & "- writing classic Log operation failed: " & ex.Message & "|" & theMessage & ":" & theCategory, displayIt, True)
+        Finally
+            If theMutex IsNot Nothing AndAlso mutexOwned Then
+                theMutex.ReleaseMutex()
+            End If
         End Try
     End Function
     Public Function WriteTheLog(ByVal theMessage As String, ByVal theCategory As String, Optional ByVal displayIt As Boolean = False, Optional ByVal addEventSystem As Boolean = False, Optional ByVal threadedLog As Boolean = False) As Boolean
