@@ -63,8 +63,8 @@ Module NetWorkMgnt
                 pingSender = New Ping()
 
                 If pingSender IsNot Nothing Then
-                    pingReplay = pingSender.Send(IPaddress, 0)
-                    pingTime = pingReplay.RoundtripTime.ToString()
+                    pingReplay = pingSender.Send(IPaddress)
+                    If pingReplay.Status = IPStatus.Success Then pingTime = pingReplay.RoundtripTime.ToString()
                 End If
 
             End If
@@ -74,6 +74,7 @@ Module NetWorkMgnt
         Catch ex As Exception
             ErrorListMgnt.addError("Network- IP ping operation failed." & "|" & ex.Message, False, False)
         Finally
+            If pingSender IsNot Nothing Then pingSender.Dispose()
             pingSender = Nothing
         End Try
 
@@ -98,7 +99,7 @@ Module NetWorkMgnt
             Dim ipInfo As IPAddressInformation
 
             For Each ipInfo In Addresses
-                ipInformationList.Add(ipInfo.ToString())
+                ipInformationList.Add(ipInfo.Address.ToString())
             Next
 
         Catch ex As Exception
