@@ -126,7 +126,7 @@ Public Module PreferencesMgnt
 
                 If selectedTexts Is Nothing AndAlso GetListVColumns(selectedTexts, theCheckBoxesList, 1, addSelectedValue) Then
 
-                    If DelPreferences(theOption, XmlGlobal) = False Then logIt("Unable to delete option listV before to update it: " & theOption)
+                    If DelPreferences(ReplaceExtraChar(theOption, "_"), theCategory) = False Then logIt("Unable to delete option listV before to update it: " & theOption)
 
                     setLength = 1
                     Dim theCollec As String = theCategory & "/" & ReplaceExtraChar(theOption, "_")
@@ -159,7 +159,7 @@ Public Module PreferencesMgnt
             If theCategoryList Is Nothing Then Exit Function
 
             If theAppPrefs IsNot Nothing Then
-                If DelPreferences(theOption, XmlGlobal) = False Then logIt("Unable to delete option Colelction before to update it: " & theOption)
+                If DelPreferences(ReplaceExtraChar(theOption, "_"), theCategory) = False Then logIt("Unable to delete option Colelction before to update it: " & theOption)
                 Dim setLength As Integer = 1
                 Dim theCollec As String = theCategory & "/" & ReplaceExtraChar(theOption, "_")
                 For Each aSelectedText As String In theCategoryList
@@ -243,6 +243,7 @@ Public Module PreferencesMgnt
                     End If
                     castLength = castLength - 1
                 End While
+                GetPreferences = True
             End If
         Catch ex As Exception
             addError("Preferences- getting preferences ListV value operation failed: " & theOption & "|" & ex.Message, False, False)
@@ -345,7 +346,7 @@ Public Module PreferencesMgnt
         Try
             Dim theCheckedDir As String = CheckPath(theDir, False, Nothing)
             Dim theFile As String = Nothing
-            If Len(theCheckedDir) <= 0 Then theCheckedDir = Path.GetFullPath(Application.ExecutablePath)
+            If Len(theCheckedDir) <= 0 Then theCheckedDir = CheckPath(Path.GetDirectoryName(Application.ExecutablePath), False, Nothing)
 
             If theAppPrefs Is Nothing Then
                 theFile = theCheckedDir & "Preferences_" & ReplaceExtraChar(Application.ProductName, "_") & ".xml"
@@ -395,7 +396,7 @@ Public Module PreferencesMgnt
         RemoveRecentFile = False
         Try
             logIt("Remove recent file from list: [" & theFileRemoved & "]")
-            Dim positionRemoved As Integer = ExistRecentFile(theFileRemoved, -1, getRecentPos)
+            Dim positionRemoved As Integer = FindStoredRecentFile(theFileRemoved, getRecentPos)
             If positionRemoved <> -1 Then
                 logIt("Recent file is removed from recent list.")
                 recentFiles(positionRemoved) = ""
@@ -418,6 +419,7 @@ Public Module PreferencesMgnt
         GetRecentFile = Nothing
         Try
             Dim ExistPosition As Integer = ExistRecentFile(theFile, -1, getRecentPos)
+            If ExistPosition = -1 AndAlso checkExit Then ExistPosition = FindStoredRecentFile(theFile, getRecentPos)
             If ExistPosition <> -1 Then
                 If checkExit Then
                     logIt("Check recent file/dir path: [" & recentFiles(ExistPosition) & "]")
@@ -464,6 +466,27 @@ Public Module PreferencesMgnt
         Catch ex As Exception
             addError("Preferences- getting recent file/dir operation failed: " & theFile & "|" & ex.Message, False, False)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' Same matching as ExistRecentFile, but entries that no longer exist on disk can match too.
+    ''' </summary>
+    Private Function FindStoredRecentFile(ByVal theFile As String, ByVal getRecentPos As Integer) As Integer
+        FindStoredRecentFile = -1
+        If Len(theFile) <= 0 Then Exit Function
+        Dim theUpFile As String = theFile.ToUpper.Trim
+        For i As Integer = 0 To recentFiles.Length - 1
+            If (getRecentPos < 0 Or getRecentPos = i) AndAlso Len(recentFiles(i)) > 0 Then
+                Dim theUpEntry As String = recentFiles(i).ToUpper
+                If theUpEntry = theUpFile Then Return i
+                If Len(Path.GetFileName(theUpEntry)) <= 0 Then
+                    If Path.GetDirectoryName(theUpEntry) = theUpFile Then Return i
+                ElseIf Path.GetFileName(theUpEntry) = theUpFile Then
+                    Return i
+                End If
+            End If
+        Next
+        If getRecentPos >= 0 Then Return FindStoredRecentFile(theFile, -1)
     End Function
 
     ''' <summary>
@@ -762,7 +785,8 @@ Public Module PreferencesMgnt
         Try
             If theForm IsNot Nothing AndAlso theAppPrefs IsNot Nothing Then
                 'Récupérer l'état de la fenêtre
-                theForm.WindowState = CType(theAppPrefs.GetOptionValue("State", CInt(theForm.WindowState), theForm.Name), FormWindowState)
+                Dim theState As FormWindowState
+                If [Enum].TryParse(GetPreferences("State", theForm.WindowState.ToString, theForm.Name), theState) Then theForm.WindowState = theState
                 If theForm.WindowState = FormWindowState.Normal Then
                     theAppPrefs.logIt(theForm.Name & ": Screens count=" & Screen.AllScreens.Length & ". First Screen Height=" & Screen.PrimaryScreen.WorkingArea.Height & " Width=" & Screen.PrimaryScreen.WorkingArea.Width)
                     theForm.Top = GetPreferences("Top", theForm.Top, theForm.Name)
@@ -809,7 +833,7 @@ Public Module PreferencesMgnt
                 backupBeforeSaving = backupFileBefore
                 backupFolderTarget = backupFolder
 
-                theXmlFile = Path.GetFullPath(Application.ExecutablePath) & InfoLabel & "_" & ReplaceExtraChar(Application.ProductName, "_") & ".xml"
+                theXmlFile = CheckPath(Path.GetDirectoryName(Application.ExecutablePath), False, Nothing) & InfoLabel & "_" & ReplaceExtraChar(Application.ProductName, "_") & ".xml"
                 If CreateDefaultRoot(Nothing) = False Then
                     logIt("Unable to create default Preference Xml root.")
                 End If
@@ -915,7 +939,7 @@ Public Module PreferencesMgnt
             Try
                 If Len(theOption) <= 0 Or Len(theCategory) <= 0 Then Exit Function
 
-                Dim theNode As XmlNode = GetNode(CheckPath(theCategory, False, Nothing) & theOption)
+                Dim theNode As XmlNode = GetNode(CheckPath(theCategory, False, Nothing) & ReplaceExtraChar(theOption, "_"))
 
                 If theNode IsNot Nothing Then
                     GetOption = theNode.InnerText
@@ -941,7 +965,7 @@ Public Module PreferencesMgnt
             Try
                 If Len(theOption) <= 0 Or Len(theCategory) <= 0 Then Exit Function
 
-                Dim theNode As XmlNode = GetNode(CheckPath(theCategory, False, Nothing) & theOption)
+                Dim theNode As XmlNode = GetNode(CheckPath(theCategory, False, Nothing) & ReplaceExtraChar(theOption, "_"))
 
                 If theNode IsNot Nothing AndAlso IsNumeric(theNode.InnerText) Then
                     GetOptionValue = CInt(theNode.InnerText.ToString)
@@ -964,7 +988,7 @@ Public Module PreferencesMgnt
             Try
                 If Len(theOption) <= 0 Or Len(theCategory) <= 0 Then Exit Function
 
-                Dim theNode As XmlNode = GetNode(CheckPath(theCategory, False, Nothing) & theOption)
+                Dim theNode As XmlNode = GetNode(CheckPath(theCategory, False, Nothing) & ReplaceExtraChar(theOption, "_"))
 
                 If theNode IsNot Nothing AndAlso Len(theNode.InnerText) > 0 Then
                     GetOptionCheck = CBool(theNode.InnerText)
