@@ -586,13 +586,10 @@ Public Module StringMgnt
             ' lookup stays case-sensitive, so "&Eacute;" gives 201 and "&eacute;" gives 233.
             If r.IsMatch(theString) Then
 
-                For Each m As Match In r.Matches(tmpStr)
-                    ' Matches are taken from the text as it stood before the loop, so each entity
-                    ' is decoded only once: "&amp;lt;" becomes "&lt;", not "<". Replace swaps
-                    ' every copy of an entity at once, so later matches of a repeated entity find
-                    ' nothing left to replace.
-                    tmpStr = Replace(tmpStr, m.Value, ChrW(CInt(MyTable(m.Value))))
-                Next
+                ' All entities are decoded in one pass over the original text, so each entity
+                ' is decoded only once: "&amp;lt;" becomes "&lt;", not "<". Entities missing
+                ' from the table are left as they are.
+                tmpStr = r.Replace(tmpStr, Function(m As Match) If(MyTable.ContainsKey(m.Value), CStr(ChrW(CInt(MyTable(m.Value)))), m.Value))
 
             End If
 
