@@ -21,10 +21,15 @@ Public Class ThreadManager : Implements IDisposable
         End Get
         Set(value As Integer)
             Try
-                mMaxThread = value
-                ' Preserve keeps existing slot threads. Shrinking drops the higher slots, and
-                ' their threads are no longer counted or aborted.
-                ReDim Preserve ThreadList(0 To mMaxThread - 1)
+                mMutex.WaitOne()
+                Try
+                    mMaxThread = value
+                    ' Preserve keeps existing slot threads. Shrinking drops the higher slots, and
+                    ' their threads are no longer counted or aborted.
+                    ReDim Preserve ThreadList(0 To mMaxThread - 1)
+                Finally
+                    mMutex.ReleaseMutex()
+                End Try
             Catch ex As Exception
                 ErrorListMgnt.addError(InfoLabel & "- setting max thread operation failed." & "|" & ex.Message, False, False)
             End Try
@@ -33,6 +38,7 @@ Public Class ThreadManager : Implements IDisposable
     Private ThreadList() As Thread
     Private ThreadProcess As Thread
     Private mWaitStartProcess As Boolean = True
+    Private mProcessRunning As Boolean = False
 
     ''' <summary>
     ''' The mutex is named, so every process on the machine that opens the same name shares it.
@@ -71,11 +77,13 @@ Public Class ThreadManager : Implements IDisposable
         Try
             ' Delegate equality is used, so two delegates for the same method on the same target
             ' count as duplicates.
-            If CanDuplicate = False AndAlso ThreadTaskList.Contains(threadFunction) Then Return
-
             mMutex.WaitOne()
-            ThreadTaskList.Enqueue(threadFunction)
-            mMutex.ReleaseMutex()
+            Try
+                If CanDuplicate = False AndAlso ThreadTaskList.Contains(threadFunction) Then Return
+                ThreadTaskList.Enqueue(threadFunction)
+            Finally
+                mMutex.ReleaseMutex()
+            End Try
 
             'If process thread not started; start it
             If mWaitStartProcess = False Then
@@ -95,38 +103,58 @@ Public Class ThreadManager : Implements IDisposable
         Dim i As Integer = 0
         Try
             'Loop into all tasks
-            While (ThreadTaskList.Count > 0)
+            While (TaskPending())
                 'Get next available thread
                 For i = 0 To mMaxThread - 1
-                    If ThreadTaskList.Count > 0 Then
-                        ' A slot is reused only when it is empty or its thread has finished, so at
-                        ' most MaxThread jobs run at once.
-                        If ThreadList(i) Is Nothing OrElse ThreadList(i).IsAlive = False Then
-                            mMutex.WaitOne()
-                            ThreadList(i) = New Thread(ThreadTaskList.Dequeue)
-                            mMutex.ReleaseMutex()
+                    mMutex.WaitOne()
+                    Try
+                        If ThreadTaskList.Count > 0 AndAlso i < ThreadList.Length Then
+                            ' A slot is reused only when it is empty or its thread has finished, so at
+                            ' most MaxThread jobs run at once.
+                            If ThreadList(i) Is Nothing OrElse ThreadList(i).IsAlive = False Then
+                                ThreadList(i) = New Thread(ThreadTaskList.Dequeue)
 
-                            ThreadList(i).Priority = ThreadsPriority
-                            ThreadList(i).Start()
+                                ThreadList(i).Priority = ThreadsPriority
+                                ThreadList(i).Start()
+                            End If
                         End If
-                    End If
+                    Finally
+                        mMutex.ReleaseMutex()
+                    End Try
 
                 Next
             End While
 
         Catch ex As Exception
+            mProcessRunning = False
             ErrorListMgnt.addError(InfoLabel & "- processing thread operation failed: " & i & "|" & ex.Message, False, False)
         End Try
     End Sub
+    Private Function TaskPending() As Boolean
+        mMutex.WaitOne()
+        Try
+            If ThreadTaskList.Count > 0 Then Return True
+            mProcessRunning = False
+            Return False
+        Finally
+            mMutex.ReleaseMutex()
+        End Try
+    End Function
     Public Sub Start()
         Try
-            ' A new dispatcher is created only when none is alive.
-            If ThreadProcess Is Nothing OrElse ThreadProcess.IsAlive = False Then
-                ThreadProcess = New Thread(AddressOf Process)
-                If ThreadProcess IsNot Nothing Then
-                    ThreadProcess.Start()
+            mMutex.WaitOne()
+            Try
+                ' A new dispatcher is created only when none is running.
+                If Not mProcessRunning Then
+                    ThreadProcess = New Thread(AddressOf Process)
+                    If ThreadProcess IsNot Nothing Then
+                        ThreadProcess.Start()
+                        mProcessRunning = True
+                    End If
                 End If
-            End If
+            Finally
+                mMutex.ReleaseMutex()
+            End Try
 
         Catch ex As Exception
             ErrorListMgnt.addError(InfoLabel & "- starting thread operation failed." & "|" & ex.Message, False, False)
