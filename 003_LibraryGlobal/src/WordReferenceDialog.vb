@@ -57,6 +57,9 @@ Public Class WordReferenceDialog
             End If
             If Not LanguageMgnt.ReadLabelWindow(Me, Me.components, Nothing, True, False) Then logIt("Unable to read Window's labels and messages: " & Me.Name)
 
+            TranslatorMgnt.SetComboLanguage(ListOriginalLanguage, True)
+            TranslatorMgnt.SetComboLanguage(ListTranslatedLanguage, True)
+
             ' The key entry and the request link are shown only in debug mode. The key stored in
             ' the Tag is used for requests either way.
             ButtonOptionsKey.Visible = modeDebug
