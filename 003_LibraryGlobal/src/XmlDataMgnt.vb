@@ -270,13 +270,16 @@ Public Module XmlDataMgnt
                             Dim _tempXmlFile As String = GetTempFile(".tmp")
                             ' Decryption works file to file. The plain XML goes to a temp file, is
                             ' loaded from there, and the temp file is then deleted.
-                            LoadIt = _cryptXml.UncryptFile(_theXmlFile, _tempXmlFile)
-                            If LoadIt Then
-                                _theXmlDoc.Load(_tempXmlFile)
-                            Else
-                                logIt("Unable to uncrypt file: " & _theXmlFile)
-                            End If
-                            IO.File.Delete(_tempXmlFile)
+                            Try
+                                LoadIt = _cryptXml.UncryptFile(_theXmlFile, _tempXmlFile)
+                                If LoadIt Then
+                                    _theXmlDoc.Load(_tempXmlFile)
+                                Else
+                                    logIt("Unable to uncrypt file: " & _theXmlFile)
+                                End If
+                            Finally
+                                IO.File.Delete(_tempXmlFile)
+                            End Try
                             _cryptXml = Nothing
                         End If
                     Else
@@ -468,6 +471,10 @@ Public Module XmlDataMgnt
         '********************************************************************************************
         Public Function XmlPushDictionaryList(ByRef theMain As XmlNode, ByVal thePath As String, ByVal customDetail As Dictionary(Of String, String), Optional ByVal theSubPath As String = "Customs") As Boolean
             XmlPushDictionaryList = False
+            Dim _autoFile As Boolean = AutoFileLoading
+            ' Auto loading is switched off so the nodes built below stay in the loaded document.
+            ' The Finally block restores it.
+            AutoFileLoading = False
             Try
                 '********************************************************************************************
                 If Not theMain Is Nothing And Len(thePath) > 0 And Len(theSubPath) > 0 Then
@@ -507,6 +514,8 @@ Public Module XmlDataMgnt
                 End If
             Catch ex As Exception
                 addError(InfoLabel & "- pushing dictionary list to Nodes operation failed: " & thePath & "/" & theSubPath & "|" & ex.Message)
+            Finally
+                AutoFileLoading = _autoFile
             End Try
         End Function
         '********************************************************************************************
@@ -551,6 +560,10 @@ Public Module XmlDataMgnt
         '********************************************************************************************
         Public Function XmlPushSortedList(ByRef theMain As XmlNode, ByVal thePath As String, ByVal customDetail As SortedList(Of Integer, String), Optional ByVal theSubPath As String = "Custom") As Boolean
             XmlPushSortedList = False
+            Dim _autoFile As Boolean = AutoFileLoading
+            ' Auto loading is switched off so the nodes built below stay in the loaded document.
+            ' The Finally block restores it.
+            AutoFileLoading = False
             Try
                 If Not theMain Is Nothing And Len(thePath) > 0 And Len(theSubPath) > 0 Then
                     If customDetail Is Nothing Then Exit Function
@@ -582,6 +595,8 @@ Public Module XmlDataMgnt
                 End If
             Catch ex As Exception
                 addError(InfoLabel & "- pushing sorted list to Nodes operation failed." & "|" & ex.Message)
+            Finally
+                AutoFileLoading = _autoFile
             End Try
         End Function
         '********************************************************************************************
@@ -736,6 +751,8 @@ Public Module XmlDataMgnt
         '********************************************************************************************
         Public Function CheckWeb(ByVal theRoot As String) As Boolean
             CheckWeb = False
+            Dim _autoFile As Boolean = AutoFileLoading
+            AutoFileLoading = False
             Try
                 ' theRoot is joined to "Web" without a separator, so it must end with "/".
                 ' "Preferences/" gives "Preferences/Web".
@@ -758,6 +775,8 @@ Public Module XmlDataMgnt
                 End If
             Catch ex As Exception
                 addError(InfoLabel & "- checking web Node operation failed." & "|" & ex.Message)
+            Finally
+                AutoFileLoading = _autoFile
             End Try
         End Function
         '********************************************************************************************
@@ -792,8 +811,9 @@ Public Module XmlDataMgnt
                                 Else
                                     SaveLogo = SaveIt(True)
                                 End If
-
+                                _network_logo.Dispose()
                             End If
+                            _memStream.Dispose()
                             _memStream = Nothing
                         End If
                     Else
@@ -1391,7 +1411,7 @@ Public Module XmlDataMgnt
                 If _itemNode IsNot Nothing Then
                     If _itemNode.HasChildNodes Then
                         Dim _itemChild As XmlNode
-                        Dim _newNode As XmlElement = _theXmlDoc.CreateElement(_itemNode.Name)
+                        Dim _newNode As XmlElement = DirectCast(_itemNode.Clone, XmlElement)
                         Dim _parentNode As XmlNode = _itemNode.ParentNode
                         _newNode.InnerText = theValue
                         For Each _itemChild In _itemNode.ChildNodes
@@ -1497,7 +1517,10 @@ Public Module XmlDataMgnt
                         _step = 8
                         If _theXmlDoc.SelectSingleNode(CheckPath(_AllPath, False, "/") & checkNumericElement(theName)) IsNot Nothing Then
                             _step = 81
+                            Dim _autoFile As Boolean = AutoFileLoading
+                            AutoFileLoading = False
                             DeleteElement(_AllPath, checkNumericElement(theName))
+                            AutoFileLoading = _autoFile
                         End If
                     End If
 
