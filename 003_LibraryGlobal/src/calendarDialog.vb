@@ -619,6 +619,11 @@ Public Class CalendarDialog
                     Loop
                     J += 1
                 Next
+                ' Weekend columns shift left by tmpFirstCell, wrapping past column 0.
+                If TableWeekDay.Tag IsNot Nothing Then
+                    TableWeekDay.Tag = ((CInt(Split(TableWeekDay.Tag.ToString, "]|[")(0)) - tmpFirstCell + TableWeekDay.ColumnCount) Mod TableWeekDay.ColumnCount) & "]|[" & _
+                                       ((CInt(Split(TableWeekDay.Tag.ToString, "]|[")(1)) - tmpFirstCell + TableWeekDay.ColumnCount) Mod TableWeekDay.ColumnCount)
+                End If
                 ' Tooltips travel with the buttons, so column 0 still shows its own date. The week
                 ' is rebuilt to start from it.
                 Call SetWeekDayDate(CDate(ToolTipLanguage.GetToolTip(Me.TableWeekDay.GetControlFromPosition(0, 0))))
@@ -642,7 +647,7 @@ Public Class CalendarDialog
                 tmpButtonDay.Tag = "1]|[" & Split(tmpButtonDay.Tag.ToString, "]|[")(1) & "]|[" & Split(tmpButtonDay.Tag.ToString, "]|[")(2)
                 If TableWeekDay.Tag IsNot Nothing Then
                     P_tmpBtn = CType(TableWeekDay.GetControlFromPosition(CInt(Split(TableWeekDay.Tag.ToString, "]|[")(0)), 0), Button)
-                    P_tmpBtn.Tag = "0]|[" & Split(P_tmpBtn.Tag.ToString, "]|[")(1) & "]|[" & Split(P_tmpBtn.Tag.ToString, "]|[")(2)
+                    If P_tmpBtn IsNot tmpButtonDay Then P_tmpBtn.Tag = "0]|[" & Split(P_tmpBtn.Tag.ToString, "]|[")(1) & "]|[" & Split(P_tmpBtn.Tag.ToString, "]|[")(2)
                     TableWeekDay.Tag = Me.TableWeekDay.GetCellPosition(Me.tmpButtonDay).Column & "]|[" & Split(TableWeekDay.Tag.ToString, "]|[")(1)
                     'background color start date
                     If MenuDayColorWeekEnd.Tag Is Nothing Then
@@ -665,7 +670,7 @@ Public Class CalendarDialog
                 tmpButtonDay.Tag = Split(tmpButtonDay.Tag.ToString, "]|[")(0) & "]|[1]|[" & Split(tmpButtonDay.Tag.ToString, "]|[")(2)
                 If TableWeekDay.Tag IsNot Nothing Then
                     P_tmpBtn = CType(TableWeekDay.GetControlFromPosition(CInt(Split(TableWeekDay.Tag.ToString, "]|[")(1)), 0), Button)
-                    P_tmpBtn.Tag = Split(P_tmpBtn.Tag.ToString, "]|[")(0) & "]|[0]|[" & Split(P_tmpBtn.Tag.ToString, "]|[")(2)
+                    If P_tmpBtn IsNot tmpButtonDay Then P_tmpBtn.Tag = Split(P_tmpBtn.Tag.ToString, "]|[")(0) & "]|[0]|[" & Split(P_tmpBtn.Tag.ToString, "]|[")(2)
                     TableWeekDay.Tag = Split(TableWeekDay.Tag.ToString, "]|[")(0) & "]|[" & Me.TableWeekDay.GetCellPosition(Me.tmpButtonDay).Column
                     'background color start date
                     If MenuDayColorWeekEnd.Tag Is Nothing Then
