@@ -107,10 +107,10 @@ Module WordReferenceMgnt
                 ' Len(Nothing) is 0, so an omitted or empty WRkey falls back to the module key.
                 ' The language codes are joined, e.g. "fr" and "en" give ".../json/fren/" followed
                 ' by the term.
-                Dim LinkUrl As String = "http://" & WRurl & "/" & WRversion & "/" & CStr(IIf(Len(WRkey) > 0, WRkey, WordReferenceKey)).ToString & "/json/" & fromLang & toLang & "/" & theTerm
+                Dim LinkUrl As String = "http://" & WRurl & "/" & WRversion & "/" & CStr(IIf(Len(WRkey) > 0, WRkey, WordReferenceKey)).ToString & "/json/" & fromLang & toLang & "/" & Uri.EscapeDataString(If(theTerm, ""))
                 ' Same address as the request but with the key replaced by #KEY#, so it can be
                 ' shown or logged without exposing the key.
-                _currentURL = "http://" & WRurl & "/" & WRversion & "/#KEY#/json/" & fromLang & toLang & "/" & theTerm
+                _currentURL = "http://" & WRurl & "/" & WRversion & "/#KEY#/json/" & fromLang & toLang & "/" & Uri.EscapeDataString(If(theTerm, ""))
                 WReq = DirectCast(WebRequest.Create(LinkUrl), HttpWebRequest)
                 ' A failed request or an error status throws here and is logged, and the method
                 ' then returns False.
