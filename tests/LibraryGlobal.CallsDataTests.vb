@@ -13,13 +13,22 @@ Partial Public Class LibraryCallsTests
     Public Sub CsvWrittenIsReadBack()
         Dim table As New DataTable()
         table.Columns.Add("Account") : table.Columns.Add("Hours")
-        table.Rows.Add("Café Ünïon", "7.5") : table.Rows.Add("Second", "2")
+        table.Rows.Add("Café Ünïon", "7.5") : table.Rows.Add("Second", "2") : table.Rows.Add(DBNull.Value, "3")
         Assert.True(New CSVdataMgt.CSV(TempFile("accounts.csv"), True).Write(table))
         Assert.Equal("Account;Hours", File.ReadLines(TempFile("accounts.csv")).First())
 
         Dim back As DataTable = New CSVdataMgt.CSV(TempFile("accounts.csv"), True).Read()
         Assert.Equal({"Account", "Hours"}, back.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
-        Assert.Equal({"Café Ünïon", "7.5", "Second", "2"}, back.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray).Cast(Of String)())
+        Assert.Equal({"Café Ünïon", "7.5", "Second", "2", "", "3"}, back.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray).Select(Function(v) v.ToString()))
+    End Sub
+
+    <Fact>
+    Public Sub TopTenKeepsTheHighestValuesFromTheHighestDown()
+        Dim top As New Collection()
+        For v As Integer = 1 To 12
+            Assert.True(ListMgnt.TopTenCollByLng(top, "doc" & v & "]|[" & v, 1))
+        Next
+        Assert.Equal(Enumerable.Range(3, 10).Reverse().Select(Function(v) "doc" & v & "]|[" & v), top.Cast(Of String)())
     End Sub
 
     <Fact>
@@ -47,7 +56,7 @@ Partial Public Class LibraryCallsTests
         Assert.Equal("Hours", back.TableName)
         Assert.Equal({"Day", "Value"}, back.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
         ' Every value comes back as text; a null as an empty one.
-        Assert.Equal({"Monday", "8", "Tuesday", ""}, back.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray).Cast(Of String)())
+        Assert.Equal({"Monday", "8", "Tuesday", ""}, back.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray).Select(Function(v) v.ToString()))
         Assert.False(TableMgnt.SetDataTableFromXmlNode(main, back, "Missing"))
         Assert.Null(back)
     End Sub

@@ -238,10 +238,15 @@ Public Class DatabaseTests
         Dim p = NewDatabase("")
         Run(p, "DisplayAdminOptions", Nothing, True)
         p.AdminOptionCheckAutoBackup.Checked = True
+        ' Monthly backups switched on and then off again are off.
+        p.AdminOptionCheckAutoBackupMonth.Checked = True
+        Run(p, "AdminOptionButtonOk_Click", Nothing, EventArgs.Empty)
+        Assert.True(LanguageMgnt.currentLanguage.backupMonth)
         p.AdminOptionNumberAutoBackup.Value = 2
         p.AdminOptionCheckAutoBackupMonth.Checked = False
         p.AdminOptionBackupFolderText.Text = dir & "bk"
         Run(p, "AdminOptionButtonOk_Click", Nothing, EventArgs.Empty)
+        Assert.False(LanguageMgnt.currentLanguage.backupMonth)
         Dim saved = File.ReadAllText(dir & "Instant.xml")
         Assert.Contains("<AdminOptionNumberAutoBackup", saved)
         Assert.Contains("Tag=""" & dir & "bk""", saved)
