@@ -329,10 +329,10 @@ Partial Public Class InstantForm
                         DialogMessage(GetFormMessage(theFormName, 37) & defaultActivityBase)            'unable to load data to tree
                     Else
                         TreeViewActivity.Nodes(0).Expand()
-                        If modeAdministrator Then AddUserDataInTree(SearchNodeChildImage(cIcoMain, TreeViewActivity.Nodes(0), False))   'fix ticket #32
+                        If modeAdministrator Then AddUserDataInTree(SearchNodeChildImage(cIcoMain, TreeViewActivity.Nodes(0), False))
                     End If
 
-                    SplitTreeData.Visible = True                    'display tree to the user   'issue #22
+                    SplitTreeData.Visible = True                    'display tree to the user
 
                     'recover option values
                     If SetBackupOptionValuesFromTree(TreeViewDatabase) Then
@@ -508,7 +508,7 @@ Partial Public Class InstantForm
 
             'reinit activity
             TreeViewActivity.Nodes.Clear()
-            TreeViewActivity.Font = New Font(TreeViewActivity.Font.Name, 11)      'issue #55
+            TreeViewActivity.Font = New Font(TreeViewActivity.Font.Name, 11)
             TreeViewActivity.BackColor = Color.FromName("Window")
 
             GUImainEnable(False)
