@@ -396,7 +396,7 @@ Public Module PreferencesMgnt
         RemoveRecentFile = False
         Try
             logIt("Remove recent file from list: [" & theFileRemoved & "]")
-            Dim positionRemoved As Integer = FindStoredRecentFile(theFileRemoved, getRecentPos)
+            Dim positionRemoved As Integer = ExistRecentFile(theFileRemoved, -1, getRecentPos, False)
             If positionRemoved <> -1 Then
                 logIt("Recent file is removed from recent list.")
                 recentFiles(positionRemoved) = ""
@@ -419,7 +419,7 @@ Public Module PreferencesMgnt
         GetRecentFile = Nothing
         Try
             Dim ExistPosition As Integer = ExistRecentFile(theFile, -1, getRecentPos)
-            If ExistPosition = -1 AndAlso checkExit Then ExistPosition = FindStoredRecentFile(theFile, getRecentPos)
+            If ExistPosition = -1 AndAlso checkExit Then ExistPosition = ExistRecentFile(theFile, -1, getRecentPos, False)
             If ExistPosition <> -1 Then
                 If checkExit Then
                     logIt("Check recent file/dir path: [" & recentFiles(ExistPosition) & "]")
@@ -466,27 +466,6 @@ Public Module PreferencesMgnt
         Catch ex As Exception
             addError("Preferences- getting recent file/dir operation failed: " & theFile & "|" & ex.Message, False, False)
         End Try
-    End Function
-
-    ''' <summary>
-    ''' Same matching as ExistRecentFile, but entries that no longer exist on disk can match too.
-    ''' </summary>
-    Private Function FindStoredRecentFile(ByVal theFile As String, ByVal getRecentPos As Integer) As Integer
-        FindStoredRecentFile = -1
-        If Len(theFile) <= 0 Then Exit Function
-        Dim theUpFile As String = theFile.ToUpper.Trim
-        For i As Integer = 0 To recentFiles.Length - 1
-            If (getRecentPos < 0 Or getRecentPos = i) AndAlso Len(recentFiles(i)) > 0 Then
-                Dim theUpEntry As String = recentFiles(i).ToUpper
-                If theUpEntry = theUpFile Then Return i
-                If Len(Path.GetFileName(theUpEntry)) <= 0 Then
-                    If Path.GetDirectoryName(theUpEntry) = theUpFile Then Return i
-                ElseIf Path.GetFileName(theUpEntry) = theUpFile Then
-                    Return i
-                End If
-            End If
-        Next
-        If getRecentPos >= 0 Then Return FindStoredRecentFile(theFile, -1)
     End Function
 
     ''' <summary>
@@ -686,12 +665,12 @@ Public Module PreferencesMgnt
     End Function
 
     ''' <summary>
-    ''' Returns the 0-based slot whose entry matches theFile, or -1. Only entries that still exist
-    ''' on disk can match. The comparison ignores case and the spaces around theFile. exceptPosition
-    ''' skips one slot. getRecentPos limits the search to one slot, and if that slot does not match,
-    ''' the search is repeated over all slots.
+    ''' Returns the 0-based slot whose entry matches theFile, or -1. Unless onlyExisting is False,
+    ''' only entries that still exist on disk can match. The comparison ignores case and the spaces
+    ''' around theFile. exceptPosition skips one slot. getRecentPos limits the search to one slot,
+    ''' and if that slot does not match, the search is repeated over all slots.
     ''' </summary>
-    Private Function ExistRecentFile(ByVal theFile As String, Optional ByVal exceptPosition As Integer = -1, Optional ByVal getRecentPos As Integer = -1) As Integer
+    Private Function ExistRecentFile(ByVal theFile As String, Optional ByVal exceptPosition As Integer = -1, Optional ByVal getRecentPos As Integer = -1, Optional ByVal onlyExisting As Boolean = True) As Integer
         ExistRecentFile = -1
         Try
             logIt("Looking for recent file/dir: [" & theFile & "] " & getRecentPos)
@@ -708,14 +687,14 @@ Public Module PreferencesMgnt
                             ' path without the trailing separator, so "C:\Docs" finds a stored
                             ' "C:\Docs\".
                             If Len(Path.GetFileName(recentFiles(i))) <= 0 Then
-                                If IO.Directory.Exists(recentFiles(i)) Then
+                                If Not onlyExisting OrElse IO.Directory.Exists(recentFiles(i)) Then
                                     If recentFiles(i).ToUpper = theUpFile Or
                                         Path.GetDirectoryName(recentFiles(i).ToUpper) = theUpFile Then
                                         ExistRecentFile = i
                                         Exit Function
                                     End If
                                 End If
-                            ElseIf IO.File.Exists(recentFiles(i)) Then
+                            ElseIf Not onlyExisting OrElse IO.File.Exists(recentFiles(i)) Then
                                 ' File entries match on the full path or on the bare file name, so
                                 ' "REPORT.TXT" finds a stored "C:\Docs\report.txt".
                                 If recentFiles(i).ToUpper = theUpFile Or
@@ -730,7 +709,7 @@ Public Module PreferencesMgnt
                 logIt("Unable to find recent file/dir.")
                 If getRecentPos >= 0 Then
                     logIt("Looking for recent file/dir without forced position: " & getRecentPos)
-                    ExistRecentFile = ExistRecentFile(theFile, exceptPosition, -1)
+                    ExistRecentFile = ExistRecentFile(theFile, exceptPosition, -1, onlyExisting)
                 End If
             End If
         Catch ex As Exception
