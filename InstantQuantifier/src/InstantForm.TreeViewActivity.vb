@@ -73,6 +73,8 @@ Partial Public Class InstantForm
                     End If
                 End If
 
+                ' In the Temp tree
+                ' the create a folder name with the activity user login
                 theStringLogin = LibraryGlobal.FileSystem.CheckPath(System.IO.Path.GetDirectoryName(theNode.Tag.ToString), False, Nothing) +
                     ActivityLabel + theDialog.TextLogin.Text + ".xml"
                 If theNode.Tag.ToString <> theStringLogin AndAlso System.IO.File.Exists(theStringLogin) Then
@@ -91,11 +93,6 @@ Partial Public Class InstantForm
                 If Not SaveDatabaseAdmin(Nothing) Then
                     Call logIt("Unable to record main database.", False)
                 End If
-
-                ' In the Temp tree
-                ' the create a folder name with the activity user login
-                theStringLogin = LibraryGlobal.FileSystem.CheckPath(System.IO.Path.GetDirectoryName(theNode.Tag.ToString), False, Nothing) +
-                    ActivityLabel + theDialog.TextLogin.Text + ".xml"
 
                 ' Changing the file XML name from old to new one...
                 If theNode.Tag.ToString <> theStringLogin Then System.IO.File.Move(theNode.Tag.ToString, theStringLogin)

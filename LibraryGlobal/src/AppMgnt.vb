@@ -30,17 +30,12 @@ Public Module AppMgnt
     Public Function CreateUniqId(Optional ByVal addThisValue As ULong = 0) As ULong
         CreateUniqId = addThisValue
         Try
-            Dim newId As String
-            Dim newRandom As Random
-            Randomize()
-            newRandom = New Random
             ' The id is the current tick count plus addThisValue, kept strictly above the last
             ' id handed out, so calls in the same tick still get distinct ids.
             SyncLock uniqIdLock
                 uniqIdLast = Math.Max(CULng(Now.Ticks) + addThisValue, uniqIdLast + 1UL)
-                newId = CStr(uniqIdLast)
+                Return uniqIdLast
             End SyncLock
-            Return CULng(newId)
         Catch ex As Exception
             Call addError(InfoLabel & "- new Id operation failed: " & CStr(addThisValue) & "|" & ex.Message)
         End Try
