@@ -204,6 +204,7 @@ Partial Public Class LibraryCallsTests
     <Fact>
     Public Sub TreeFileKeepsExpandedStatesAndNodeFonts()
         Dim tree As TreeView = SampleTree()
+        tree.Nodes(0).Tag = New Version(1, 2)
         tree.Nodes(0).Expand()
         tree.Nodes(0).Nodes(0).NodeFont = New Drawing.Font(Drawing.FontFamily.GenericSansSerif, 13)
         Assert.True(New TreeViewXmlMgnt.TreeXmlMgnt(TempFile("nodes.xml"), tree).SaveUnderFile())
@@ -212,8 +213,40 @@ Partial Public Class LibraryCallsTests
         Assert.True(loader.SetFile(TempFile("nodes.xml"), True))
         Assert.True(loader.LoadDataToTree())
         Assert.True(back.Nodes(0).IsExpanded)
+        Assert.Equal("1.2", back.Nodes(0).Tag)
         Assert.False(back.Nodes(0).Nodes(0).IsExpanded)
         Assert.Equal(13.0F, back.Nodes(0).Nodes(0).NodeFont.Size)
+    End Sub
+
+    ' A node dragged over its own child is refused at every drag-over.
+    <Fact>
+    Public Sub DraggedNodeIsRefusedOverItsOwnChild()
+        Using form As New Form()
+            Dim tree As TreeView = SampleTree()
+            form.Controls.Add(tree)
+            form.Show()
+            tree.ExpandAll()
+            Dim alpha As TreeNode = tree.Nodes(0).Nodes(0)
+            Dim overGamma As Drawing.Point = tree.PointToScreen(alpha.Nodes(0).Bounds.Location + New Drawing.Size(2, 2))
+            For Each pass In {1, 2}
+                Dim e As New DragEventArgs(New DataObject(alpha), 0, overGamma.X, overGamma.Y, DragDropEffects.Move, DragDropEffects.Move)
+                Assert.False(TreeMgnt.TreeNodeDragOver(tree, e))
+                Assert.Equal(DragDropEffects.None, e.Effect)
+            Next
+        End Using
+    End Sub
+
+    ' Children with the same label, or a label with spaces around it, are all kept by the sort.
+    <Fact>
+    Public Sub SortKeepsEveryChild()
+        Dim root As New TreeNode("root")
+        Dim labels As String() = {"b", " c ", "a", "b"}
+        For Each label In labels
+            root.Nodes.Add(label)
+        Next
+        Assert.True(TreeMgnt.SortRootNode(root))
+        Array.Sort(labels)
+        Assert.Equal(labels, root.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
     End Sub
 
     <Fact>

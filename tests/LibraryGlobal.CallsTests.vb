@@ -164,6 +164,26 @@ c.stop()
         End Using
     End Sub
 
+    ' A step the server refuses ends the session with QUIT instead of waiting for a reply.
+    <Fact>
+    Public Sub RefusedSmtpStepEndsWithQuit()
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim client As New SMTPMgnt.ClasseSMTP(CType(listener.LocalEndpoint, IPEndPoint).Port) With {.ServerSMTP = "127.0.0.1", .MailFrom = "<from@example.com>", .MailTo = "<nobody@example.com>"}
+        client.SendMail()
+        Using conn = listener.AcceptTcpClient(), reader As New StreamReader(conn.GetStream()), writer As New StreamWriter(conn.GetStream()) With {.AutoFlush = True}
+            conn.ReceiveTimeout = 5000
+            For Each reply In {"220 ready", "250 hello", "250 sender ok"}
+                writer.Write(reply & vbCrLf)
+                reader.ReadLine()
+            Next
+            writer.Write("550 no such user" & vbCrLf)
+            Assert.Equal("QUIT", reader.ReadLine())
+            writer.Write("221 bye" & vbCrLf)
+        End Using
+        listener.Stop()
+    End Sub
+
     <Fact>
     Public Sub IsEmailChecksTheWholeAddress()
         Assert.True(EmailMgnt.IsEmail("first.last+tag@mail.example.com"))

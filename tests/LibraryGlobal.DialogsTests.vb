@@ -98,6 +98,20 @@ Public Class DialogsTests
             Assert.Equal({"1", "Finished", "done"}, {grid.Rows(0).Cells(0).Value, grid.Rows(0).Cells(2).Value, grid.Rows(0).Cells(3).Value})
             Assert.Equal("Working", grid.Rows(1).Cells(2).Value)
         End Using
+
+        ' With the user's names: each status shows the name at its position, notDefined keeps its
+        ' own, and every row's date goes through the same label.
+        Dim names As New Collection
+        For Each n In {"Later", "Broken", "Queued", "Busy", "New", "Done"}
+            names.Add(n)
+        Next
+        back.Add(New ClassHistoryView With {.Id = 3, .Status = HistoryStatus.notDefined, .aDate = #2024-01-02#})
+        Using grid As New DataGridView With {.ColumnCount = 4}
+            Assert.True(back.PushToGrid(grid, names))
+            Assert.Equal({"Done", "Busy", "notDefined"}, Enumerable.Range(0, 3).Select(Function(i) grid.Rows(i).Cells(2).Value))
+            Assert.Equal(grid.Rows(0).Cells(1).Value, grid.Rows(2).Cells(1).Value)
+        End Using
+        Assert.Equal({"3", "notDefined", "Done"}, {back.HistoryList(3).GetRow(names)(0), back.HistoryList(3).GetRow(names)(2), back.HistoryList(1).GetRow(names)(2)})
         File.Delete(xml.theXmlFile)
     End Sub
 
@@ -304,19 +318,21 @@ Public Class DialogsTests
 
     <Fact>
     Public Sub ImportGridDialogShowsTheFileChosenInTheOptions()
-        Dim csv = WriteCsv("name;town", "Ann;Lyon", "Bob;Nice")
-        Dim shown As Integer = -1
+        ' A quoted field broken over two lines, closed before the last field.
+        Dim csv = WriteCsv("name;town;note", "Ann;Lyon;x", "Bob;""Nice", "port"";y")
+        Dim shown As String = Nothing
         Using Answers(Sub(f)
                           Find(Of TextBox)(f, "TextSourceFile").Text = csv
+                          Find(Of CheckBox)(f, "CheckBoxMultiLine").Checked = True
                           Find(Of Button)(f, "ButtonOK").Enabled = True
                           Find(Of Button)(f, "ButtonOK").PerformClick()
                       End Sub, Sub(g)
-                                   shown = CType(g, GridViewDialog).DataGVlist.RowCount
+                                   shown = String.Join("|", CType(g, GridViewDialog).DataGVlist.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(2).Value))
                                    g.DialogResult = DialogResult.Cancel
                                End Sub)
             GridViewMgnt.DialogDGVimport("Import", True)
         End Using
-        Assert.Equal(2, shown)
+        Assert.Equal("x|y", shown)
         File.Delete(csv)
     End Sub
 

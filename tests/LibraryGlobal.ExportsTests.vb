@@ -41,6 +41,27 @@ Public Class ExportsTests
     End Sub
 
     <Fact>
+    Public Sub GridIsLoadedFromTheRowsOfAnXmlNode()
+        Dim doc As New XmlDocument()
+        doc.LoadXml("<Root><Grid><Row><GridCol><C>TITLE</C><C>Tom</C></GridCol></Row><Row><GridCol><C>OK</C><C>Yes</C></GridCol></Row></Grid></Root>")
+        Using grid As New DataGridView With {.ColumnCount = 2, .AllowUserToAddRows = False}
+            Assert.True(GridViewMgnt.SetGridViewFromXmlNode(doc.DocumentElement, grid))
+            Assert.Equal({"TITLE", "Tom", "OK", "Yes"}, grid.Rows.Cast(Of DataGridViewRow)().SelectMany(Function(r) {r.Cells(0).Value, r.Cells(1).Value}))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub TableExportLeavesOutHiddenColumns()
+        Using grid = NewGrid()
+            grid.Columns(0).Visible = False
+            Dim table As New DataTable()
+            Assert.True(GridViewMgnt.DGVexport(grid, table))
+            Assert.Equal({"Text"}, table.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
+            Assert.Equal({"Tom & Jerry", "Yes"}, table.Rows.Cast(Of DataRow)().Select(Function(r) r(0)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub HtmlRcAndIniExportsWriteEveryRow()
         Dim html = TempFile(".html"), rc = TempFile(".rc"), ini = TempFile(".ini")
         Using grid = NewGrid()

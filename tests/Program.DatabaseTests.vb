@@ -100,6 +100,14 @@ Public Class DatabaseTests
         Assert.True(File.Exists(dir & "Activities.xml"))
         Assert.Contains("Tag=""Pw1234""", File.ReadAllText(dir & "Instant.xml"))
 
+        ' A new database in the same folder whose confirmation differs keeps the existing one.
+        Dim clickOk As Action(Of Form) = Sub(f) AllControls(f).OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+        Using Answers(clickOk, Typed("Other1"), Typed("Other2"), Ok)
+            Assert.False(CBool(Run(p, "NewDataBase")))
+        End Using
+        Assert.Contains("Tag=""Pw1234""", File.ReadAllText(dir & "Instant.xml"))
+        Assert.True(p.TabControlMain.Visible)
+
         ' Wrong password: the program's message is answered and the database stays closed.
         Assert.False(Reopen(p, Login(Nothing, "wrong", True), Ok))
         Assert.Equal(0, p.TreeViewDatabase.Nodes.Count)
@@ -190,6 +198,12 @@ Public Class DatabaseTests
 
         ' Profile page: a new name is saved in the user's file, a new password also in his account.
         Run(p, "DisplayProfile")
+        ' Without a login, a matching confirmation still leaves OK off.
+        p.TextProfileLogin.Text = ""
+        p.TextProfilePassword.Text = "secret2"
+        p.TextProfileConfirm.Text = "secret2"
+        Assert.False(p.ButtonOkProfile.Enabled)
+        p.TextProfileLogin.Text = "bob"
         p.TextProfileUser.Text = "Robert"
         p.TextProfilePassword.Text = "secret2"
         p.TextProfileConfirm.Text = "secret2"

@@ -110,9 +110,7 @@ Partial Public Class InstantForm
 
             Dim theNewFile As String
             If Len(selectedDir) > 0 Then
-                TabControlMain.Visible = False
                 theNewFile = selectedDir & "Instant.xml"
-                File.Delete(theNewFile)                                         'delete file if exist
 
                 Dim thePassword = DialogText(GetFormMessage(theFormName, 18), selectedDir, , True, , True, , False)
                 If Len(thePassword) > 0 Then
@@ -121,6 +119,8 @@ Partial Public Class InstantForm
                         Exit Function
                     End If
                 End If
+                TabControlMain.Visible = False
+                File.Delete(theNewFile)                                         'delete file if exist
 
                 Busy("Building new Main Database... " & selectedDir)
                 DefaultDataTree(True, thePassword)

@@ -203,9 +203,7 @@ Partial Public Class InstantForm
                 ButtonOkProfile.Enabled = False
                 PicturePasswordConfirmProfile.Image = ImageListIcon.Images(0)
             Else
-                If Len(TextProfileLogin.Text) > 0 Then
-                    ButtonOkProfile.Enabled = True
-                End If
+                ButtonOkProfile.Enabled = Len(TextProfileLogin.Text) > 0
                 PicturePasswordConfirmProfile.Image = ImageListIcon.Images(1)
             End If
         Catch ex As Exception
@@ -255,7 +253,7 @@ Partial Public Class InstantForm
                 ButtonOkProfile.Enabled = False
                 PicturePasswordConfirmProfile.Image = ImageListIcon.Images(0)
             Else
-                ButtonOkProfile.Enabled = True
+                ButtonOkProfile.Enabled = Len(TextProfileLogin.Text) > 0
                 PicturePasswordConfirmProfile.Image = ImageListIcon.Images(1)
             End If
         Catch ex As Exception

@@ -605,7 +605,7 @@ Module BingMgnt
 
         Private Sub theBackWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles theBackWorker.RunWorkerCompleted
             Try
-                If e.Result IsNot Nothing Then Call logIt("Process finished." & vbNewLine & "Number of translated characters: " & e.Result.ToString)
+                If e.Error Is Nothing AndAlso Not e.Cancelled AndAlso e.Result IsNot Nothing Then Call logIt("Process finished." & vbNewLine & "Number of translated characters: " & e.Result.ToString)
 
                 If e.Error IsNot Nothing Then
                     Call addError(InfoLabel + "- translating text from Bing service operation failed." & "|" & e.Error.Message, False, False)

@@ -1056,7 +1056,7 @@ Public Module GridViewMgnt
                             If Right(temp(i), 1) = """" Then
                                 ' last element, add the split of this as above
                                 theLine(theLine.GetUpperBound(0)) &= ControlChars.CrLf & Left(tempstring, tempstring.Length - 1)
-                                ReDim Preserve theLine(theLine.Length + (temp.Length - 1))
+                                ReDim Preserve theLine(theLine.GetUpperBound(0) + (temp.Length - 1 - i))
                                 For j As Integer = i + 1 To temp.Length - 1 ' and the unprocessed line to the last value we took from the last line
                                     theLine(theLine.GetUpperBound(0) - (temp.Length - 1) + j) = temp(j)
                                 Next
@@ -1256,13 +1256,16 @@ Public Module GridViewMgnt
 
                 If Not theDataGridView.Rows(iR).IsNewRow And Not dr Is Nothing Then
 
+                    ' The table holds only the exported columns, so its index counts them apart.
+                    Dim iT As Integer = 0
                     For iI = 0 To theDataGridView.Rows(iR).Cells.Count - 1
                         If theDataGridView.Rows(iR).Cells(iI).Visible Or exportUnvisible Then
                             If theDataGridView.Rows(iR).Cells(iI).Value IsNot Nothing Then
-                                dr(iI) = theDataGridView.Rows(iR).Cells(iI).Value.ToString
+                                dr(iT) = theDataGridView.Rows(iR).Cells(iI).Value.ToString
                             Else
-                                dr(iI) = Nothing
+                                dr(iT) = Nothing
                             End If
+                            iT += 1
                         End If
                     Next
 
@@ -1631,9 +1634,9 @@ Public Module GridViewMgnt
 
             For Each curXmlNode As XmlNode In theNode.SelectSingleNode(XmlGrid).ChildNodes
                 If curXmlNode.SelectSingleNode(XmlGridCol) IsNot Nothing Then
-                    Dim itemContent(theNode.SelectSingleNode(XmlGridCol).ChildNodes.Count) As String
+                    Dim itemContent(curXmlNode.SelectSingleNode(XmlGridCol).ChildNodes.Count - 1) As String
                     Dim j As Integer = 0
-                    For Each curSubNode As XmlNode In theNode.SelectSingleNode(XmlGridCol).ChildNodes
+                    For Each curSubNode As XmlNode In curXmlNode.SelectSingleNode(XmlGridCol).ChildNodes
                         itemContent(j) = curSubNode.InnerText
                         j += 1
                     Next

@@ -222,8 +222,8 @@ Public Module HistoryView
                     For i = 1 To aTypeList.Count
                         ' Replaces the status name with the list entry at the position equal to
                         ' the numeric status; if nothing matches, the enum name stays.
-                        If Status = i - 1 Then
-                            aValues(2) = aTypeList(i - 1).ToString
+                        If Status = i Then
+                            aValues(2) = aTypeList(i).ToString
                             Exit For
                         End If
                     Next
@@ -596,6 +596,7 @@ Public Module HistoryView
         Public Function PushToGrid(theGrid As System.Windows.Forms.DataGridView, aTypeList As Collection) As Boolean
             Dim isOk As Boolean = False
             Dim aLabel As String
+            Dim aFormat As String
             Dim aRowInfo As String()
 
             Try
@@ -603,21 +604,21 @@ Public Module HistoryView
                 If Not HistoryList Is Nothing And Not theGrid Is Nothing AndAlso theGrid.ColumnCount >= 4 Then
                     ReDim aRowInfo(3)
 
-                    aLabel = LanguageMgnt.GetMessage(28)
+                    aFormat = LanguageMgnt.GetMessage(28)
 
                     For Each aKey In HistoryList.Keys
                         aRowInfo(0) = HistoryList(aKey).Id.ToString
-                        aRowInfo(1) = Format(aLabel, HistoryList(aKey).aDate.ToLocalTime.ToShortDateString)
+                        aRowInfo(1) = Format(aFormat, HistoryList(aKey).aDate.ToShortDateString)
                         aLabel = HistoryList(aKey).Status.ToString
                         If Not aTypeList Is Nothing Then
                             If Not aTypeList.Contains(aLabel) Then
                                 ' Falls back to the list entry at the position equal to the
                                 ' numeric status, the same position-to-value mapping
                                 ' GetHistoryStatus uses when reading the label back.
-                                If aTypeList.Count >= HistoryList(aKey).Status Then
+                                If aTypeList.Count >= HistoryList(aKey).Status And HistoryList(aKey).Status > HistoryStatus.notDefined Then
                                     aLabel = aTypeList(CInt(HistoryList(aKey).Status)).ToString
                                 Else
-                                    ' When the list is too short for this status, the stored entry
+                                    ' When the list has no entry for this status, the stored entry
                                     ' itself is reset to notDefined, so pushing to the grid can
                                     ' change the data, while the row still shows the old status
                                     ' name.

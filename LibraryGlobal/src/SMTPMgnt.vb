@@ -205,7 +205,7 @@ Public Module SMTPMgnt
         ''' <summary>
         ''' Runs on its own thread, so every OnReceive and OnSend event raised from here fires off
         ''' the UI thread and Windows Forms handlers must marshal. The loop ends only when the
-        ''' server closes the connection or answers 221 after QUIT.
+        ''' server closes the connection, the connection fails, or the server answers 221 after QUIT.
         ''' </summary>
         Private Sub ReceiveCommandResponse()
             Dim nCode As Integer
@@ -268,13 +268,16 @@ Public Module SMTPMgnt
                             If _etape = 5 Then
                                 SendSubjectAndContent()
                             End If
-                        ' On 555 the session is ended with QUIT instead of going on.
-                        Case 555 ' syntaxe error
+                        ' On an error reply (4xx or 5xx) the session is ended with QUIT instead of
+                        ' going on.
+                        Case 400 To 599 ' error
                             Sendquit()
                     End Select
 
                 Catch ex As Exception
                     RaiseEvent OnReceiveMessageError(">< " & ex.Message)
+                    ' A reset or aborted connection throws on every Receive, so it ends the loop.
+                    If TypeOf ex Is SocketException Then Exit While
                 End Try
 
             End While

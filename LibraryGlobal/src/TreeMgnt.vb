@@ -184,20 +184,20 @@ exitProc:
                     nodeTarget = targetNode
                     myTreeView.SelectedNode = targetNode
 
-                    Dim nodeObj As TreeNode = e.Data.GetData("System.Windows.Forms.TreeNode")
-
-                    Do While Not targetNode Is Nothing
-
-                        If targetNode Is nodeObj Then
-                            e.Effect = DragDropEffects.None
-                            GoTo exitProc
-                        End If
-
-                        targetNode = targetNode.Parent
-
-                    Loop
-
                 End If
+
+                Dim nodeObj As TreeNode = e.Data.GetData("System.Windows.Forms.TreeNode")
+
+                Do While Not targetNode Is Nothing
+
+                    If targetNode Is nodeObj Then
+                        e.Effect = DragDropEffects.None
+                        GoTo exitProc
+                    End If
+
+                    targetNode = targetNode.Parent
+
+                Loop
 
                 e.Effect = DragDropEffects.Move
                 bTreeNodeDragOver = True
@@ -999,8 +999,9 @@ exitProc:
             'rebuild Node
             For idxDest = 0 To strTabData.Length - 1
                 For i = 0 To rootClone.GetNodeCount(False) - 1
-                    If strTabData(idxDest).Trim() = rootClone.Nodes(i).Text Then
+                    If strTabData(idxDest) = rootClone.Nodes(i).Text And rootClone.Nodes(i).Parent IsNot theRoot Then
                         theRoot.Nodes.Add(rootClone.Nodes(i))
+                        Exit For
                     End If
                 Next
             Next

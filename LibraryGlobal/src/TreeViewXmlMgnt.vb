@@ -328,7 +328,7 @@ Public Module TreeViewXmlMgnt
 					If Len(theNode.StateImageKey) > 0 Then addAttribute(partPath, "StImgKey", theNode.StateImageKey)
 					' Tag is stored as text and reloaded as a String, so a non-string Tag comes
 					' back as its ToString result.
-					If Len(theNode.Tag) > 0 Then addAttribute(partPath, "Tag", theNode.Tag.ToString())
+					If Len(theNode.Tag?.ToString()) > 0 Then addAttribute(partPath, "Tag", theNode.Tag.ToString())
 					If Len(theNode.ToolTipText) > 0 Then addAttribute(partPath, "Tip", theNode.ToolTipText.ToString())
 					' Checked and Selected are written only when true. On load, a missing
 					' attribute leaves the default false state.
