@@ -230,7 +230,7 @@ Partial Public Class LibraryCallsTests
             Dim overGamma As Drawing.Point = tree.PointToScreen(alpha.Nodes(0).Bounds.Location + New Drawing.Size(2, 2))
             For Each pass In {1, 2}
                 Dim e As New DragEventArgs(New DataObject(alpha), 0, overGamma.X, overGamma.Y, DragDropEffects.Move, DragDropEffects.Move)
-                Assert.False(TreeMgnt.TreeNodeDragOver(tree, e))
+                Assert.False(TreeMgnt.TreeNodeDragOver(CObj(tree), e))
                 Assert.Equal(DragDropEffects.None, e.Effect)
             Next
         End Using
