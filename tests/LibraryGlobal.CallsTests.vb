@@ -164,24 +164,41 @@ c.stop()
         End Using
     End Sub
 
+    ' A scripted server on a local port: each reply is followed by the client's next command, then
+    ' the last write goes out whole and the client's answer to it is returned.
+    Private Shared Function ScriptedSmtp(replies As String(), lastWrite As String) As String
+        Dim listener As New TcpListener(IPAddress.Loopback, 0)
+        listener.Start()
+        Dim client As New SMTPMgnt.ClasseSMTP(CType(listener.LocalEndpoint, IPEndPoint).Port) With {.ServerSMTP = "127.0.0.1", .MailFrom = "<from@example.com>", .MailTo = "<nobody@example.com>", .Subject = "Hours"}
+        client.SendMail()
+        Try
+            Using conn = listener.AcceptTcpClient(), reader As New StreamReader(conn.GetStream()), writer As New StreamWriter(conn.GetStream()) With {.AutoFlush = True}
+                conn.ReceiveTimeout = 5000
+                For Each reply In replies
+                    writer.Write(reply & vbCrLf)
+                    reader.ReadLine()
+                Next
+                writer.Write(lastWrite)
+                Dim answer As String = reader.ReadLine()
+                writer.Write("221 bye" & vbCrLf)
+                Return answer
+            End Using
+        Finally
+            listener.Stop()
+        End Try
+    End Function
+
     ' A step the server refuses ends the session with QUIT instead of waiting for a reply.
     <Fact>
     Public Sub RefusedSmtpStepEndsWithQuit()
-        Dim listener As New TcpListener(IPAddress.Loopback, 0)
-        listener.Start()
-        Dim client As New SMTPMgnt.ClasseSMTP(CType(listener.LocalEndpoint, IPEndPoint).Port) With {.ServerSMTP = "127.0.0.1", .MailFrom = "<from@example.com>", .MailTo = "<nobody@example.com>"}
-        client.SendMail()
-        Using conn = listener.AcceptTcpClient(), reader As New StreamReader(conn.GetStream()), writer As New StreamWriter(conn.GetStream()) With {.AutoFlush = True}
-            conn.ReceiveTimeout = 5000
-            For Each reply In {"220 ready", "250 hello", "250 sender ok"}
-                writer.Write(reply & vbCrLf)
-                reader.ReadLine()
-            Next
-            writer.Write("550 no such user" & vbCrLf)
-            Assert.Equal("QUIT", reader.ReadLine())
-            writer.Write("221 bye" & vbCrLf)
-        End Using
-        listener.Stop()
+        Assert.Equal("QUIT", ScriptedSmtp({"220 ready", "250 hello", "250 sender ok"}, "550 no such user" & vbCrLf))
+    End Sub
+
+    ' A split EHLO reply makes the client send ahead, so later replies come in one read: the last
+    ' one, DATA's 354, is answered.
+    <Fact>
+    Public Sub SmtpRepliesReadTogetherAreAnsweredByTheLast()
+        Assert.Equal("SUBJECT: Hours", ScriptedSmtp({"220 ready", "250-hello", "250 help", "250 sender ok"}, "250 recipient ok" & vbCrLf & "354 go on" & vbCrLf))
     End Sub
 
     <Fact>

@@ -234,10 +234,12 @@ Public Module SMTPMgnt
                     Next
 
 
-                    ' Each Receive is treated as one whole reply with the code in its first three
-                    ' characters. A read shorter than 3 characters or a non-numeric start throws,
-                    ' is reported, and the loop keeps reading.
-                    nCode = message.Substring(0, 3)
+                    ' Replies that arrive together in one Receive are answered by the last one, the
+                    ' reply to the latest command; its code is in its first three characters. A
+                    ' reply shorter than 3 characters or a non-numeric start throws, is reported,
+                    ' and the loop keeps reading.
+                    Dim lastReply As String = message.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                    nCode = lastReply.Substring(lastReply.LastIndexOf(ControlChars.Lf) + 1, 3)
                     RaiseEvent OnReceiveMessage("< " & message)
                     Select Case nCode
                         Case 220 ' welcome
