@@ -200,6 +200,34 @@ Partial Public Class LibraryCallsTests
         Assert.Equal(1, texts("sub").Nodes.Count)
     End Sub
 
+    ' Each file is ranked by its own size; its extension keeps the count and the sum.
+    <Fact>
+    Public Sub DirectoryInfoRanksEachFileByItsOwnSize()
+        Dim dir As String = Path.Combine(tmp, "sized")
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "a.txt"), "abc")
+        File.WriteAllText(Path.Combine(dir, "b.txt"), "abcde")
+        TreeMgnt.topFileBySize = New Collection()
+        TreeMgnt.topTypeBySize.Clear()
+        Assert.True(TreeMgnt.ExploreTheDirGetInfo(dir, New TreeNode("root")))
+        Dim ranked = TreeMgnt.topFileBySize.Cast(Of String)().Select(Function(s) s.Split({"]|["}, StringSplitOptions.None)).Where(Function(f) f(0) <> "")
+        Assert.Equal({"a.txt=3", "b.txt=5"}, ranked.Select(Function(f) Path.GetFileName(f(0)) & "=" & f(2)).OrderBy(Function(s) s))
+        Assert.Equal(".txt]|[2]|[8", TreeMgnt.topTypeBySize(".txt"))
+    End Sub
+
+    ' The recursive searches look below every node: a same label at the same place under another
+    ' parent is a duplicate, and a tag is found below an untagged node.
+    <Fact>
+    Public Sub RecursiveSearchesReachEveryLevel()
+        Dim root As TreeNode = SampleTree().Nodes(0)
+        Dim alpha As TreeNode = root.Nodes("alpha")
+        Assert.False(TreeMgnt.SearchNodeChild("Alpha", root, alpha, True))
+        root.Nodes("beta").Nodes.Add("Alpha")
+        Assert.True(TreeMgnt.SearchNodeChild("Alpha", root, alpha, True))
+        alpha.Nodes("gamma").Tag = "G"
+        Assert.Same(alpha.Nodes("gamma"), TreeMgnt.SearchNodeChildTag("g", root, True))
+    End Sub
+
     ' The program's database file: a collapsed node stays collapsed and a node's font comes back.
     <Fact>
     Public Sub TreeFileKeepsExpandedStatesAndNodeFonts()

@@ -157,15 +157,16 @@ c.stop()
     Public Sub PlainSmtpConversationDeliversTheMail()
         Using smtp As New LocalSmtp(tmp)
             Dim client As New SMTPMgnt.ClasseSMTP(smtp.Port) With {.ServerSMTP = "127.0.0.1", .MailFrom = "<from@example.com>",
-                .MailTo = "<to@example.com>", .Subject = "Plain SMTP", .Content = "Note: overtime approved" & vbCrLf & "by HR"}
+                .MailTo = "<to@example.com>", .Subject = "Plain SMTP", .Content = "Note: overtime approved" & vbCrLf & "." & vbCrLf & ".by HR"}
             client.SendMail()
-            ' A first line that looks like a header stays in the body.
-            Assert.Equal(Tuple.Create("SUBJECT:Plain SMTP", "BODY:Note: overtime approved|by HR"), smtp.Received())
+            ' A first line that looks like a header stays in the body, and lines that start with a
+            ' dot do not end it.
+            Assert.Equal(Tuple.Create("SUBJECT:Plain SMTP", "BODY:Note: overtime approved|.|.by HR"), smtp.Received())
         End Using
     End Sub
 
-    ' A scripted server on a local port: each reply is followed by the client's next command, then
-    ' the last write goes out whole and the client's answer to it is returned.
+    ' A scripted server on a local port: each write goes out as given, and after one that ends a line
+    ' the client's next command is read; the client's answer to the last write is returned.
     Private Shared Function ScriptedSmtp(replies As String(), lastWrite As String) As String
         Dim listener As New TcpListener(IPAddress.Loopback, 0)
         listener.Start()
@@ -175,8 +176,8 @@ c.stop()
             Using conn = listener.AcceptTcpClient(), reader As New StreamReader(conn.GetStream()), writer As New StreamWriter(conn.GetStream()) With {.AutoFlush = True}
                 conn.ReceiveTimeout = 5000
                 For Each reply In replies
-                    writer.Write(reply & vbCrLf)
-                    reader.ReadLine()
+                    writer.Write(reply)
+                    If reply.EndsWith(vbCrLf) Then reader.ReadLine() Else Threading.Thread.Sleep(300)
                 Next
                 writer.Write(lastWrite)
                 Dim answer As String = reader.ReadLine()
@@ -191,14 +192,14 @@ c.stop()
     ' A step the server refuses ends the session with QUIT instead of waiting for a reply.
     <Fact>
     Public Sub RefusedSmtpStepEndsWithQuit()
-        Assert.Equal("QUIT", ScriptedSmtp({"220 ready", "250 hello", "250 sender ok"}, "550 no such user" & vbCrLf))
+        Assert.Equal("QUIT", ScriptedSmtp({"220 ready" & vbCrLf, "250 hello" & vbCrLf, "250 sender ok" & vbCrLf}, "550 no such user" & vbCrLf))
     End Sub
 
-    ' A split EHLO reply makes the client send ahead, so later replies come in one read: the last
-    ' one, DATA's 354, is answered.
+    ' An EHLO reply that comes in two reads, the second starting inside a line, is answered once,
+    ' when its last line has come.
     <Fact>
-    Public Sub SmtpRepliesReadTogetherAreAnsweredByTheLast()
-        Assert.Equal("SUBJECT: Hours", ScriptedSmtp({"220 ready", "250-hello", "250 help", "250 sender ok"}, "250 recipient ok" & vbCrLf & "354 go on" & vbCrLf))
+    Public Sub SmtpReplySplitOverReadsIsAnsweredWhenWhole()
+        Assert.Equal("SUBJECT: Hours", ScriptedSmtp({"220 ready" & vbCrLf, "250-hello" & vbCrLf & "25", "0 help" & vbCrLf, "250 sender ok" & vbCrLf, "250 recipient ok" & vbCrLf}, "354 go on" & vbCrLf))
     End Sub
 
     <Fact>
@@ -242,6 +243,43 @@ c.stop()
         Assert.Contains("uploaded content", received(0))
         Assert.StartsWith("GET", received(1))
         Assert.False(HttpGetPostMgnt.SamplePost($"http://127.0.0.1:{FreePort()}/upload", upload, "ann", "pw"))
+    End Sub
+
+    ' A scripted FTP server on a local port lists a folder and a file: the folder is left out and
+    ' the file name keeps its space.
+    <Fact>
+    Public Sub FtpListingGivesTheFileNames()
+        Dim control As New TcpListener(IPAddress.Loopback, 0), data As New TcpListener(IPAddress.Loopback, 0)
+        control.Start() : data.Start()
+        Dim dataPort As Integer = CType(data.LocalEndpoint, IPEndPoint).Port
+        Threading.Tasks.Task.Run(
+            Sub()
+                Using conn = control.AcceptTcpClient(), reader As New StreamReader(conn.GetStream()), writer As New StreamWriter(conn.GetStream()) With {.AutoFlush = True}
+                    conn.ReceiveTimeout = 10000
+                    writer.Write("220 ready" & vbCrLf)
+                    Do
+                        Select Case reader.ReadLine()?.Split(" "c)(0)
+                            Case Nothing : Exit Do
+                            Case "USER" : writer.Write("331 password" & vbCrLf)
+                            Case "PASS" : writer.Write("230 in" & vbCrLf)
+                            Case "PWD" : writer.Write("257 ""/""" & vbCrLf)
+                            Case "PASV" : writer.Write($"227 passive (127,0,0,1,{dataPort \ 256},{dataPort Mod 256})" & vbCrLf)
+                            Case "LIST"
+                                writer.Write("150 listing" & vbCrLf)
+                                Using d = data.AcceptTcpClient(), w As New StreamWriter(d.GetStream())
+                                    w.Write("drwxr-xr-x 2 ftp ftp 4096 Jan 01 12:00 old reports" & vbCrLf & "-rw-r--r-- 1 ftp ftp 120 Jan 01 12:00 my notes.txt" & vbCrLf)
+                                End Using
+                                writer.Write("226 done" & vbCrLf)
+                            Case Else : writer.Write("200 ok" & vbCrLf)
+                        End Select
+                    Loop
+                End Using
+            End Sub)
+        Try
+            Assert.Equal({"my notes.txt"}, CType(FtpMgnt.FtpDirectoryContentList($"ftp://127.0.0.1:{CType(control.LocalEndpoint, IPEndPoint).Port}/", "ann", "pw"), String()))
+        Finally
+            control.Stop() : data.Stop()
+        End Try
     End Sub
 
 #End Region
@@ -297,6 +335,13 @@ c.stop()
 
         ' A capital consonant, one consonant-vowel pair a syllable, a closing consonant.
         Assert.Matches("^[BCDFGHJKLMNPQRSTVWXZ]([bcdfghjklmnpqrstvwxz][aeiouy]){3}[bcdfghjklmnpqrstvwxz]$", CryptMgt.GetPseudonyme(3))
+        ' Each call seeds the generator from the clock, so the same starting sequence, as in every
+        ' fresh process, does not give the same pseudonym again.
+        VBMath.Rnd(-1)
+        Dim first As String = CryptMgt.GetPseudonyme(3)
+        Threading.Thread.Sleep(50)
+        VBMath.Rnd(-1)
+        Assert.NotEqual(first, CryptMgt.GetPseudonyme(3))
     End Sub
 
 #End Region

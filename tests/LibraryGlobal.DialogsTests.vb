@@ -251,6 +251,30 @@ Public Class DialogsTests
         Assert.Equal("new value", value)
     End Sub
 
+    ' The table search selects the first matching row, or with searchAllItem every one.
+    <Fact>
+    Public Sub TableSearchSelectsTheFirstMatchOrEveryOne()
+        Using form As New Form()
+            Dim grid As New DataGridView With {.AllowUserToAddRows = False}
+            grid.Columns.Add("key", "Key")
+            grid.Columns.Add("text", "Text")
+            For Each label In {"report one", "other", "report two"}
+                grid.Rows.Add("k", label)
+            Next
+            form.Controls.Add(grid)
+            form.Show()
+            For Each all In {False, True}
+                Using Answers(Sub(f)
+                                  Find(Of TextBox)(f, "TextInfo").Text = "report"
+                                  f.AcceptButton.PerformClick()
+                              End Sub)
+                    Assert.True(GridViewMgnt.SearchInTable(grid, all, False))
+                End Using
+                Assert.Equal(If(all, {0, 2}, {0}), grid.SelectedRows.Cast(Of DataGridViewRow)().Select(Function(r) r.Index).OrderBy(Function(i) i))
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NotesGetTheDateStampAtTheCaret()
         Using box As New TextBox With {.Text = "Note:"}

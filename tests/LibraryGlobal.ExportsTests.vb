@@ -61,6 +61,17 @@ Public Class ExportsTests
         End Using
     End Sub
 
+    ' A row with an empty cell is copied to the table too, the cell as an empty text.
+    <Fact>
+    Public Sub GridRowsWithAnEmptyCellAreCopiedToATable()
+        Using grid = NewGrid()
+            grid.Rows.Add("EMPTY", Nothing)
+            Dim table As DataTable = Nothing
+            Assert.True(GridViewMgnt.SetTableFromGridView(table, grid))
+            Assert.Equal({"Tom & Jerry", "Yes", ""}, table.Rows.Cast(Of DataRow)().Select(Function(r) r(1)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub HtmlRcAndIniExportsWriteEveryRow()
         Dim html = TempFile(".html"), rc = TempFile(".rc"), ini = TempFile(".ini")

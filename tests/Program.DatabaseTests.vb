@@ -245,6 +245,9 @@ Public Class DatabaseTests
         Assert.Equal(CryptMgt.PasswordAdvisor.PasswordScore.Weak, CryptMgt.PasswordAdvisor.CheckStrength("abcd"))
         Assert.Equal(CryptMgt.PasswordAdvisor.PasswordScore.Strong, CryptMgt.PasswordAdvisor.CheckStrength("abcdef12"))
         Assert.Equal(CryptMgt.PasswordAdvisor.PasswordScore.VeryVeryStrong, CryptMgt.PasswordAdvisor.CheckStrength("Abcdef12!x"))
+        ' Twelve characters count twice as much as six, and the scale still ends at VeryVeryStrong.
+        Assert.Equal(CryptMgt.PasswordAdvisor.PasswordScore.VeryStrong, CryptMgt.PasswordAdvisor.CheckStrength("Abcdefghijkl"))
+        Assert.Equal(CryptMgt.PasswordAdvisor.PasswordScore.VeryVeryStrong, CryptMgt.PasswordAdvisor.CheckStrength("Abcdef12!xyz"))
     End Sub
 
     <Fact>

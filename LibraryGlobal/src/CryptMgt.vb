@@ -183,7 +183,7 @@ Public Module CryptMgt
 
             consVoy = Nothing
 
-            Randomize()
+            VBMath.Randomize()
             If Not startVowel Then
                 startStr = Chr(RandomConsonant())
                 endVC = True
@@ -456,10 +456,10 @@ Public Module CryptMgt
                         Return PasswordScore.Blank
                     Case Is < 4
                         Return PasswordScore.VeryWeak
-                    Case Is >= 6
-                        score1 += 1
                     Case Is >= 12
                         score1 = score1 + 2
+                    Case Is >= 6
+                        score1 += 1
                 End Select
 
                 If Regex.IsMatch(thePassword, "\d+") Then score1 += 1
@@ -467,7 +467,8 @@ Public Module CryptMgt
                 If Regex.IsMatch(thePassword, "[A-Z]") Then score1 += 1
                 If Regex.IsMatch(thePassword, ".[!,@,#,$,%,^,&,*,?,_,~,-,£,(,)]") Then score1 += 1
 
-                score = score1
+                ' Twelve characters of all four kinds would give 7; the scale ends at VeryVeryStrong.
+                score = Math.Min(score1, PasswordScore.VeryVeryStrong)
             Catch ex As Exception
                 Call ErrorListMgnt.addError(InfoLabel & "- checking password strenght operation failed." & "|" & ex.Message, False, False)
                 'do nothing

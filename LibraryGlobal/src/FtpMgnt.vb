@@ -194,20 +194,19 @@ errorExit:
             Dim data As String = reader.ReadToEnd()
 
             ' Prepares result array
-            Dim strSeparator() As String = {Environment.NewLine}
-            ' Lines are split on Environment.NewLine, which is CRLF on Windows, and blank entries
-            ' are dropped.
+            Dim strSeparator() As String = {ControlChars.CrLf, ControlChars.Lf}
+            ' Lines are split on CRLF, the line end of the listing, or on a bare LF, and blank
+            ' entries are dropped.
             Dim result As String() = data.Split(strSeparator, StringSplitOptions.RemoveEmptyEntries)
 
             Dim list As New List(Of String)
             Dim count As Integer
             For count = 0 To result.Length - 1
                 ' Lines whose permission field starts with "d" are directories and are skipped.
-                ' The name is the text after the last space, so "-rw-r--r-- 1 ftp ftp 120 a.txt"
-                ' gives "a.txt".
+                ' The name is the text after the first eight fields, spaces included, so
+                ' "-rw-r--r-- 1 ftp ftp 120 Jan 01 12:00 my notes.txt" gives "my notes.txt".
                 If Not result(count).StartsWith("d") Then
-                    ' You can also use RegEx to get the file name
-                    list.Add(result(count).Substring(result(count).LastIndexOf(" ") + 1))
+                    list.Add(System.Text.RegularExpressions.Regex.Replace(result(count), "^(\S+\s+){8}", ""))
                 End If
             Next
 

@@ -1892,6 +1892,7 @@ Public Module GridViewMgnt
                             If Not searchAllItem Then Exit For
                         End If
                     Next iCol
+                    If theResult AndAlso Not searchAllItem Then Exit For
                 Next iRow
 
             End If
@@ -2088,7 +2089,7 @@ Public Module GridViewMgnt
 
             Dim dtItem(theRowSource.Cells.Count - 1) As String
             For iI As Integer = 0 To theRowSource.Cells.Count - 1
-                If theRowSource.Cells.Item(iI) Is Nothing Then
+                If theRowSource.Cells.Item(iI).Value Is Nothing Then
                     dtItem(iI) = ""
                 Else : dtItem(iI) = theRowSource.Cells.Item(iI).Value.ToString
                 End If

@@ -113,8 +113,8 @@ Public Module SMTPMgnt
                 _etape = 1
 
                 RaiseEvent OnSendCommand("> Asking for connection")
-                ' Only the first resolved address is tried, on an IPv4 socket.
-                _socketCommand.Connect(New IPEndPoint(Dns.GetHostEntry(_serverSMTP).AddressList(0), _port))
+                ' Only the first resolved IPv4 address is tried, as the socket is an IPv4 one.
+                _socketCommand.Connect(New IPEndPoint(Array.Find(Dns.GetHostEntry(_serverSMTP).AddressList, Function(a) a.AddressFamily = AddressFamily.InterNetwork), _port))
 
                 ' Connection errors are reported through OnSendCommandError, never thrown. Once
                 ' connected, the rest of the exchange runs on this thread, so SendMail returns
@@ -181,7 +181,9 @@ Public Module SMTPMgnt
                 _socketCommand.Send(Encoding.ASCII.GetBytes("SUBJECT:" & Convert.ToChar(32) & _subject & Convert.ToChar(13) & Convert.ToChar(10) & Convert.ToChar(13) & Convert.ToChar(10)))
 
                 RaiseEvent OnSendCommand("> content : " & _content)
-                _socketCommand.Send(Encoding.ASCII.GetBytes(_content & Convert.ToChar(13) & Convert.ToChar(10)))
+                ' A line that starts with a dot gets a second one, so that no line of the content
+                ' ends the DATA input; the server drops it again.
+                _socketCommand.Send(Encoding.ASCII.GetBytes(RegularExpressions.Regex.Replace(_content, "(?m)^\.", "..") & Convert.ToChar(13) & Convert.ToChar(10)))
 
                 RaiseEvent OnSendCommand("> .")
                 ' The leading CRLF puts the dot on a line of its own, which ends the DATA input.
@@ -209,6 +211,8 @@ Public Module SMTPMgnt
         ''' </summary>
         Private Sub ReceiveCommandResponse()
             Dim nCode As Integer
+            ' The reads of a reply that is not complete yet.
+            Dim pending As String = Nothing
 
             While True
                 Try
@@ -233,13 +237,21 @@ Public Module SMTPMgnt
                         message &= Convert.ToChar(tabByte(i)).ToString
                     Next
 
+                    ' A reply is complete once its last line has ended and has no "-" after the
+                    ' code (a "250-" line has more lines after it); until then the reads are
+                    ' joined and nothing is answered.
+                    pending &= message
+                    Dim lastReply As String = pending.TrimEnd(ControlChars.Cr, ControlChars.Lf)
+                    lastReply = lastReply.Substring(lastReply.LastIndexOf(ControlChars.Lf) + 1)
+                    If Not pending.EndsWith(ControlChars.Lf) OrElse (lastReply.Length > 3 AndAlso lastReply(3) = "-"c) Then Continue While
+                    message = pending
+                    pending = Nothing
 
-                    ' Replies that arrive together in one Receive are answered by the last one, the
-                    ' reply to the latest command; its code is in its first three characters. A
-                    ' reply shorter than 3 characters or a non-numeric start throws, is reported,
-                    ' and the loop keeps reading.
-                    Dim lastReply As String = message.TrimEnd(ControlChars.Cr, ControlChars.Lf)
-                    nCode = lastReply.Substring(lastReply.LastIndexOf(ControlChars.Lf) + 1, 3)
+                    ' Replies that arrive together are answered by the last one, the reply to the
+                    ' latest command; its code is in its first three characters. A reply shorter
+                    ' than 3 characters or a non-numeric start throws, is reported, and the loop
+                    ' keeps reading.
+                    nCode = lastReply.Substring(0, 3)
                     RaiseEvent OnReceiveMessage("< " & message)
                     Select Case nCode
                         Case 220 ' welcome

@@ -751,11 +751,11 @@ exitProc:
 
                         If upperCompare Then
                             If UCase(nodChild.Text) = UCase(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         Else
                             If nodChild.Text = theLabel Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -763,7 +763,7 @@ exitProc:
 
                         If IsNumeric(nodChild.Text) And IsNumeric(theLabel) Then
                             If CInt(nodChild.Text) = CInt(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -771,7 +771,7 @@ exitProc:
 
                         If IsNumeric(nodChild.Text) And IsNumeric(theLabel) Then
                             If CInt(nodChild.Text) < CInt(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -779,7 +779,7 @@ exitProc:
 
                         If IsNumeric(nodChild.Text) And IsNumeric(theLabel) Then
                             If CInt(nodChild.Text) > CInt(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -787,7 +787,7 @@ exitProc:
 
                         If IsDate(nodChild.Text) And IsDate(theLabel) Then
                             If CDate(nodChild.Text) = CDate(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -795,7 +795,7 @@ exitProc:
 
                         If IsDate(nodChild.Text) And IsDate(theLabel) Then
                             If CDate(nodChild.Text) < CDate(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -803,7 +803,7 @@ exitProc:
 
                         If IsDate(nodChild.Text) And IsDate(theLabel) Then
                             If CDate(nodChild.Text) > CDate(theLabel) Then
-                                If nodChild.Index <> exceptNode.Index Then bSearchNodeChild = True
+                                If nodChild IsNot exceptNode Then bSearchNodeChild = True
                             End If
                         End If
 
@@ -887,11 +887,11 @@ exitProc:
                         If nodChild.Tag.ToString() = theTag Then myResult = nodChild : GoTo exitProc
                     End If
 
-                    If recursiveSearch Then
-                        nodChild = SearchNodeChildTag(theTag, nodChild, recursiveSearch, upperCompare)
-                        If Not nodChild Is Nothing Then myResult = nodChild : GoTo exitProc
-                    End If
+                End If
 
+                If recursiveSearch Then
+                    nodChild = SearchNodeChildTag(theTag, nodChild, recursiveSearch, upperCompare)
+                    If Not nodChild Is Nothing Then myResult = nodChild : GoTo exitProc
                 End If
 
             Next
@@ -1519,10 +1519,10 @@ exitProc:
                         End If
                         TreeMgnt.topTypeBySize.Add(valExt, valExt & SEPARATE_FIELD & nrFile & SEPARATE_FIELD & valSize)
                         'store file informations
-                        TreeMgnt.topFileBySize.Add(theFile & SEPARATE_FIELD & File.GetLastWriteTime(theFile) & SEPARATE_FIELD & valSize, Nothing, Nothing, Nothing)
-                        TreeMgnt.topFileOld_Create.Add(theFile & SEPARATE_FIELD & File.GetCreationTime(theFile) & SEPARATE_FIELD & valSize, Nothing, Nothing, Nothing)
-                        TreeMgnt.topFileOld_Change.Add(theFile & SEPARATE_FIELD & File.GetLastWriteTime(theFile) & SEPARATE_FIELD & valSize, Nothing, Nothing, Nothing)
-                        TreeMgnt.topFileOld_Access.Add(theFile & SEPARATE_FIELD & File.GetLastAccessTime(theFile) & SEPARATE_FIELD & valSize, Nothing, Nothing, Nothing)
+                        TreeMgnt.topFileBySize.Add(theFile & SEPARATE_FIELD & File.GetLastWriteTime(theFile) & SEPARATE_FIELD & fs.Length, Nothing, Nothing, Nothing)
+                        TreeMgnt.topFileOld_Create.Add(theFile & SEPARATE_FIELD & File.GetCreationTime(theFile) & SEPARATE_FIELD & fs.Length, Nothing, Nothing, Nothing)
+                        TreeMgnt.topFileOld_Change.Add(theFile & SEPARATE_FIELD & File.GetLastWriteTime(theFile) & SEPARATE_FIELD & fs.Length, Nothing, Nothing, Nothing)
+                        TreeMgnt.topFileOld_Access.Add(theFile & SEPARATE_FIELD & File.GetLastAccessTime(theFile) & SEPARATE_FIELD & fs.Length, Nothing, Nothing, Nothing)
 
                         If addFileNode Then
                             Call AddTreeNode(strName, theMainNode, TreeMgnt.IconType.iconFile)

@@ -377,7 +377,7 @@ Public Module TreeViewXmlMgnt
 				theSerial = New XmlSerializer(GetType(SerialTreeXml.DataTree))
 				If theSerial Is Nothing Then Exit Function
 
-				theReader = New IO.FileStream(theFile, IO.FileMode.Open)
+				theReader = New IO.FileStream(theFile, IO.FileMode.Open, IO.FileAccess.Read)
 				If theReader Is Nothing Then Exit Function
 
 				aFlow = New XmlTextReader(theReader)
@@ -539,7 +539,7 @@ Public Module TreeViewXmlMgnt
 				theSerial = New XmlSerializer(GetType(SerialTreeXml.DataTree))
 				If theSerial Is Nothing Then Exit Function
 
-				theReader = New IO.FileStream(theFile, IO.FileMode.Open)
+				theReader = New IO.FileStream(theFile, IO.FileMode.Open, IO.FileAccess.Read)
 				If theReader Is Nothing Then Exit Function
 
 				aFlow = New XmlTextReader(theReader)
