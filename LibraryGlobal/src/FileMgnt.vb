@@ -211,7 +211,7 @@ Public Module FileMgnt
             If Len(theFile) <= 0 Then Exit Try
 
             If File.Exists(theFile) Then
-                Dim f As FileStream = New FileStream(theFile, FileMode.Open)
+                Dim f As FileStream = New FileStream(theFile, FileMode.Open, FileAccess.Read)
                 Dim b(f.Length() - 1) As Byte
                 f.Read(b, 0, CType(f.Length(), Integer))
                 f.Close()
@@ -264,7 +264,7 @@ Public Module FileMgnt
 
         Try
             ' The whole source file is read into memory before it is compressed.
-            Dim F As FileStream = New FileStream(sourceFile, FileMode.Open)
+            Dim F As FileStream = New FileStream(sourceFile, FileMode.Open, FileAccess.Read)
             Dim b1(F.Length() - 1) As Byte
 
             F.Read(b1, 0, CType(F.Length(), Integer))
@@ -291,7 +291,7 @@ Public Module FileMgnt
         Dim b As Boolean = False
 
         Try
-            Dim F As FileStream = New FileStream(sourceFile, FileMode.Open)
+            Dim F As FileStream = New FileStream(sourceFile, FileMode.Open, FileAccess.Read)
             Dim D As GZipStream = New GZipStream(F, CompressionMode.Decompress)
             Dim aOriginalLength(3) As Byte
             ' The last four bytes of a gzip file hold the original length, little-endian and

@@ -697,7 +697,7 @@ Public Module ListMgnt
                 serializer = New System.Xml.Serialization.XmlSerializer(GetType(DataList))
                 If serializer IsNot Nothing Then
                     ' FileMode.Open throws for a missing file, which is logged and returns False.
-                    serialFileStream = New IO.FileStream(theFile, IO.FileMode.Open)
+                    serialFileStream = New IO.FileStream(theFile, IO.FileMode.Open, IO.FileAccess.Read)
                     If serialFileStream IsNot Nothing Then
                         reader = New Xml.XmlTextReader(serialFileStream)
                         If reader IsNot Nothing Then
